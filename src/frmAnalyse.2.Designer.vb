@@ -1,0 +1,55 @@
+Partial Class frmAnalyse
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileExit As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents lblFileHeader As System.Windows.Forms.Label
+    Private WithEvents Label2 As System.Windows.Forms.Label
+    Private WithEvents mnuViewDetails As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewShowP As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Private WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuSettingsTrim As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblfileName As System.Windows.Forms.Label
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents Label1 As System.Windows.Forms.Label
+    Private WithEvents mnuFilePrintPreview As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents pPrevAnalyse As System.Windows.Forms.PrintPreviewDialog
+    Private WithEvents mnuFilePrint As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuFilePageSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents pdocAnalyse As System.Drawing.Printing.PrintDocument
+    Private WithEvents mnuViewShow2Ddata As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuSettingsLineWidth As System.Windows.Forms.ToolStripComboBox
+    Private WithEvents hpAnalyser As System.Windows.Forms.HelpProvider
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpContents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpIndex As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSearch As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuFileImport As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewShowRec As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewVelocity As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewRoute As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewVertical As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewKm As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuSettingsDetails As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewProfile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewInterpolation As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmsRouteDetails As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmsRouteFilter As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmsRouteInterpolation As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmsRouteKm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsRouteZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsRouteZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsRouteRotate As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewAnimation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsPOI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents mnuFileExportGEmaps As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmGErender
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents spTop As System.Windows.Forms.SplitContainer
+    Friend WithEvents spBottom As System.Windows.Forms.SplitContainer
+    Private WithEvents rtbPictureInfo As System.Windows.Forms.RichTextBox
+    Private WithEvents pbPicture As System.Windows.Forms.PictureBox
+    Private WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Private WithEvents cmdRemovePictures As System.Windows.Forms.Button
+    Private WithEvents cmdSelectNone As System.Windows.Forms.Button
+    Private WithEvents cmdSelectAll As System.Windows.Forms.Button
+    Private WithEvents cmdAddPictures As System.Windows.Forms.Button
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Private WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents mnuImport As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuImportRoute As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImportPictures As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewAnalyse As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuExport As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuFileExport As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents pbAction As System.Windows.Forms.ProgressBar
+    Private WithEvents mnuFileGeocode As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tsGErender As System.Windows.Forms.ToolStrip
+    Private WithEvents tsGEaddRoute As System.Windows.Forms.ToolStripButton
+    Private WithEvents tsGEaddPictures As System.Windows.Forms.ToolStripButton
+    Private WithEvents tsGEgeoCode As System.Windows.Forms.ToolStripButton
+    Private WithEvents tsGEexportKMZ As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents sfd As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents mnuExportViewGEfile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSettingsOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsGEsaveToPicture As System.Windows.Forms.ToolStripButton
+    Private WithEvents mnuSettingsSetCamTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileSaveToPictures As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpShowHint As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents lblAction As System.Windows.Forms.Label
+    Private WithEvents cbbIcons As System.Windows.Forms.ComboBox
+    Private WithEvents cmdEnable As System.Windows.Forms.Button
+    Private WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Private WithEvents grpManualTag As System.Windows.Forms.GroupBox
+    Friend WithEvents mnuHelpShowManualTaggingHint As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmdClear As System.Windows.Forms.Button
+    Private WithEvents cmsDGVPicture As System.Windows.Forms.ContextMenuStrip
+    Private WithEvents cmsDGVcps As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents cmsDGVremPicture As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuViewChangeGeFillMode As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents spBase As System.Windows.Forms.SplitContainer
+    Private WithEvents dgvPictures As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Private WithEvents mnuFileExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Path As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Title As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Wait notice only: it has no control box and stays TopMost above other windows.
+''' </summary>
+Public Class frmRegenDisplay
+
+End Class
