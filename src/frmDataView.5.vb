@@ -355,7 +355,7 @@ Partial Public Class frmDataView
         End Sub
     End Class
 
-    Friend Delegate Sub meClosingEventHandler()
+    Public Delegate Sub meClosingEventHandler()
 
     Private Structure wStruct
         Public wid As Short

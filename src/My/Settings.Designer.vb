@@ -28,6 +28,50 @@ Namespace My
                 Me("Setting") = value
             End Set
         End Property
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1/")>  _
+        Public ReadOnly Property ftpServer() As String
+            Get
+                Return CType(Me("ftpServer"),String)
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1/")>  _
+        Public ReadOnly Property ftpServer2() As String
+            Get
+                Return CType(Me("ftpServer2"),String)
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("valrera")>  _
+        Public ReadOnly Property ftpUsername() As String
+            Get
+                Return CType(Me("ftpUsername"),String)
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("valrera")>  _
+        Public ReadOnly Property ftpPassword() As String
+            Get
+                Return CType(Me("ftpPassword"),String)
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1/googlemaps/")>  _
+        Public ReadOnly Property valreraSlashGooglemaps() As String
+            Get
+                Return CType(Me("valreraSlashGooglemaps"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
