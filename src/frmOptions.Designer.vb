@@ -116,6 +116,7 @@ Partial Class frmOptions
         Me.cmdClose.Size = New System.Drawing.Size(116, 26)
         Me.cmdClose.TabIndex = 6
         Me.cmdClose.Text = "Exit"
+        Me.cmdClose.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdClose.UseVisualStyleBackColor = True
         '
         'GroupBox1
