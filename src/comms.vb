@@ -228,6 +228,8 @@ Public Class comms
         Do
             Try
                 If NMEAMode Then
+                    ' Mono never raises DataReceived, so the port is polled here.
+                    If receivedInfo.Count = 0 AndAlso bytesToRead() > 0 Then com_DataReceived(Nothing, Nothing)
                     If receivedInfo.Count = 0 Then
                         If sf.main Is Nothing = False Then sf.main.CommQueue(0, rxBuffUseCount)
                         System.Threading.Thread.Sleep(10)
@@ -561,16 +563,16 @@ validNMEAstring:
         Loop
     End Sub
 
-    Public Sub open(ByVal port As Int32, ByVal baudRate As Int32)
+    Public Sub open(ByVal port As String, ByVal baudRate As Int32)
         Try
             Me.com = New SerialPort
 
             Me.com.ReadBufferSize = 2048
-            Me.com.ReceivedBytesThreshold = 1
-            Me.com.Handshake = IO.Ports.Handshake.RequestToSendXOnXOff
+            ' No XOn/XOff: the tty would swallow 0x11/0x13 bytes of the binary (AGPS) packets.
+            Me.com.Handshake = IO.Ports.Handshake.RequestToSend
             Me.com.DtrEnable = True
-            ' The port name is built from the number, so port 3 becomes "com3".
-            Me.com.PortName = "com" & port
+            ' The port name is built from a number, so port 3 becomes "com3"; a name (e.g. a device path) is used as it is.
+            Me.com.PortName = If(IsNumeric(port), "com" & port, port)
             Me.com.BaudRate = baudRate
             Me.com.Parity = IO.Ports.Parity.None
             Me.com.DataBits = 8

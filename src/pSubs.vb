@@ -2854,7 +2854,7 @@ Module pSubs
     End Try
   End Function
 
-  Friend Function isItSkiLog(comPort As Int32) As Boolean
+  Friend Function isItSkiLog(comPort As String) As Boolean
     Dim time As Int16
 
     '  try for up to 5 seconds from at least one of the com ports then you time out. this will be a fail. Device is switched on board if still out

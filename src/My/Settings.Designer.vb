@@ -72,6 +72,18 @@ Namespace My
                 Return CType(Me("valreraSlashGooglemaps"),String)
             End Get
         End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("/tmp/com3")>  _
+        Public Property commPort() As String
+            Get
+                Return CType(Me("commPort"),String)
+            End Get
+            Set
+                Me("commPort") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
