@@ -1466,13 +1466,16 @@ Module pSubs
       Application.DoEvents()
     End While
     '   when empty create the array copy the values and write back
-    ReDim writeArray(info.Length)
-    ' The ReDim above sizes writeArray to info.Length + 1, so a trailing zero byte follows the
+    ' The array is filled before writeArray is set, so the sender (frmMain's timer, on another
+    ' thread when this runs on the serial thread) never sees it half copied.
+    Dim wa(info.Length) As Byte
+    ' The array is info.Length + 1 long, so a trailing zero byte follows the
     ' copied data. ctr is a Short, so a block longer than 32,767 bytes overflows the loop counter.
     Dim ctr As Short
     For ctr = 0 To info.Length - 1
-      writeArray(ctr) = info(ctr)
+      wa(ctr) = info(ctr)
     Next
+    writeArray = wa
   End Sub
   '************************************************************************************************************************
   Friend Function conHex(val As Byte) As String
