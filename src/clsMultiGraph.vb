@@ -141,6 +141,7 @@ Friend MustInherit Class clsMultiGraph
         Dim xTitle As String = "Record"
 
         gridPen.DashStyle = DashStyle.Dot
+        If owner.mnuViewSmooth.Checked Then gr.SmoothingMode = SmoothingMode.AntiAlias
         ' Y axis: about five steps, labelled in metres/feet or km/h/mph
         stp = niceStep((yMax - yMin) * yUnit, 5)
         v = Math.Ceiling(yMin * yUnit / stp) * stp
