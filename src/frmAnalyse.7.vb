@@ -67,7 +67,7 @@ Partial Public Class frmAnalyse
                 Case frmAnalyse.eAnalysisVars.analyseMap
                     '   create the image to be printed
                     bmMap = _
-                    New Bitmap((width - xpos - 3) * scale, (height - ypos + 10) * scale)
+                    New Bitmap(CInt((width - xpos - 3) * scale), CInt((height - ypos + 10) * scale))
 
                     ' create the image for the route
                     bmDetails = New Bitmap(CInt(bmMap.Width - tcDetails.Width * scale - 5), CInt(bmMap.Height / panWholePage.Height * picMap.Height))
@@ -142,7 +142,7 @@ Partial Public Class frmAnalyse
 
                 Case frmAnalyse.eAnalysisVars.analyseDetails
                     ' On the details tab the route or map fills the whole frame.
-                    bmDetails = New Bitmap((width - xpos - 3) * scale, (height - ypos + 10) * scale)
+                    bmDetails = New Bitmap(CInt((width - xpos - 3) * scale), CInt((height - ypos + 10) * scale))
 
                     ' create the image for the route
                     bm1 = New Bitmap(bmDetails.Width, bmDetails.Height)
@@ -170,7 +170,7 @@ Partial Public Class frmAnalyse
                     bmDetails.Dispose()
                 Case frmAnalyse.eAnalysisVars.analyseDuration
                     bmAlt = _
-                    New Bitmap(width * scale, height * scale)
+                    New Bitmap(CInt(width * scale), CInt(height * scale))
 
                     ' Cleared before and after the print drawing so the on-screen chart is rebuilt
                     ' at its own size.
@@ -179,7 +179,7 @@ Partial Public Class frmAnalyse
                     e.Graphics.DrawImage(bmAlt, xpos, ypos, width, height)
                     picAltImageValid = False
                 Case frmAnalyse.eAnalysisVars.analyseData
-                    bmSpeed = New Bitmap(width * scale, height * scale)
+                    bmSpeed = New Bitmap(CInt(width * scale), CInt(height * scale))
                     picSpeedImageValid = False
                     multiVelocity(Graphics.FromImage(bmSpeed), bmSpeed.Width, bmSpeed.Height, printerType.printer, New Point(0, 0))
                     e.Graphics.DrawImage(bmSpeed, xpos, ypos, width, height)

@@ -23,6 +23,8 @@ Partial Public Class frmAnalyse
     Friend Enum printerType As Int16
         screen
         printer
+        graphics
+        normal
     End Enum
     Friend Enum rotationType As Int16
         programmed

@@ -8,6 +8,31 @@ Imports Ionic.Utils.Zip
 Module pSubs
 
   ''' <summary>
+  ''' Averages velocity from idx over the samples up to 5 seconds after it, at most 51 in all,
+  ''' stopping at localRecords. At one sample a second, the samples from 0 to 5 seconds give six
+  ''' values.
+  ''' </summary>
+  Friend Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
+    Dim ctr As Int16
+    Dim runningAvg As Single = an.localBinData(idx).velocity
+    Dim startDate As Date = an.localBinData(idx).dates
+
+    If filtered = True Then
+      ctr = 1
+      Do
+        If idx + ctr >= an.localRecords Then Exit Do
+        If an.localBinData(idx + ctr).dates.Subtract(startDate).TotalSeconds > 5 Then Exit Do
+        runningAvg += an.localBinData(idx + ctr).velocity
+        ctr += 1
+      Loop Until ctr > 50
+      ' ctr has been incremented once per added sample, so after the loop it equals the number
+      ' of values summed, including the one at idx.
+      runningAvg = runningAvg / ctr
+    End If
+    Return runningAvg
+  End Function
+
+  ''' <summary>
   ''' Builds Google Earth and Google Maps output for every displayed route in
   ''' receiver.routeCollection. The smoothing, ground, smart tour and altitude fields are filled
   ''' through the dialog by writeMultiKMLfile or createKMLdataForGEapi, and stay on the instance for
@@ -40,31 +65,6 @@ Module pSubs
       source = sce
       zip = z
     End Sub
-
-    ''' <summary>
-    ''' Averages velocity from idx over the samples up to 5 seconds after it, at most 51 in all,
-    ''' stopping at localRecords. At one sample a second, the samples from 0 to 5 seconds give six
-    ''' values.
-    ''' </summary>
-    Private Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
-      Dim ctr As Int16
-      Dim runningAvg As Single = an.localBinData(idx).velocity
-      Dim startDate As Date = an.localBinData(idx).dates
-
-      If filtered = True Then
-        ctr = 1
-        Do
-          If idx + ctr >= an.localRecords Then Exit Do
-          If an.localBinData(idx + ctr).dates.Subtract(startDate).TotalSeconds > 5 Then Exit Do
-          runningAvg += an.localBinData(idx + ctr).velocity
-          ctr += 1
-        Loop Until ctr > 50
-        ' ctr has been incremented once per added sample, so after the loop it equals the number
-        ' of values summed, including the one at idx.
-        runningAvg = runningAvg / ctr
-      End If
-      Return runningAvg
-    End Function
 
     ''' <summary>
     ''' Same 5-second window as getSpeed, applied to altitude.
@@ -119,7 +119,7 @@ Module pSubs
           End If
           Dim bm As New Bitmap(pSize.X + 2, pSize.Y + 2)
           Dim gr As Graphics = Graphics.FromImage(bm)
-          Dim tmpMap As New clsMultiRoute(receiver, .routeCollection, gr, bm.Width, bm.Height, printerType.normal, New Point(0, 0))
+          Dim tmpMap As New clsMultiRoute(receiver, .routeCollection, gr, bm.Width, bm.Height, frmAnalyse.printerType.normal, New Point(0, 0))
           tmpMap.route()
           gr.DrawRectangle(Pens.Black, 0, 0, bm.Width - 1, bm.Height - 1)
 
@@ -2467,7 +2467,7 @@ Module pSubs
                   altitude += altitudeAdjust
                   gLat += an.latitudeCorrection
                   gLng += an.longitudeCorrection
-                  sw.WriteLine(String.Format("B{0:hhmmss}{1}{2}A{3:0000000000}", .localBinData(start).dates, latLonToICG(gLat, True), latLonToICG(gLng, False), altitude))
+                  sw.WriteLine(String.Format("B{0:HHmmss}{1}{2}A{3:0000000000}", .localBinData(start).dates, latLonToICG(gLat, True), latLonToICG(gLng, False), altitude))
                 End If
               End With
             Next
