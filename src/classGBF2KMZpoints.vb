@@ -1,3 +1,4 @@
+Imports ValreRa.pSubs.multiKML
 Public Class classGBF2KMZpoints
     Friend mAnalyse As frmAnalyse
 

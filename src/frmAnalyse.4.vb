@@ -10,6 +10,7 @@ Imports Ionic.Utils.Zip
 Imports System.Security
 Imports System.Security.AccessControl
 Imports System.IO
+Imports ValreRa.pSubs.multiKML
 
 
 Partial Public Class frmAnalyse

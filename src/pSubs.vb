@@ -8,31 +8,6 @@ Imports Ionic.Utils.Zip
 Module pSubs
 
   ''' <summary>
-  ''' Averages velocity from idx over the samples up to 5 seconds after it, at most 51 in all,
-  ''' stopping at localRecords. At one sample a second, the samples from 0 to 5 seconds give six
-  ''' values.
-  ''' </summary>
-  Friend Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
-    Dim ctr As Int16
-    Dim runningAvg As Single = an.localBinData(idx).velocity
-    Dim startDate As Date = an.localBinData(idx).dates
-
-    If filtered = True Then
-      ctr = 1
-      Do
-        If idx + ctr >= an.localRecords Then Exit Do
-        If an.localBinData(idx + ctr).dates.Subtract(startDate).TotalSeconds > 5 Then Exit Do
-        runningAvg += an.localBinData(idx + ctr).velocity
-        ctr += 1
-      Loop Until ctr > 50
-      ' ctr has been incremented once per added sample, so after the loop it equals the number
-      ' of values summed, including the one at idx.
-      runningAvg = runningAvg / ctr
-    End If
-    Return runningAvg
-  End Function
-
-  ''' <summary>
   ''' Builds Google Earth and Google Maps output for every displayed route in
   ''' receiver.routeCollection. The smoothing, ground, smart tour and altitude fields are filled
   ''' through the dialog by writeMultiKMLfile or createKMLdataForGEapi, and stay on the instance for
@@ -65,6 +40,31 @@ Module pSubs
       source = sce
       zip = z
     End Sub
+
+    ''' <summary>
+    ''' Averages velocity from idx over the samples up to 5 seconds after it, at most 51 in all,
+    ''' stopping at localRecords. At one sample a second, the samples from 0 to 5 seconds give six
+    ''' values.
+    ''' </summary>
+    Friend Shared Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
+      Dim ctr As Int16
+      Dim runningAvg As Single = an.localBinData(idx).velocity
+      Dim startDate As Date = an.localBinData(idx).dates
+
+      If filtered = True Then
+        ctr = 1
+        Do
+          If idx + ctr >= an.localRecords Then Exit Do
+          If an.localBinData(idx + ctr).dates.Subtract(startDate).TotalSeconds > 5 Then Exit Do
+          runningAvg += an.localBinData(idx + ctr).velocity
+          ctr += 1
+        Loop Until ctr > 50
+        ' ctr has been incremented once per added sample, so after the loop it equals the number
+        ' of values summed, including the one at idx.
+        runningAvg = runningAvg / ctr
+      End If
+      Return runningAvg
+    End Function
 
     ''' <summary>
     ''' Same 5-second window as getSpeed, applied to altitude.
