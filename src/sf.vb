@@ -23,7 +23,7 @@ Module sf
     Friend ValreRaViewer As Boolean = False
     Friend admin As Boolean = False
     Friend IDname As String = ""
-    Friend IDserial As String = ""
+    Friend IDserial As Integer = 0
     Friend m_CommPort As comms
     Friend skiTheWorldChallenge As Boolean = False
     Friend challange As Boolean = False
