@@ -1,4 +1,3 @@
-Imports ValreRa.pSubs.multiKML
 Public Class classGBF2KMZpoints
     Friend mAnalyse As frmAnalyse
 

@@ -10,7 +10,6 @@ Imports Ionic.Utils.Zip
 Imports System.Security
 Imports System.Security.AccessControl
 Imports System.IO
-Imports ValreRa.pSubs.multiKML
 
 
 Partial Public Class frmAnalyse

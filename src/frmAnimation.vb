@@ -1,7 +1,6 @@
 Imports Microsoft.Win32
 Imports ValreRa.modFTP
 Imports ValreRa.pubs
-Imports ValreRa.pSubs.multiKML
 Public Class frmAnimation
     Private bdata() As binDataType
     Private analyse As frmAnalyse
