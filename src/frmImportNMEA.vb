@@ -40,6 +40,42 @@ Public Class frmImportNMEA
             publics.HandleException(Me.Name, ex)
         End Try
     End Sub
+    ''' <summary>
+    ''' Reads a $GPRMC sentence into bd: UTC date and time, latitude and longitude in signed decimal
+    ''' degrees (S and W negative) and speed in km/h (knots x 1.852). Other fields of bd are left as
+    ''' they are, so the altitude from the GGA line before it stays. Returns True only for a sentence
+    ''' with status A (valid fix), a date, a time and a position; a void (V) or short one gives False.
+    ''' </summary>
+    Private Function GPRMC(ByRef info As String, ByRef bd As pubs.binDataType) As Boolean
+        Dim part() As String
+        Dim part2() As String
+        Dim deg As Double
+        Try
+            ' The checksum after '*' is dropped, as in GPGGA.
+            part = info.Split(New Char() {"*"c})
+            part2 = part(0).Split(New Char() {","c})
+            ' Fields: 1 hhmmss.sss, 2 status, 3 ddmm.mmmm, 4 N/S, 5 dddmm.mmmm, 6 E/W, 7 knots,
+            ' 8 course, 9 ddmmyy.
+            If part2.Length < 10 OrElse part2(2) <> "A" OrElse part2(1).Length < 6 OrElse part2(9).Length <> 6 _
+               OrElse part2(3) = "" OrElse part2(5) = "" Then
+                Return False
+            End If
+            bd.dates = New Date(2000 + CInt(part2(9).Substring(4, 2)), CInt(part2(9).Substring(2, 2)), CInt(part2(9).Substring(0, 2)), _
+                                CInt(part2(1).Substring(0, 2)), CInt(part2(1).Substring(2, 2)), 0).AddSeconds(Val(part2(1).Substring(4)))
+            ' ddmm.mmmm: "4807.038" is 48 degrees and 7.038 minutes.
+            deg = Val(part2(3))
+            bd.latitude = Int(deg / 100) + (deg - Int(deg / 100) * 100) / 60
+            If part2(4) = "S" Then bd.latitude = -bd.latitude
+            deg = Val(part2(5))
+            bd.longditude = Int(deg / 100) + (deg - Int(deg / 100) * 100) / 60
+            If part2(6) = "W" Then bd.longditude = -bd.longditude
+            bd.velocity = CSng(Val(part2(7)) * 1.852)
+            Return True
+        Catch ex As Exception
+            publics.HandleException(Me.Name, ex)
+        End Try
+        Return False
+    End Function
     Private Sub import()
         Dim record As String
         Dim rec As Integer
@@ -56,7 +92,7 @@ Public Class frmImportNMEA
                 While Not nmaStream.EndOfStream
                     record = nmaStream.ReadLine()
                     record = record.TrimStart(New Char() {" "c})
-                    If record.Length > 4 Then
+                    If record.Length > 5 Then
                         ' There is always one spare slot past rec. A GGA line writes altitude into
                         ' the slot before the RMC line that completes it.
                         ReDim Preserve analyse.binData(rec + 1)

@@ -351,6 +351,35 @@ Public Class frmPosition
         
     End Sub
 
+    ''' <summary>
+    ''' Draws one signal bar in the 3-D strip: a blue box standing on the strip's floor at x, height
+    ''' pixels tall and width wide, with its top and right faces set back by the same (8, -6) depth
+    ''' as the floor drawn in pbGlobe_Paint, and the satellite number on it.
+    ''' </summary>
+    Private Sub drawcol(ByVal g As Graphics, ByVal height As Single, ByVal x As Single, ByVal width As Single, ByVal bottom As Single, ByVal sat As Short)
+        Dim top As Single = bottom - height
+        Dim f As New Font("Ariel", 7)
+        Try
+            If height <= 0 Or width <= 0 Then Exit Sub
+            g.FillPolygon(Brushes.SkyBlue, New PointF() {New PointF(x, top), New PointF(x + 8, top - 6), _
+                                                       New PointF(x + width + 8, top - 6), New PointF(x + width, top)})
+            g.FillPolygon(Brushes.DarkBlue, New PointF() {New PointF(x + width, top), New PointF(x + width + 8, top - 6), _
+                                                        New PointF(x + width + 8, bottom - 6), New PointF(x + width, bottom)})
+            g.FillRectangle(Brushes.Blue, x, top, width, height)
+            g.DrawRectangle(Pens.Black, x, top, width, height)
+            ' The number goes inside the bar when it fits, else just above it.
+            If height >= 12 Then
+                g.DrawString(CStr(sat), f, Brushes.White, x, bottom - 12)
+            Else
+                g.DrawString(CStr(sat), f, Brushes.Black, x, top - 18)
+            End If
+        Catch ex As Exception
+            HandleException(Me.Name, ex)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHelp.Click
         Try
             System.Windows.Forms.Help.ShowHelp(Me, hpPosition.HelpNamespace, HelpNavigator.Topic, "valrera v5.0\position.htm")
