@@ -27,7 +27,8 @@ Partial Public Class frmImportDAT
     ''' Reads the chosen CSV files, in name order, into a new trip analyser and shows it. The layout is
     ''' the one the analyser's Export to CSV writes (pSubs.writeMultiCSVfile): a header line, then
     ''' "Record #, Date, Latitude, Longitude, Altitude(m), Speed(kph), distanceSoFar (m), Fix" with
-    ''' the date as "dd/MMM/yyy HH:mm:ss.f" (en-GB) and the fix as getFix's text (the admin layout
+    ''' the date as "dd/MMM/yyy HH:mm:ss.f" (en-GB; read back as "yyyy", the same text, which Mono
+    ''' parses where it does not parse "yyy") and the fix as getFix's text (the admin layout
     ''' adds two columns before Fix). Lines that do not read as a record (the header, blank or bad
     ''' lines) are skipped. Distances are worked out again by the analyser.
     ''' </summary>
@@ -55,7 +56,7 @@ Partial Public Class frmImportDAT
                 While Not sr.EndOfStream
                     parts = sr.ReadLine.Split(","c)
                     If parts.Length >= 8 AndAlso IsNumeric(parts(0)) AndAlso _
-                       Date.TryParseExact(parts(1).Trim, "dd/MMM/yyy HH:mm:ss.f", gb, Globalization.DateTimeStyles.None, recDate) Then
+                       Date.TryParseExact(parts(1).Trim, "dd/MMM/yyyy HH:mm:ss.f", gb, Globalization.DateTimeStyles.None, recDate) Then
                         ' As in the other imports, one spare slot is kept past the last record.
                         ReDim Preserve analyse.binData(rec + 1)
                         initialiseBinDataRecord(analyse.binData(rec))
@@ -102,8 +103,8 @@ Partial Public Class frmImportDAT
     End Sub
 
     ''' <summary>
-    ''' The fix code from getFix's text: "3DFix" is 3, otherwise each "+"-joined name sets its bit,
-    ''' so "SPS" gives 1, "DGPS" 2 and "SPS+PPS" 5.
+    ''' The fix code back from getFix(Int16)'s text: "3DFix" is 3, otherwise each "+"-joined name
+    ''' sets the bit of its place in getFix's name list, so "SPS" gives 2, "DGPS" 4 and "SPS+PPS" 10.
     ''' </summary>
     Private Function fixFromText(ByVal s As String) As Short
         Dim fix As Short = 0
