@@ -323,7 +323,7 @@ Partial Public Class frmDataView
             FileClose(fh)
         End Try
     End Sub
-    Private Sub openFile(ByVal fn As String)
+    Friend Sub openFile(ByVal fn As String)
         setPath(fn)
         ' The file is added to the MRU list and CSV export is enabled only when the load reports
         ' OK.
