@@ -46,7 +46,7 @@ Module pSubs
     ''' stopping at localRecords. At one sample a second, the samples from 0 to 5 seconds give six
     ''' values.
     ''' </summary>
-    Private Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
+    Friend Shared Function getSpeed(filtered As Boolean, ByRef an As frmAnalyse, idx As Integer) As Single
       Dim ctr As Int16
       Dim runningAvg As Single = an.localBinData(idx).velocity
       Dim startDate As Date = an.localBinData(idx).dates
@@ -119,7 +119,7 @@ Module pSubs
           End If
           Dim bm As New Bitmap(pSize.X + 2, pSize.Y + 2)
           Dim gr As Graphics = Graphics.FromImage(bm)
-          Dim tmpMap As New clsMultiRoute(receiver, .routeCollection, gr, bm.Width, bm.Height, printerType.normal, New Point(0, 0))
+          Dim tmpMap As New clsMultiRoute(receiver, .routeCollection, gr, bm.Width, bm.Height, frmAnalyse.printerType.normal, New Point(0, 0))
           tmpMap.route()
           gr.DrawRectangle(Pens.Black, 0, 0, bm.Width - 1, bm.Height - 1)
 
@@ -2470,7 +2470,7 @@ Module pSubs
                   altitude += altitudeAdjust
                   gLat += an.latitudeCorrection
                   gLng += an.longitudeCorrection
-                  sw.WriteLine(String.Format("B{0:hhmmss}{1}{2}A{3:0000000000}", .localBinData(start).dates, latLonToICG(gLat, True), latLonToICG(gLng, False), altitude))
+                  sw.WriteLine(String.Format("B{0:HHmmss}{1}{2}A{3:0000000000}", .localBinData(start).dates, latLonToICG(gLat, True), latLonToICG(gLng, False), altitude))
                 End If
               End With
             Next
