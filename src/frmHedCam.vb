@@ -68,7 +68,7 @@ Partial Public Class frmHedCam
     '*   Date:       02-Jan-2012
     '*   Comments:   report media error with a warning message
     '*********************************************************************************
-    Private Sub AWMPlayer_MediaError(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_MediaErrorEvent)
+    Private Sub AWMPlayer_MediaError(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_MediaErrorEvent) Handles AWMPlayer.MediaError
         MessageBox.Show("Can't play media file", "file error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
     End Sub
 
@@ -80,7 +80,7 @@ Partial Public Class frmHedCam
     '*   Date:       02-Jan-2012
     '*   Comments:   handle a play state change to trigger route synch
     '*********************************************************************************
-    Private Sub AWMPlayer_PlayStateChange1(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent)
+    Private Sub AWMPlayer_PlayStateChange1(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent) Handles AWMPlayer.PlayStateChange
         Dim totalTime As Double
         Dim playTime As Double
         Dim myPlayer As AxWMPLib.AxWindowsMediaPlayer
@@ -159,6 +159,7 @@ Partial Public Class frmHedCam
             If openFileDialog1.ShowDialog() = DialogResult.OK Then
                 'get the video file and pass it to the player
                 myVideo = openFileDialog1.FileName
+                AWMPlayer.URL = myVideo
                 videoOK = True
                 ' Export starts disabled and is enabled only once both a video and a route have
                 ' been opened, in either order.
@@ -460,7 +461,7 @@ Partial Public Class frmHedCam
     '*********************************************************************************
     Private Sub tmrRoute_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrRoute.Tick
         'establish our relative position in relation to the start of play.
-        Dim videoPosition As Double
+        Dim videoPosition As Double = AWMPlayer.Ctlcontrols.currentPosition
         Dim currentTime As Date = routeTime.AddMilliseconds(videoPosition * 1000)
         Dim sameRecord As Boolean = False
 
@@ -498,7 +499,7 @@ Partial Public Class frmHedCam
 
 
     Private Sub AWMPlayer_PositionChange(ByVal sender As Object, _
-                                          ByVal e As AxWMPLib._WMPOCXEvents_PositionChangeEvent)
+                                          ByVal e As AxWMPLib._WMPOCXEvents_PositionChangeEvent) Handles AWMPlayer.PositionChange
         Dim videoPosition As Double
         Dim currentTime As Date
         Dim i As Int32
@@ -579,6 +580,97 @@ Partial Public Class frmHedCam
             'cleanup
             mySync.Close()
             mySync.Dispose()
+        Catch ex As System.Exception
+            publics.HandleException(Me.Name, ex)
+        End Try
+    End Sub
+
+    '*********************************************************************************
+    '*   Name:       mnuFileExport_Click
+    '*   Type:       Event
+    '*   Parameters: Sender object, event object
+    '*   Returns:    none
+    '*   Comments:   export the video with the gauges on view laid over it. ffmpeg gives a
+    '*               frame to place the insert on, and the video's size and frame rate;
+    '*               frmHedCamExport makes the video in a temporary folder, removed after.
+    '*********************************************************************************
+    Private Sub mnuFileExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim segs As Short = 0
+        Dim msk As Short = 0
+        Dim tempFolder As String
+        Dim ps As New Process
+        Dim info As String
+        Dim frame As Bitmap
+        Dim fps As System.Text.RegularExpressions.Match
+        Dim myExport As frmHedCamExport
+        Dim n As Integer
+        Try
+            AWMPlayer.Ctlcontrols.pause()
+            'the gauges on view go into the insert
+            If mnuViewAltitude.Checked Then
+                msk = msk Or frmHedCamExport.segments.altitude
+                segs = segs + 1
+            End If
+            If mnuViewCompass.Checked Then
+                msk = msk Or frmHedCamExport.segments.compass
+                segs = segs + 1
+            End If
+            If mnuViewRoute.Checked Then
+                msk = msk Or frmHedCamExport.segments.route
+                segs = segs + 1
+            End If
+            If mnuViewSpeed.Checked Then
+                msk = msk Or frmHedCamExport.segments.speed
+                segs = segs + 1
+            End If
+            If mnuViewMFDS.Checked Then
+                msk = msk Or frmHedCamExport.segments.mfds
+                segs = segs + 1
+            End If
+            If segs = 0 Then Exit Sub
+
+            tempFolder = My.Computer.FileSystem.SpecialDirectories.Temp & "\HedCam" & Format(Now, "yyyyMMddHHmmss")
+            My.Computer.FileSystem.CreateDirectory(tempFolder)
+
+            'get the frame at the current position; ffmpeg reports the video's streams as it runs
+            ps.StartInfo.FileName = Application.StartupPath & "\ffmpeg.exe"
+            ps.StartInfo.WorkingDirectory = tempFolder
+            ps.StartInfo.Arguments = String.Format(Globalization.CultureInfo.InvariantCulture, _
+                                                   " -ss {0:0.000} -i ""{1}"" -vframes 1 ""{2}""", _
+                                                   AWMPlayer.Ctlcontrols.currentPosition, myVideo, tempFolder & "\frame.jpg")
+            ps.StartInfo.UseShellExecute = False
+            ps.StartInfo.RedirectStandardError = True
+            ps.StartInfo.CreateNoWindow = True
+            ps.Start()
+            info = ps.StandardError.ReadToEnd()
+            ps.WaitForExit()
+            ps.Dispose()
+            Using fs As New IO.FileStream(tempFolder & "\frame.jpg", IO.FileMode.Open)
+                frame = New Bitmap(Image.FromStream(fs))
+            End Using
+
+            'the export form splits the video's path on backslashes
+            myExport = New frmHedCamExport(frame, myVideo.Replace("/", "\"), segs, msk, tempFolder, Me)
+            myExport.videoSize = frame.Size
+            'e.g. "Stream #0:0: Video: h264, yuv420p, 1280x720, 25 fps, 25 tbr"
+            fps = System.Text.RegularExpressions.Regex.Match(info, "(\d+(\.\d+)?) fps")
+            If fps.Success Then
+                myExport.frameRate = CInt(Double.Parse(fps.Groups(1).Value, Globalization.CultureInfo.InvariantCulture))
+            Else
+                myExport.frameRate = 25
+            End If
+            'the gauges run for the whole video, from the record at its start
+            myExport.period = AWMPlayer.currentMedia.duration
+            n = 0
+            Do While n < m_analyse.localRecords - 1
+                If m_analyse.localBinData(n).dates >= routeTime Then Exit Do
+                n = n + 1
+            Loop
+            myExport.startRecord = n
+            myExport.ShowDialog(Me)
+            myExport.Dispose()
+
+            My.Computer.FileSystem.DeleteDirectory(tempFolder, FileIO.DeleteDirectoryOption.DeleteAllContents)
         Catch ex As System.Exception
             publics.HandleException(Me.Name, ex)
         End Try

@@ -250,7 +250,7 @@ Public Class frmHedCamExport
                             End If
 
                             ' save new image
-                            insert.Save(caller.tempFolder & String.Format("\img{0:000000}.jpg", frames), Imaging.ImageFormat.Jpeg)
+                            insert.Save((caller.tempFolder & String.Format("\img{0:000000}.jpg", frames)).Replace("\", Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
                             ' frames is the global frame number and also names the next image
                             ' file. The encoder reads img%06d.jpg in that order.
                             frames = frames + 1
