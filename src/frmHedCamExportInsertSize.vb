@@ -41,11 +41,11 @@ Public Class frmHedCamExportInsertSize
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         cancel = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         cancel = True
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

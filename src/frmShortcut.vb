@@ -37,30 +37,29 @@ Public Class frmShortcut
         allUserDeskTop = objWSHShell.SpecialFolders.Item(shortcutFolder).ToString
         deskTop = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
 
-        ' Only the Ski, Bike, Track and GT shortcuts are removed. Windows file names ignore case,
-        ' so "ValreRa-ski.lnk" matches "ValreRa-Ski.lnk".
-        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-ski.lnk") Then
-            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-ski.lnk")
+        ' Only the Ski, Bike, Track and GT shortcuts are removed, named as setIcon names them.
+        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-Ski.lnk") Then
+            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-Ski.lnk")
         End If
-        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-bike.lnk") Then
-            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-bike.lnk")
+        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-Bike.lnk") Then
+            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-Bike.lnk")
         End If
-        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-track.lnk") Then
-            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-track.lnk")
+        If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-Track.lnk") Then
+            My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-Track.lnk")
         End If
         If My.Computer.FileSystem.FileExists(deskTop & "\ValreRa-GT.lnk") Then
             My.Computer.FileSystem.DeleteFile(deskTop & "\ValreRa-GT.lnk")
         End If
 
 
-        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-ski.lnk") Then
-            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-ski.lnk")
+        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-Ski.lnk") Then
+            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-Ski.lnk")
         End If
-        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-bike.lnk") Then
-            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-bike.lnk")
+        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-Bike.lnk") Then
+            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-Bike.lnk")
         End If
-        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-track.lnk") Then
-            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-track.lnk")
+        If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-Track.lnk") Then
+            My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-Track.lnk")
         End If
         If My.Computer.FileSystem.FileExists(allUserDeskTop & "\ValreRa-GT.lnk") Then
             My.Computer.FileSystem.DeleteFile(allUserDeskTop & "\ValreRa-GT.lnk")
