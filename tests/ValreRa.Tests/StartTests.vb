@@ -4,6 +4,11 @@ Imports ValreRa
 
 ''' <summary>The start: the main form, the licence decision, the edition and the registry helpers.</summary>
 Public Class StartTests
+    Public Sub New()
+        ' Errors go to the console instead of message boxes that would wait for a click.
+        sf.consoleDebug = True
+    End Sub
+
     Private Shared Sub clearLicence()
         Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(publics.regKeyPath)
             For Each n As String In {"Activity", "ControlBits", "Control", "Product"}
@@ -18,8 +23,8 @@ Public Class StartTests
         ' Answer the activation dialog the start offers as a user would: Cancel.
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If TypeOf f Is frmActivation AndAlso f.Visible Then CType(f, frmActivation).cmdCancel.PerformClick()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If TypeOf f Is frmActivation AndAlso f.Visible Then f.DialogResult = DialogResult.Cancel
                                Next
                            End Sub
         t.Start()
@@ -28,7 +33,7 @@ Public Class StartTests
         t.Stop()
         Try
             Assert.True(sf.ValreRaViewer)
-            Assert.Same(My.Resources.Demo.ResourceManager, sf.rm)
+            Assert.Same(ValreRa.My.Resources.Demo.ResourceManager, sf.rm)
             Assert.Equal(sf.rm.GetString("MainTitle"), main.Text)
             Assert.NotNull(sf.m_CommPort)
             Assert.NotNull(sf.deviceID)
