@@ -586,7 +586,7 @@ Partial Public Class frmAnalyse
                                 Else
                                     lblfileName.Text = Format(mVertical.getDistanceFromXloc(e.X, foffset) * 1.150779448023543, "##,##0.0# Miles")
                                 End If
-                                If mVertical.getInclinationFromCloc(CType(routeCollection(CInt(defaultTrace)), frmAnalyse), e.X, mVelocity.xScale) Then
+                                If mVertical.getInclinationFromCloc(CType(routeCollection(CInt(defaultTrace)), frmAnalyse), e.X, mVertical.xScale) Then
                                     lblfileName.Text &= " / " & Format(mVertical.slope.a, "##0%")
                                 End If
                                 ' In distance mode the altitude graph is redrawn on each move only
@@ -597,7 +597,7 @@ Partial Public Class frmAnalyse
                             End If
                         Case xAxisType.xAxisByRecord
                             lblFileHeader.Text = "Record"
-                            index = CInt(((e.X - altLeftMargin) / mVelocity.xScale) + mVertical.xOffset)
+                            index = CInt(((e.X - altLeftMargin) / mVertical.xScale) + mVertical.xOffset)
                             If (index < .localRecords) And (index > 0) Then
                                 lblfileName.Text = CStr(index)
                             Else

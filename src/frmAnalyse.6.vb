@@ -147,6 +147,7 @@ Partial Public Class frmAnalyse
                 End Select
                 lblUpDist.Text = Format(upDistance * multd, "##,##0.0#")
                 lblFlatDist.Text = Format(flatDistance * multd, "##,##0.0#")
+                lblDistance.Text = Format(wholeDistance * multd, "##,##0.0#") & If(mnuViewKm.Checked, " km", " mi")
                 lblDnVert.Text = Format(vDecending * multa, "##,##0.0")
                 lblLifts.Text = laps.ToString
                 lblUpVert.Text = Format(vAscending * multa, "##,##0.0")

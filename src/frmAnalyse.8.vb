@@ -189,6 +189,8 @@ Partial Public Class frmAnalyse
             changed = True
             ' Routes are keyed by MyID, so a route whose ID is already present is not added twice.
             If Not routeCollection.Contains(newRoute.MyID) Then routeCollection.Add(newRoute, newRoute.MyID)
+            ' The figures are worked out over the routes now held, the new one included.
+            calcDetails(Me)
         Catch ex As Exception
             HandleException(Me.Name, ex)
         End Try

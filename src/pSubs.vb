@@ -139,8 +139,8 @@ Module pSubs
 
           ' These values, together with bmWid and bmHid, are what createSmartTour uses to place
           ' the dot, so this method has to run before the tour loop.
-          xScale = .mRoute.xScale
-          yScale = .mRoute.yScale
+          xScale = tmpMap.xScale
+          yScale = tmpMap.yScale
           latMin = .latMin
           lonMin = .lonMin
 
