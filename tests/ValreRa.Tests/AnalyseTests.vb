@@ -1,0 +1,289 @@
+Imports System.Reflection
+Imports ValreRa
+
+''' <summary>
+''' The trip analyser: a route's figures, save and reopen, the view commands and the data editors
+''' (trim, delete segment, delete inactive data, time zone), on a ski day made in the test.
+''' </summary>
+Public Class AnalyseTests
+    Implements IDisposable
+
+    Private Shared ReadOnly start As New Date(2026, 1, 10, 9, 0, 0, DateTimeKind.Utc)
+    Private ReadOnly opened As New List(Of frmAnalyse)
+
+    Public Sub New()
+        sf.consoleDebug = True
+        frmMain.setEdition(publics.programType.ski, False)
+        modAnalyse.preferenceOptions = modAnalyse.preferances.distanceInKm Or modAnalyse.preferances.routeSumary Or modAnalyse.preferances.xAxisByTime
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each an In opened
+            an.changed = False
+            an.mainClosing = True
+            an.Close()
+            an.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A ski day of 300 records, one every 2 s: 100 down a slope (2 m lower and 0.0002 degrees
+    ''' further north, 22 m, each record: 40 km/h), 100 up a lift (2 m higher, 11 m, 20 km/h),
+    ''' 100 down again. The analyser takes it as the imports hand it over (addRoute).
+    ''' </summary>
+    Private Function makeRoute() As frmAnalyse
+        Dim an As New frmAnalyse(Nothing)
+        opened.Add(an)
+        Dim lat As Double = 46.0, alt As Single = 2000
+        ReDim an.binData(300)
+        For i As Integer = 0 To 299
+            Dim lift As Boolean = i >= 100 And i < 200
+            initialiseBinDataRecord(an.binData(i))
+            an.binData(i).dates = start.AddSeconds(2 * i)
+            an.binData(i).latitude = lat
+            an.binData(i).longditude = 7.0
+            an.binData(i).altitude = alt
+            an.binData(i).velocity = If(lift, 20, 40)
+            an.binData(i).fix = 1
+            lat += If(lift, 0.0001, 0.0002)
+            alt += If(lift, 2, -2)
+        Next
+        an.records = 300
+        an.trimStartIdx = 0
+        an.trimEndIdx = an.records
+        an.addRoute(an)
+        Return an
+    End Function
+
+    Private Shared Function km(ByVal an As frmAnalyse) As Double
+        Return an.wholeDistance * 1.85318
+    End Function
+
+    ''' <summary>Calls a private handler of a form as its control would.</summary>
+    Private Shared Sub click(ByVal target As Object, ByVal handler As String)
+        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Nothing, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A control of a form, private ones included.</summary>
+    Private Shared Function ctl(Of T)(ByVal frm As Object, ByVal name As String) As T
+        Return CType(frm.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm), T)
+    End Function
+
+    ''' <summary>
+    ''' Works the next dialog of type T that opens, as a person would, from a timer; the dialog is
+    ''' closed whatever happens, so no test is left waiting.
+    ''' </summary>
+    Private Shared Sub answer(Of T As Form)(ByVal work As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        Try
+                                            work(CType(f, T))
+                                        Finally
+                                            If f.Visible Then f.Close()
+                                        End Try
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    <Fact>
+    Public Sub RouteShowsItsFigures()
+        Dim an = makeRoute()
+        ' 199 steps of 22.24 m and 100 of 11.12 m, a little less after the 5-record smoothing.
+        Assert.InRange(km(an), 5.4, 5.6)
+        Assert.InRange(an.vDecending, 380, 400)
+        Assert.InRange(an.vAscending, 185, 200)
+        Assert.Equal(40.0F, an.topSpeedDown)
+        Assert.Equal(1, an.laps)
+        Assert.Equal(TimeSpan.FromSeconds(598), an.duration)
+        an.Show()
+        Application.DoEvents()
+        Assert.Equal(Format(an.vDecending, "##,##0.0"), ctl(Of Label)(an, "lblDnVert").Text)
+        Assert.Equal(Format(km(an), "##,##0.0#") & " km", an.lblDistance.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SaveThenReopenGivesTheSameRoute()
+        Dim an = makeRoute()
+        Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-save.gbf")
+        an.timeZoneAdjustment = 60
+        an.saveFileName = fn
+        click(an, "mnuFileSave_Click")
+        Dim main As New frmMain()
+        main.initialFilePath = fn
+        main.reLoadAnalyser(Nothing)
+        Dim back = sf.globalAnalyseCollection.Cast(Of frmAnalyse).Last()
+        opened.Add(back)
+        main.Dispose()
+        Assert.NotSame(an, back)
+        Assert.Equal(an.records, back.records)
+        Assert.Equal(60, CInt(back.timeZoneAdjustment))
+        For i As Integer = 0 To an.records - 1
+            Assert.Equal(an.binData(i).dates, back.binData(i).dates)
+            Assert.Equal(an.binData(i).latitude, back.binData(i).latitude)
+            Assert.Equal(an.binData(i).altitude, back.binData(i).altitude)
+            Assert.Equal(an.binData(i).velocity, back.binData(i).velocity)
+        Next
+        Assert.Equal(an.wholeDistance, back.wholeDistance, 9)
+        Assert.Equal(an.vDecending, back.vDecending)
+        Assert.Equal(an.laps, back.laps)
+        IO.File.Delete(fn)
+    End Sub
+
+    <Fact>
+    Public Sub FilteredDataAveragesTheSpeedOverFiveSeconds()
+        Dim an = makeRoute()
+        ' One record logged at 100 km/h among 40s: the filter (on at the start) takes the records
+        ' up to 5 s ahead, the logged speed shows without it.
+        an.binData(50).velocity = 100
+        an.initialiseBinData(an)
+        Assert.True(an.mnuViewFilter.Checked)
+        Assert.Equal((100.0F + 40 + 40) / 3, an.topSpeedDown, 3)
+        click(an, "mnuViewFilter_Click")
+        Assert.False(an.mnuViewFilter.Checked)
+        Assert.Equal(100.0F, an.topSpeedDown)
+        Assert.Equal((40.0F + 40 + 40) / 3, pSubs.multiKML.getSpeed(True, an, 298), 3)
+    End Sub
+
+    <Fact>
+    Public Sub KmOrMilesIsKeptAsPreferenceAndShownInTheSummary()
+        Dim an = makeRoute()
+        click(an, "mnuViewKm_Click")
+        Assert.False(an.mnuViewKm.Checked)
+        Assert.Equal(0, modAnalyse.preferenceOptions And modAnalyse.preferances.distanceInKm)
+        Assert.NotEqual(0, modAnalyse.preferenceOptions And modAnalyse.preferances.routeSumary)
+        an.Show()
+        Application.DoEvents()
+        Assert.Equal(Format(an.vDecending * 3.2808399200439453, "##,##0.0"), ctl(Of Label)(an, "lblDnVert").Text)
+        Assert.EndsWith(" mi", an.lblDistance.Text)
+        ' The next analyser starts in miles.
+        Dim an2 As New frmAnalyse(Nothing)
+        opened.Add(an2)
+        Assert.False(an2.mnuViewKm.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub TrimKeepsTheChosenRecords()
+        Dim an = makeRoute()
+        answer(Of frmTrim)(Sub(frm)
+                               frm.cbUpdate.Checked = True
+                               ctl(Of TrackBar)(frm, "tbStart").Value = 100
+                               click(frm, "tbStart_Scroll")
+                               ctl(Of TrackBar)(frm, "tbEnd").Value = 199
+                               click(frm, "tbEnd_Scroll")
+                               ctl(Of Button)(frm, "cmdClose").PerformClick()
+                           End Sub)
+        click(an, "mnuSettingsTrim_Click")
+        ' The lift alone: records 100 to 199, climbing, no descent and no lap.
+        Assert.Equal(100, an.localRecords)
+        Assert.Equal(start.AddSeconds(200), an.localBinData(0).dates)
+        Assert.Equal(start.AddSeconds(398), an.localBinData(99).dates)
+        Assert.InRange(an.vAscending, 180, 200)
+        Assert.Equal(0.0, an.vDecending)
+        Assert.Equal(0, an.laps)
+        Assert.True(an.changed)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteSegmentTakesOutTheLift()
+        Dim an = makeRoute()
+        Dim before As Double = km(an)
+        answer(Of frmDeleteSegment)(Sub(frm)
+                                        ctl(Of TrackBar)(frm, "tbStart").Value = 100
+                                        ctl(Of TrackBar)(frm, "tbEnd").Value = 199
+                                        ctl(Of Button)(frm, "cmdDelete").Enabled = True
+                                        ctl(Of Button)(frm, "cmdDelete").PerformClick()
+                                        ctl(Of Button)(frm, "cmsClose").PerformClick()
+                                    End Sub)
+        click(an, "mnuSettingsDelSeg_Click")
+        Assert.Equal(200, an.records)
+        Assert.Equal(200, an.localRecords)
+        Assert.Equal(start.AddSeconds(198), an.localBinData(99).dates)
+        Assert.Equal(start.AddSeconds(400), an.localBinData(100).dates)
+        ' The lift's 100 steps of 11 m are gone (the gap across it adds no distance).
+        Assert.InRange(before - km(an), 1.1, 1.2)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteInactiveDataKeepsRecordsAboveTheThreshold()
+        Dim an = makeRoute()
+        answer(Of frmDeleteInactiveData)(Sub(frm)
+                                             ' 25.0 km/h: the lift at 20 km/h goes, the runs at 40 stay.
+                                             ctl(Of TrackBar)(frm, "tbSensitivity").Value = 250
+                                             ctl(Of Button)(frm, "cmdDelete").PerformClick()
+                                             ctl(Of Button)(frm, "cmdCancel").PerformClick()
+                                         End Sub)
+        click(an, "mnuSettingsInactiveData_Click")
+        Assert.Equal(200, an.records)
+        Assert.Equal(200, an.localRecords)
+        Assert.True(an.localBinData.Take(200).All(Function(r) r.velocity = 40))
+        Assert.Equal(start.AddSeconds(400), an.localBinData(100).dates)
+    End Sub
+
+    <Fact>
+    Public Sub TimeZoneShiftsTheTimesShown()
+        Dim an = makeRoute()
+        answer(Of frmTimeZone)(Sub(frm)
+                                   frm.nudHours.Value = -5.5D
+                                   frm.cmdOK.PerformClick()
+                               End Sub)
+        click(an, "mnuSettingsTZ_Click")
+        Assert.Equal(-330, CInt(an.timeZoneAdjustment))
+        Assert.Equal(start.AddHours(-5.5), correctedDate(an.localBinData(0).dates, an))
+        Assert.True(an.changed)
+        ' Cancel leaves the shift as it was.
+        answer(Of frmTimeZone)(Sub(frm)
+                                   frm.nudHours.Value = 2
+                                   ctl(Of Button)(frm, "cmdCancel").PerformClick()
+                               End Sub)
+        click(an, "mnuSettingsTZ_Click")
+        Assert.Equal(-330, CInt(an.timeZoneAdjustment))
+    End Sub
+
+    <Fact>
+    Public Sub AveragerRegressionAndGforce()
+        ' The averager restarts on reset and holds the last five values.
+        Dim av As New averagerClass
+        Assert.Equal(7.0, av.averager(7, True))
+        Assert.Equal(1.0, av.averager(1, True))
+        av.averager(2, False) : av.averager(3, False) : av.averager(4, False) : av.averager(5, False)
+        Assert.Equal(4.0, av.averager(6, False))
+
+        ' A steady 10% climb: 100 m per record north (in minutes of arc) and 10 m up.
+        Dim an As New frmAnalyse(Nothing)
+        opened.Add(an)
+        an.nudGsamples.Value = 4
+        an.localBinData = New pubs.binDataType(20) {}
+        an.localRecords = 20
+        For i As Integer = 0 To 19
+            an.localBinData(i).distanceSoFar = i * 100 / 1853.18
+            an.localBinData(i).altitude = 1000 + 10 * i
+            an.localBinData(i).dates = start.AddSeconds(i)
+            an.localBinData(i).velocity = 3.6F * i                ' 1 m/s more each second
+            an.localBinData(i).latitude = 46 + i * 0.0001
+            an.localBinData(i).longditude = 7
+        Next
+        Dim s As slopeInfo
+        linearRegression(15, an, s)
+        Assert.Equal(0.1, s.a, 6)
+        Assert.Equal(10, s.n)
+        Assert.Equal(1060.0F, s.b, 2)
+
+        ' 1 m/s² along a straight line north: 0.102 g forwards, nothing sideways, heading 0.
+        Dim g As New Gforce(an)
+        Assert.Equal(1 / 9.80665, g.calcLongGforce(10, an.localBinData), 4)
+        Assert.Equal(0.0F, g.calcLatGforce(10, an.localBinData), 4)
+        Assert.Equal(0.0F, g.calcHeading(10, an.localBinData), 2)
+        ' Turning right (east) after record 10 gives a positive sideways force.
+        For i As Integer = 11 To 19
+            an.localBinData(i).latitude = an.localBinData(10).latitude
+            an.localBinData(i).longditude = 7 + (i - 10) * 0.0001
+        Next
+        Assert.True(g.calcLatGforce(10, an.localBinData) > 0)
+    End Sub
+End Class
