@@ -233,7 +233,7 @@ Partial Class frmAnalyse
                 For i = 0 To .localBinData.Length - 2
                     If .localBinData(i).dates = .localBinData(i + 1).dates Then
                         offset = 200.0
-                        For j = 1 To CShort(Math.Max(10, .localBinData.Length - 2 - i))
+                        For j = 1 To CShort(Math.Min(10, .localBinData.Length - 2 - i))
                             If .localBinData(i).dates <> .localBinData(i + j).dates Then
                                 Exit For
                             End If
