@@ -466,6 +466,10 @@ Partial Public Class frmAnalyse
         Dim browsStream As String
         Try
             picMap.BackColor = Color.LightGreen
+            ' The map pages cover the drawn maps until their script reports ready (gmReady), as
+            ' after a file is read; a page that never loads (offline, Mono) then hides nothing.
+            wbAnalyse1.Visible = False
+            wbAnalyse2.Visible = False
             initialiseBinData(Me)
             'ensure line sizes are set to minimum specified
             mnuSettingsLineWidth.SelectedIndex = 0

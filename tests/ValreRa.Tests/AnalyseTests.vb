@@ -102,9 +102,47 @@ Public Class AnalyseTests
         Assert.Equal(1, an.laps)
         Assert.Equal(TimeSpan.FromSeconds(598), an.duration)
         an.Show()
+        an.Refresh()
         Application.DoEvents()
         Assert.Equal(Format(an.vDecending, "##,##0.0"), ctl(Of Label)(an, "lblDnVert").Text)
         Assert.Equal(Format(km(an), "##,##0.0#") & " km", an.lblDistance.Text)
+        ' The route map shows on screen: its background and the route drawn over it.
+        Dim bm As New Bitmap(an.picMap.Width, an.picMap.Height)
+        Using g = Graphics.FromImage(bm)
+            g.CopyFromScreen(an.picMap.PointToScreen(Point.Empty), Point.Empty, bm.Size)
+        End Using
+        Dim green, line As Integer
+        For x As Integer = 4 To bm.Width - 5
+            For y As Integer = 4 To bm.Height - 5
+                If bm.GetPixel(x, y).ToArgb = Color.LightGreen.ToArgb Then green += 1 Else line += 1
+            Next
+        Next
+        Assert.True(green > bm.Width * bm.Height / 2, "map background")
+        ' The route runs due north across the map's height.
+        Assert.InRange(line, bm.Height \ 2, bm.Height * 4)
+    End Sub
+
+    <Fact>
+    Public Sub EqualTimeStampsAtTheEndAreSpreadApart()
+        ' Loggers repeat a time stamp; here the last two records share one.
+        Dim an As New frmAnalyse(Nothing)
+        opened.Add(an)
+        ReDim an.binData(20)
+        For i As Integer = 0 To 19
+            initialiseBinDataRecord(an.binData(i))
+            an.binData(i).dates = start.AddSeconds(Math.Min(i, 18))
+            an.binData(i).latitude = 46 + i * 0.0001
+            an.binData(i).longditude = 7
+            an.binData(i).altitude = 1000
+            an.binData(i).fix = 1
+        Next
+        an.records = 20
+        an.trimStartIdx = 0
+        an.trimEndIdx = an.records
+        an.addRoute(an)
+        Assert.Equal(20, an.localRecords)
+        Assert.Equal(start.AddSeconds(18.2), an.localBinData(19).dates)
+        Assert.InRange(an.wholeDistance * 1853.18, 180, 215)
     End Sub
 
     <Fact>
@@ -243,6 +281,59 @@ Public Class AnalyseTests
                                End Sub)
         click(an, "mnuSettingsTZ_Click")
         Assert.Equal(-330, CInt(an.timeZoneAdjustment))
+    End Sub
+
+    <Fact>
+    Public Sub TrackUtilityCutsTheLapsAtTheStartLine()
+        frmMain.setEdition(publics.programType.track, False)
+        Try
+            ' Three laps of an oval, 60 records a lap; the start line goes across record 5.
+            Dim an As New frmAnalyse(Nothing)
+            opened.Add(an)
+            ReDim an.binData(180)
+            For i As Integer = 0 To 179
+                Dim a As Double = i / 60.0 * 2 * Math.PI
+                initialiseBinDataRecord(an.binData(i))
+                an.binData(i).dates = start.AddSeconds(i)
+                an.binData(i).latitude = 46.0 + 0.001 * Math.Sin(a)
+                an.binData(i).longditude = 7.0 + 0.0014 * Math.Cos(a)
+                an.binData(i).altitude = 500
+                an.binData(i).velocity = 40
+                an.binData(i).fix = 1
+            Next
+            an.records = 180
+            an.trimStartIdx = 0
+            an.trimEndIdx = an.records
+            an.addRoute(an)
+            an.Show()
+            Application.DoEvents()
+            click(an, "mnuViewTrack_Click")
+            Dim trk = Application.OpenForms.OfType(Of frmTrack).Single()
+            ctl(Of TrackBar)(trk, "tbDate").Value = 5
+            click(trk, "tbDate_Scroll")
+            ' The map draws the start line, which gives its ends to the extraction.
+            an.Refresh()
+            Application.DoEvents()
+            click(trk, "cmdExtract_Click")
+            Dim segments = CType(GetType(frmTrack).GetField("segments", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(trk), Collection)
+            ' Crossings at records 5, 65 and 125 close two laps.
+            Assert.Equal(2, segments.Count)
+            For Each seg As frmAnalyse In segments
+                opened.Add(seg)
+                Assert.InRange(seg.localRecords, 59, 62)
+                Assert.InRange(seg.duration.TotalSeconds, 59, 62)
+            Next
+            Dim base = CType(segments(1), frmAnalyse)
+            Assert.True(base.Visible)
+            Assert.Equal(2, base.routeCollection.Count)
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                ' The segments' quick statistics are left unsaved.
+                If TypeOf f Is frmDataView Then GetType(frmDataView).GetField("changed", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, False)
+                If TypeOf f Is frmTrack OrElse TypeOf f Is frmDataView Then f.Close()
+            Next
+        Finally
+            frmMain.setEdition(publics.programType.ski, False)
+        End Try
     End Sub
 
     <Fact>
