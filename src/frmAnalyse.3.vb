@@ -99,7 +99,9 @@ Partial Public Class frmAnalyse
                                                 Case Else
                                                     Exit Select
                                             End Select
-                                            Call initialiseBinData(Me)
+                                            ' The figures over every route held (Me itself holds no data
+                                            ' in the track edition, so initialiseBinData(Me) stopped short).
+                                            Call calcDetails(Me)
                                             mnuFileSave.Enabled = True
                                             invalidateAllMap(True)
                                         End If

@@ -220,6 +220,29 @@ Partial Public Class frmAnalyse
         gforceCalc = New Gforce(info)
         Try
             count = 0
+            ' The totals start again here: info need not be the first of its own routes (the track
+            ' edition's Add Routes keeps the routes apart from the analyser), and the resets below
+            ' reach the routes only.
+            info.laps = 0
+            info.upDistance = 0
+            info.downDistance = 0
+            info.skiedDistance = 0
+            info.flatDistance = 0
+            info.vAscending = 0
+            info.vDecending = 0
+            info.downTime = TimeSpan.Zero
+            info.upTime = TimeSpan.Zero
+            info.flatTime = TimeSpan.Zero
+            info.bottomSpeed = 100000
+            info.topSpeed = 0
+            info.topSpeedUp = 0
+            info.topSpeedDown = 0
+            info.topSpeedFlat = 0
+            info.wholeDistance = 0
+            info.lonMin = 180
+            info.lonMax = -180
+            info.latMin = 90
+            info.latMax = -90
 
             For Each ifrmAnalyser In info.routeCollection
                 ' count is the position in routeCollection, whether the route is displayed or not.

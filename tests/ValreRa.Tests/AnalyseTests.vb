@@ -91,6 +91,31 @@ Public Class AnalyseTests
         tm.Start()
     End Sub
 
+    ''' <summary>
+    ''' Answers the next file dialog (Mono's own form) with the given name(s), as typed into its
+    ''' file name box, then Open.
+    ''' </summary>
+    Private Shared Sub answerFile(ByVal names As String)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If f.GetType().Name = "DialogForm" AndAlso f.Visible Then
+                                        tm.Stop()
+                                        Dim all As New List(Of Control)
+                                        Dim walk As Action(Of Control) = Sub(c)
+                                                                             all.Add(c)
+                                                                             For Each k As Control In c.Controls : walk(k) : Next
+                                                                         End Sub
+                                        walk(f)
+                                        all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = names
+                                        all.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
     <Fact>
     Public Sub RouteShowsItsFigures()
         Dim an = makeRoute()
@@ -143,6 +168,38 @@ Public Class AnalyseTests
         Assert.Equal(20, an.localRecords)
         Assert.Equal(start.AddSeconds(18.2), an.localBinData(19).dates)
         Assert.InRange(an.wholeDistance * 1853.18, 180, 215)
+    End Sub
+
+    <Fact>
+    Public Sub AddRoutesOpensGbfFiles()
+        Dim route = makeRoute()
+        Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-open.gbf")
+        writebinFile(fn, route, True)
+        ' Ski: the analyser takes the one route.
+        Dim an As New frmAnalyse(Nothing)
+        opened.Add(an)
+        answerFile(fn)
+        click(an, "mnuFileOpen_Click")
+        Assert.Equal(300, an.localRecords)
+        Assert.Equal(route.wholeDistance, an.wholeDistance, 9)
+        Assert.Equal(route.vDecending, an.vDecending)
+        Assert.Equal(1, an.routeCollection.Count)
+        ' Track: several routes at once, each its own trace.
+        frmMain.setEdition(publics.programType.track, False)
+        Try
+            Dim fn2 As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-open2.gbf")
+            IO.File.Copy(fn, fn2, True)
+            Dim multi As New frmAnalyse(Nothing)
+            opened.Add(multi)
+            answerFile("""" & fn & """ """ & fn2 & """")
+            click(multi, "mnuFileOpen_Click")
+            Assert.Equal(2, multi.routeCollection.Count)
+            Assert.Equal(2 * route.wholeDistance, multi.wholeDistance, 6)
+            IO.File.Delete(fn2)
+        Finally
+            frmMain.setEdition(publics.programType.ski, False)
+        End Try
+        IO.File.Delete(fn)
     End Sub
 
     <Fact>
