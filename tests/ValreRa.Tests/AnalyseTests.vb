@@ -206,8 +206,14 @@ Public Class AnalyseTests
     Public Sub SaveThenReopenGivesTheSameRoute()
         Dim an = makeRoute()
         Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-save.gbf")
+        If IO.File.Exists(fn) Then IO.File.Delete(fn)
+        ' Save As asks for the name; Save then writes to it again.
+        answerFile(fn)
+        click(an, "mnuFileSaveAs_Click")
+        Assert.True(IO.File.Exists(fn))
+        Assert.Equal(fn, an.saveFileName)
+        Assert.False(an.changed)
         an.timeZoneAdjustment = 60
-        an.saveFileName = fn
         click(an, "mnuFileSave_Click")
         Dim main As New frmMain()
         main.initialFilePath = fn
@@ -391,6 +397,44 @@ Public Class AnalyseTests
         Finally
             frmMain.setEdition(publics.programType.ski, False)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnimationRunsAlongTheRouteAndSavesAPoi()
+        Dim an = makeRoute()
+        an.Show()
+        click(an, "mnuViewAnimation_Click")
+        Dim anim = Application.OpenForms.OfType(Of frmAnimation).Single()
+        ctl(Of Button)(anim, "cmdRun").PerformClick()
+        Dim until As Date = Now.AddSeconds(1)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        ctl(Of Button)(anim, "cmdRun").PerformClick()
+        ' The marker has moved along the route.
+        Assert.True(an.mapLocation > 0)
+        Assert.Equal(an.mapLocation.ToString, ctl(Of Label)(anim, "lblRec").Text)
+        ' A point of interest named at record 50 goes into the route's data.
+        ctl(Of TrackBar)(anim, "tbDate").Value = 50
+        click(anim, "tbDate_Scroll")
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If f.Visible AndAlso f.Modal Then
+                                        tm.Stop()
+                                        Dim boxes = f.Controls.OfType(Of TextBox)().ToList()
+                                        boxes(0).Text = "Top station"
+                                        f.AcceptButton.PerformClick()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        ctl(Of Button)(anim, "cmdPOI").PerformClick()
+        Assert.Equal("Top station", an.binData(50).poi)
+        Assert.True(an.changed)
+        anim.Close()
+        Assert.Equal(-1, an.mapLocation)
     End Sub
 
     <Fact>
