@@ -438,6 +438,35 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub ImportPoisPutsThemOnTheNearestRecord()
+        ' A file of the same day with a point of interest at record 120 (the lift).
+        Dim source = makeRoute()
+        source.binData(120).poi = "Lift hut"
+        Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-poi.gbf")
+        writebinFile(fn, source, True)
+        Dim an = makeRoute()
+        answerFile(fn)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim forms = Application.OpenForms.Cast(Of Form).ToList()
+                                If forms.Any(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible) Then Exit Sub
+                                For Each f In forms.OfType(Of frmImportPOI)()
+                                    If f.Visible Then
+                                        tm.Stop()
+                                        ctl(Of Button)(f, "cmdOK").PerformClick()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        click(an, "mnuFileImportPOIs_Click")
+        tm.Stop()
+        Assert.Equal("Lift hut", an.binData(120).poi)
+        Assert.Equal(1, an.binData.Count(Function(r) r.poi = "Lift hut"))
+        Assert.True(an.changed)
+        IO.File.Delete(fn)
+    End Sub
+
+    <Fact>
     Public Sub AveragerRegressionAndGforce()
         ' The averager restarts on reset and holds the last five values.
         Dim av As New averagerClass
