@@ -467,6 +467,24 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub DeletePoisBlanksTheTickedOnes()
+        Dim an = makeRoute()
+        an.binData(50).poi = "Cafe"
+        an.binData(120).poi = "Lift hut"
+        an.initialiseBinData(an)
+        click(an, "cmsListPOI_Click")
+        Dim frm = Application.OpenForms.OfType(Of frmDeletePOIs).Single()
+        Dim list = ctl(Of CheckedListBox)(frm, "clbPOIs")
+        Assert.Equal({"Cafe", "Lift hut"}, list.Items.Cast(Of String).ToArray())
+        list.SelectedIndex = 0
+        list.SetItemChecked(0, True)
+        ctl(Of Button)(frm, "cmdOK").PerformClick()
+        Assert.Equal("", an.binData(50).poi)
+        Assert.Equal("Lift hut", an.binData(120).poi)
+        Assert.True(an.changed)
+    End Sub
+
+    <Fact>
     Public Sub AveragerRegressionAndGforce()
         ' The averager restarts on reset and holds the last five values.
         Dim av As New averagerClass
