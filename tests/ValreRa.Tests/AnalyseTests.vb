@@ -269,6 +269,24 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub AltitudeGraphShowsTheRecordUnderThePointer()
+        Dim an = makeRoute()
+        click(an, "mnuViewRouteSelRecord_Click")
+        If Not ctl(Of ToolStripMenuItem)(an, "mnuViewShowRec").Checked Then click(an, "mnuViewShowRec_Click")
+        If ctl(Of ToolStripMenuItem)(an, "mnuViewShowP").Checked Then click(an, "mnuViewShowP_Click")
+        an.Show()
+        an.Refresh()
+        Application.DoEvents()
+        ' Half way along the altitude graph's plot (left margin to 10 pixels short of its right
+        ' edge) is the middle record; the speed graph beside it has another width.
+        Dim w As Integer = an.picAlt.Width - 2
+        Dim x As Integer = an.altLeftMargin + (w - 10 - an.altLeftMargin) \ 2
+        an.GetType().GetMethod("picAlt_MouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(an, {an.picAlt, New MouseEventArgs(MouseButtons.None, 0, x, 20, 0)})
+        Assert.Equal("Record", ctl(Of Label)(an, "lblFileHeader").Text)
+        Assert.InRange(CInt(an.lblfileName.Text), 145, 155)
+    End Sub
+
+    <Fact>
     Public Sub TrimKeepsTheChosenRecords()
         Dim an = makeRoute()
         answer(Of frmTrim)(Sub(frm)
