@@ -262,6 +262,12 @@ Public Class AnalyseTests
         Application.DoEvents()
         Assert.Equal(Format(an.vDecending * 3.2808399200439453, "##,##0.0"), ctl(Of Label)(an, "lblDnVert").Text)
         Assert.EndsWith(" mi", an.lblDistance.Text)
+        ' Copy Summary as CSV gives the same figures in the same units.
+        click(an, "cmsSummaryCopyCSV_Click")
+        Dim csv = Clipboard.GetText().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal("""Item"",""Value"",""Unit""", csv(0))
+        Assert.Contains(String.Format("""Descent"",""{0}"",""ft""", Format(an.vDecending * 3.2808399200439453, "0")), csv)
+        Assert.Contains(String.Format("""Total Distance"",""{0}"",""mi""", Format(an.wholeDistance * 1.150779448023543, "0.00")), csv)
         ' The next analyser starts in miles.
         Dim an2 As New frmAnalyse(Nothing)
         opened.Add(an2)
@@ -284,6 +290,30 @@ Public Class AnalyseTests
         an.GetType().GetMethod("picAlt_MouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(an, {an.picAlt, New MouseEventArgs(MouseButtons.None, 0, x, 20, 0)})
         Assert.Equal("Record", ctl(Of Label)(an, "lblFileHeader").Text)
         Assert.InRange(CInt(an.lblfileName.Text), 145, 155)
+    End Sub
+
+    <Fact>
+    Public Sub ProfileDrawsAltitudeAndSpeed()
+        Dim an = makeRoute()
+        an.Show()
+        Dim seen As Integer
+        answer(Of frmResults)(Sub(frm)
+                                  Dim pb = ctl(Of PictureBox)(frm, "pbProfile")
+                                  pb.Refresh()
+                                  Application.DoEvents()
+                                  Dim bm As New Bitmap(pb.Width, pb.Height)
+                                  Using g = Graphics.FromImage(bm)
+                                      g.CopyFromScreen(pb.PointToScreen(Point.Empty), Point.Empty, bm.Size)
+                                  End Using
+                                  For x As Integer = 0 To bm.Width - 1 Step 3
+                                      For y As Integer = 0 To bm.Height - 1 Step 3
+                                          If bm.GetPixel(x, y).ToArgb <> Color.White.ToArgb Then seen += 1
+                                      Next
+                                  Next
+                              End Sub)
+        click(an, "mnuViewProfile_Click")
+        ' The shaded altitude covers a good part of the plot.
+        Assert.True(seen > 1000, seen.ToString)
     End Sub
 
     <Fact>
