@@ -21,6 +21,18 @@ Public Class LoggerTests
     Private socat, logger As Process
     Private loggerOut As New StringBuilder
     Private main As frmMain
+    ''' <summary>Answers every modal box OK (the test thread would wait on it for ever) and keeps its caption.</summary>
+    Private WithEvents dialogs As New System.Windows.Forms.Timer With {.Interval = 100}
+    Private dialogsSeen As New List(Of String)
+
+    Private Sub dialogs_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles dialogs.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Modal AndAlso f.Visible Then
+                dialogsSeen.Add(f.Text)
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
 
     Public Sub New()
         sf.consoleDebug = True
@@ -75,6 +87,7 @@ Public Class LoggerTests
         logger.Start()
         logger.BeginOutputReadLine()
         Assert.True(waitFor(Function() loggerSaw("Logger stand-in on"), 10), "the stand-in did not start")
+        dialogs.Start()
 
         frmMain.setEdition(publics.programType.ski, False)
         main = New frmMain()
@@ -86,6 +99,7 @@ Public Class LoggerTests
 
     ''' <summary>Closes the port as the program does at its end; the parser thread must end so the process can.</summary>
     Private Sub stopLogger()
+        dialogs.Dispose()
         Try
             If main IsNot Nothing Then
                 Dim port As comms = sf.m_CommPort
@@ -224,6 +238,7 @@ Public Class LoggerTests
         frm.cmdDownload.PerformClick()
         Assert.True(waitFor(Function() sf.download Is Nothing, 20), "download did not end: " & frm.lblStatus.Text)
         Assert.Equal(before + 1, sf.globalAnalyseCollection.Count)
+        Assert.Empty(dialogsSeen)
         Return CType(sf.globalAnalyseCollection(sf.globalAnalyseCollection.Count), frmAnalyse)
     End Function
 
@@ -303,21 +318,14 @@ Public Class LoggerTests
 
     <Fact>
     Public Sub ClearMemoryErasesTheLog()
-        ' Answers the confirmation as a person would: OK.
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Text = "Clear the logger's memory" Then f.DialogResult = DialogResult.OK
-                               Next
-                           End Sub
         Try
             startLogger()
             main.openMemClear()
             Dim frm As frmMemClear = sf.memClear
             Try
-                t.Start()
+                ' The confirmation is answered OK, as a person would.
                 frm.cmdClear.PerformClick()
-                t.Stop()
+                Assert.Equal({"Clear the logger's memory"}, dialogsSeen)
                 Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger's memory is clear", 5), frm.lblStatus.Text)
                 ' The new record count goes to the main window.
                 Assert.True(waitFor(Function() main.loggerRecords = 0, 5))
@@ -326,7 +334,6 @@ Public Class LoggerTests
                 frm.Close()
             End Try
         Finally
-            t.Dispose()
             stopLogger()
         End Try
     End Sub
