@@ -93,6 +93,7 @@ Public Class LoggerTests
         main = New frmMain()
         Dim h As IntPtr = main.Handle
         sf.position = Nothing : sf.AGPS = Nothing : sf.deviceID = Nothing
+        sf.iBlue = publics.iBlueType.NotSetToAnything
         sf.m_CommPort = New comms()
         Assert.True(pSubs.isItSkiLog(comPath), "no NMEA from the stand-in")
     End Sub
@@ -111,6 +112,9 @@ Public Class LoggerTests
                 main.Dispose()
             End If
         Finally
+            For Each f As Form In {sf.download, sf.optimize, sf.memClear}
+                If f IsNot Nothing Then f.Close()
+            Next
             For Each f As Form In {sf.position, sf.AGPS, sf.deviceID}
                 If f IsNot Nothing Then f.Dispose()
             Next
@@ -216,8 +220,6 @@ Public Class LoggerTests
     Public Sub ConnectDetectsFirmwareAndRecordCount()
         Try
             startLogger()
-            sf.iBlue = publics.iBlueType.NotSetToAnything
-            main.loggerRecords = -1
             ' What connectLogger sends after the port answers, but the device-ID query (the stand-in fails it).
             pSubs.wComms(pSubs.addChkSum("$PMTK605*"))
             pSubs.wComms(pSubs.addChkSum("$PMTK182,2,10*"))
@@ -297,20 +299,16 @@ Public Class LoggerTests
             startLogger()
             main.openOptimize()
             Dim frm As frmOptimize = sf.optimize
-            Try
-                ' The stand-in logs time+valid+lat+lon+height+speed every 5 s: not the best.
-                Assert.True(waitFor(Function() frm.lblFormat.Text = "0000003F" AndAlso frm.lblAutoLog.Text <> "", 5))
-                Assert.Equal(Color.Red, frm.lblFormat.ForeColor)
-                Assert.Equal("5.0", frm.lblTime.Text)
-                frm.cmdConfigure.PerformClick()
-                Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger is configured for ValreRa", 5), frm.lblStatus.Text)
-                Assert.True(waitFor(Function() frm.lblFormat.Text = Hex(frmOptimize.bestFormat).PadLeft(8, "0"c) AndAlso frm.lblAutoLog.Text = "On", 5))
-                Assert.Equal("1.0", frm.lblTime.Text)
-                Assert.Equal(SystemColors.ControlText, frm.lblFormat.ForeColor)
-                Assert.True(frm.cmdConfigure.Enabled)
-            Finally
-                frm.Close()
-            End Try
+            ' The stand-in logs time+valid+lat+lon+height+speed every 5 s: not the best.
+            Assert.True(waitFor(Function() frm.lblFormat.Text = "0000003F" AndAlso frm.lblAutoLog.Text <> "", 5))
+            Assert.Equal(Color.Red, frm.lblFormat.ForeColor)
+            Assert.Equal("5.0", frm.lblTime.Text)
+            frm.cmdConfigure.PerformClick()
+            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger is configured for ValreRa", 5), frm.lblStatus.Text)
+            Assert.True(waitFor(Function() frm.lblFormat.Text = Hex(frmOptimize.bestFormat).PadLeft(8, "0"c) AndAlso frm.lblAutoLog.Text = "On", 5))
+            Assert.Equal("1.0", frm.lblTime.Text)
+            Assert.Equal(SystemColors.ControlText, frm.lblFormat.ForeColor)
+            Assert.True(frm.cmdConfigure.Enabled)
         Finally
             stopLogger()
         End Try
@@ -322,17 +320,13 @@ Public Class LoggerTests
             startLogger()
             main.openMemClear()
             Dim frm As frmMemClear = sf.memClear
-            Try
-                ' The confirmation is answered OK, as a person would.
-                frm.cmdClear.PerformClick()
-                Assert.Equal({"Clear the logger's memory"}, dialogsSeen)
-                Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger's memory is clear", 5), frm.lblStatus.Text)
-                ' The new record count goes to the main window.
-                Assert.True(waitFor(Function() main.loggerRecords = 0, 5))
-                Assert.True(frm.cmdClear.Enabled)
-            Finally
-                frm.Close()
-            End Try
+            ' The confirmation is answered OK, as a person would.
+            frm.cmdClear.PerformClick()
+            Assert.Equal({"Clear the logger's memory"}, dialogsSeen)
+            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger's memory is clear", 5), frm.lblStatus.Text)
+            ' The new record count goes to the main window.
+            Assert.True(waitFor(Function() main.loggerRecords = 0, 5))
+            Assert.True(frm.cmdClear.Enabled)
         Finally
             stopLogger()
         End Try
@@ -343,23 +337,20 @@ Public Class LoggerTests
         Try
             startLogger()
             sf.position = New frmPosition()
-            Try
-                sf.position.Show()
-                Dim lat As Label = ctl(Of Label)(sf.position, "lblLatitude")
-                Dim alt As Label = ctl(Of Label)(sf.position, "lblAltitude")
-                Assert.True(waitFor(Function() lat.Text.EndsWith("' N") AndAlso alt.Text <> "" AndAlso ctl(Of Label)(sf.position, "lblHDOP").Text <> "", 5))
-                Assert.Matches("^45\^55\.\d{4}' N$", lat.Text)
-                Assert.Matches("^6\^5\d\.\d{4}' E$", ctl(Of Label)(sf.position, "lblLongditude").Text)
-                Assert.Equal("3D fix", ctl(Of Label)(sf.position, "lblFix").Text)
-                Assert.Equal("0.9", ctl(Of Label)(sf.position, "lblHDOP").Text)
-                ' Altitude above mean sea level (the form starts in MSL mode): one of the track's.
-                Assert.Contains(alt.Text, track.Select(Function(p) CStr(Single.Parse(p.Split(","c)(3), Globalization.CultureInfo.InvariantCulture)) & "M"))
-                Assert.Equal(Now.ToUniversalTime.ToString("dd'/'MM'/'yy"), ctl(Of Label)(sf.position, "lblDate").Text)
-                ctl(Of Button)(sf.position, "CmdCold").PerformClick()
-                Assert.True(waitFor(Function() loggerSaw("< $PMTK103*30"), 3))
-            Finally
-                sf.position.Hide()
-            End Try
+            sf.position.Show()
+            Dim lat As Label = ctl(Of Label)(sf.position, "lblLatitude")
+            Dim alt As Label = ctl(Of Label)(sf.position, "lblAltitude")
+            ' The logger sends RMC, GGA, GSA and GSV each second: the fix is the last label to fill.
+            Assert.True(waitFor(Function() ctl(Of Label)(sf.position, "lblFix").Text <> "Not Set", 5))
+            Assert.Equal("3D fix", ctl(Of Label)(sf.position, "lblFix").Text)
+            Assert.Matches("^45\^55\.\d{4}' N$", lat.Text)
+            Assert.Matches("^6\^5\d\.\d{4}' E$", ctl(Of Label)(sf.position, "lblLongditude").Text)
+            Assert.Equal("0.9", ctl(Of Label)(sf.position, "lblHDOP").Text)
+            ' Altitude above mean sea level (the form starts in MSL mode): one of the track's.
+            Assert.Contains(alt.Text, track.Select(Function(p) CStr(Single.Parse(p.Split(","c)(3), Globalization.CultureInfo.InvariantCulture)) & "M"))
+            Assert.Equal(Now.ToUniversalTime.ToString("dd'/'MM'/'yy"), ctl(Of Label)(sf.position, "lblDate").Text)
+            ctl(Of Button)(sf.position, "CmdCold").PerformClick()
+            Assert.True(waitFor(Function() loggerSaw("< $PMTK103*30"), 3))
         Finally
             stopLogger()
         End Try
@@ -376,21 +367,19 @@ Public Class LoggerTests
         Try
             startLogger()
             sf.AGPS = New frmAGPS()
-            Try
-                sf.AGPS.Show()
-                Dim status As Label = ctl(Of Label)(sf.AGPS, "lblStatus")
-                Assert.True(waitFor(Function() status.Text.StartsWith("AGPS data remaining"), 5), status.Text)
-                ctl(Of Button)(sf.AGPS, "cmsUpdate").PerformClick()
-                Assert.True(waitFor(Function() status.Text = "Upload sequence complete", 30), status.Text)
-                Assert.True(sf.m_CommPort.NMEAMode)
-                ' Every block was acknowledged as good, and the logger is back on NMEA and tells of a week of EPO data.
-                Assert.DoesNotContain("bad checksum", loggerOut.ToString())
-                Assert.True(waitFor(Function() loggerSaw("< binary 253"), 3))
-                ctl(Of Button)(sf.AGPS, "cmdQuery").PerformClick()
-                Assert.True(waitFor(Function() Text.RegularExpressions.Regex.IsMatch(status.Text, "^AGPS data remaining = [67] Days"), 5), status.Text)
-            Finally
-                sf.AGPS.Hide()
-            End Try
+            sf.AGPS.Show()
+            Dim status As Label = ctl(Of Label)(sf.AGPS, "lblStatus")
+            Assert.True(waitFor(Function() status.Text.StartsWith("AGPS data remaining"), 5), status.Text)
+            ctl(Of Button)(sf.AGPS, "cmsUpdate").PerformClick()
+            Assert.True(waitFor(Function() status.Text = "Upload sequence complete", 30), status.Text)
+            Assert.True(sf.m_CommPort.NMEAMode)
+            ' Every block was acknowledged as good, and the logger is back on NMEA and tells of a week of EPO data.
+            Assert.DoesNotContain("bad checksum", loggerOut.ToString())
+            ' The parser is back on text once it reads a position sentence again.
+            pubs.validNMEAstring = False
+            Assert.True(waitFor(Function() pubs.validNMEAstring, 3))
+            ctl(Of Button)(sf.AGPS, "cmdQuery").PerformClick()
+            Assert.True(waitFor(Function() Text.RegularExpressions.Regex.IsMatch(status.Text, "^AGPS data remaining = [67] Days"), 5), status.Text)
         Finally
             File.Delete("/srv/ftp/valrera/MTK7d.EPO")
             stopLogger()
@@ -402,23 +391,19 @@ Public Class LoggerTests
         Try
             startLogger()
             sf.deviceID = New frmDeviceID()
-            Try
-                ' The reply of a genuine device to the Device ID query opens the form with its name.
-                sf.UpdateID = True
-                sf.deviceID.ptsi002("$PTSI002,0,JBu2904Old^Name^^^^^^^^^^^^*00")
-                Assert.True(waitFor(Function() sf.deviceID.Visible, 3))
-                Dim txtID As TextBox = ctl(Of TextBox)(sf.deviceID, "txtID")
-                Assert.Equal("Old Name", txtID.Text)
-                Assert.Equal("10500", ctl(Of TextBox)(sf.deviceID, "txtSerialNumber").Text)
-                Assert.Equal(1UI, publics.getRegKey("valid747Plus", 0UI))
-                txtID.Text = "New Skier"
-                ctl(Of Button)(sf.deviceID, "cmdOK").PerformClick()
-                ' The logger takes the name and answers WriteOK, which closes the form.
-                Assert.True(waitFor(Function() Not sf.deviceID.Visible, 5))
-                Assert.True(loggerSaw("< $PTSI002,1,JBu2904New^Skier^^^^^^^^^^^*"))
-            Finally
-                sf.deviceID.Hide()
-            End Try
+            ' The reply of a genuine device to the Device ID query opens the form with its name.
+            sf.UpdateID = True
+            sf.deviceID.ptsi002("$PTSI002,0,JBu2904Old^Name^^^^^^^^^^^^*00")
+            Assert.True(waitFor(Function() sf.deviceID.Visible, 3))
+            Dim txtID As TextBox = ctl(Of TextBox)(sf.deviceID, "txtID")
+            Assert.Equal("Old Name", txtID.Text)
+            Assert.Equal("10500", ctl(Of TextBox)(sf.deviceID, "txtSerialNumber").Text)
+            Assert.Equal(1UI, publics.getRegKey("valid747Plus", 0UI))
+            txtID.Text = "New Skier"
+            ctl(Of Button)(sf.deviceID, "cmdOK").PerformClick()
+            ' The logger takes the name and answers WriteOK, which closes the form.
+            Assert.True(waitFor(Function() Not sf.deviceID.Visible, 5))
+            Assert.True(loggerSaw("< $PTSI002,1,JBu2904New^Skier^^^^^^^^^^^*"))
         Finally
             stopLogger()
         End Try
