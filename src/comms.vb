@@ -737,6 +737,11 @@ validNMEAstring:
         Return com.IsOpen
     End Function
 
+    ''' <summary>True until the parser thread has left its loop after Dispose.</summary>
+    Friend Function parserRunning() As Boolean
+        Return hDataReceicedTask.IsAlive
+    End Function
+
     Public Sub Dispose1() Implements IDisposable.Dispose
 
     End Sub

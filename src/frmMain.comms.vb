@@ -66,6 +66,13 @@ Partial Public Class frmMain
         If sf.m_CommPort Is Nothing Then Exit Sub
         sf.m_CommPort.close()
         sf.m_CommPort.Dispose()
+        ' The parser may be waiting in an Invoke on a form of this thread (a sentence for frmPosition):
+        ' it ends only once that is answered, and the process never ends while it runs.
+        Dim until As Date = Now.AddSeconds(3)
+        Do While sf.m_CommPort.parserRunning() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
     End Sub
 
     ''' <summary>Bytes read from the port (comms calls this on its thread for each read).</summary>

@@ -107,8 +107,7 @@ Public Class LoggerTests
                 main.closeLogger()
                 Dim parser As Thread = CType(GetType(comms).GetField("hDataReceicedTask", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(port), Thread)
                 Assert.False(port.isOpen())
-                ' The parser may be waiting on a form of this thread, so messages are pumped meanwhile.
-                Assert.True(waitFor(Function() Not parser.IsAlive, 3), "the parser thread did not end")
+                Assert.True(parser.Join(3000), "the parser thread did not end")
                 main.Dispose()
             End If
         Finally
@@ -327,6 +326,20 @@ Public Class LoggerTests
             ' The new record count goes to the main window.
             Assert.True(waitFor(Function() main.loggerRecords = 0, 5))
             Assert.True(frm.cmdClear.Enabled)
+        Finally
+            stopLogger()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheLoggerEndsTheParserWaitingOnAForm()
+        Try
+            startLogger()
+            ' frmMain's Load makes frmPosition's handle, so each position sentence is an Invoke on this thread.
+            sf.position = New frmPosition()
+            Dim h As IntPtr = sf.position.Handle
+            ' This thread is busy (as while the main window closes) when the next second's sentences come.
+            Thread.Sleep(1500)
         Finally
             stopLogger()
         End Try
