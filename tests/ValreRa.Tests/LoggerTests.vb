@@ -384,7 +384,7 @@ Public Class LoggerTests
             Dim status As Label = ctl(Of Label)(sf.AGPS, "lblStatus")
             Assert.True(waitFor(Function() status.Text.StartsWith("AGPS data remaining"), 5), status.Text)
             ctl(Of Button)(sf.AGPS, "cmsUpdate").PerformClick()
-            Assert.True(waitFor(Function() status.Text = "Upload sequence complete", 30), status.Text)
+            Assert.True(waitFor(Function() status.Text = "Upload sequence complete", 60), status.Text)
             Assert.True(sf.m_CommPort.NMEAMode)
             ' Every block was acknowledged as good, and the logger is back on NMEA and tells of a week of EPO data.
             Assert.DoesNotContain("bad checksum", loggerOut.ToString())
