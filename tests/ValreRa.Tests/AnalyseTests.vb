@@ -237,6 +237,31 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub SaveToQuickStatisticsAddsTheRoute()
+        Dim an = makeRoute()
+        Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-qs.gbf")
+        Dim gsf As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-qs.GSF")
+        writebinFile(fn, an, True)
+        an.saveFileName = fn
+        ' An empty quick statistics file, the last one used (as its Recent Files list keeps it).
+        Using dv As New frmDataView()
+            dv.fileSaveSub(gsf)
+        End Using
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\ValreRa\ValreRa-ski\MruListProfiles", "File 1", gsf)
+        sf.quickStats = Nothing
+        answerFile(gsf)
+        click(an, "mnuFileSaveQS_Click")
+        ' The file's head: version, column count, then the number of entries.
+        Using r As New IO.BinaryReader(IO.File.OpenRead(gsf))
+            r.ReadInt16()
+            r.ReadInt32()
+            Assert.Equal(1, r.ReadInt32())
+        End Using
+        IO.File.Delete(fn)
+        IO.File.Delete(gsf)
+    End Sub
+
+    <Fact>
     Public Sub FilteredDataAveragesTheSpeedOverFiveSeconds()
         Dim an = makeRoute()
         ' One record logged at 100 km/h among 40s: the filter (on at the start) takes the records
