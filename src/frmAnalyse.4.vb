@@ -443,7 +443,9 @@ Partial Public Class frmAnalyse
 
                         alt = avgAltFlat.averager(.localBinData(0).altitude, True)
 
-                        For isv = 0 To .localRecords
+                        ' The slot after the last record is empty; with 2D data shown (fix 0) it
+                        ' would pass the fix test.
+                        For isv = 0 To .localRecords - 1
                             With ifrmAnalyser
                                 ' Records whose fix is below fix are skipped completely. They add
                                 ' no distance, time or speed, prevDateTime keeps its value, and
@@ -715,7 +717,7 @@ Partial Public Class frmAnalyse
                         ' moved more than 0.1 since the previous accepted record. A regression
                         ' slope then counts only when it is steeper than 0.02 in the matching
                         ' direction.
-                        For isv = 1 To ifrmAnalyser.localRecords
+                        For isv = 1 To ifrmAnalyser.localRecords - 1
                             With ifrmAnalyser
                                 If .localBinData(isv).fix >= fix Then
                                     alt = avgAltFlat.averager(.localBinData(isv).altitude, False)

@@ -215,7 +215,7 @@ Partial Class frmAnalyse
                 If .trimEndIdx > .binData.Length - 1 Then
                     .trimEndIdx = .binData.Length - 1
                 End If
-                For i = .trimStartIdx To .trimEndIdx
+                For i = .trimStartIdx To Math.Min(.trimEndIdx, .records - 1)
                     If .binData(i).fix >= fix Then
                         count += 1
                     End If
@@ -223,7 +223,7 @@ Partial Class frmAnalyse
                 .localBinData = New pubs.binDataType(count) {}
                 .localRecords = count
                 count = 0
-                For i = .trimStartIdx To .trimEndIdx
+                For i = .trimStartIdx To Math.Min(.trimEndIdx, .records - 1)
                     If .binData(i).fix >= fix Then
                         .localBinData(count) = .binData(i)
                         .localBinData(count).actualRecord = i

@@ -277,6 +277,24 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Show2DDataTakesInTheRecordsWithoutAFix()
+        Dim an = makeRoute()
+        an.binData(150).fix = 0
+        an.initialiseBinData(an)
+        Assert.Equal(299, an.localRecords)
+        Dim dist As Double = an.wholeDistance, desc As Double = an.vDecending, latMin As Double = an.latMin
+        click(an, "mnuViewShow2Ddata_Click")
+        Assert.Equal(300, an.localRecords)
+        Assert.Equal(dist, an.wholeDistance, 2)
+        Assert.InRange(an.vDecending, desc - 2, desc + 2)
+        Assert.Equal(latMin, an.latMin, 6)
+        Assert.Equal(TimeSpan.FromSeconds(598), an.duration)
+        click(an, "mnuViewShow2Ddata_Click")
+        Assert.Equal(299, an.localRecords)
+        Assert.Equal(dist, an.wholeDistance, 9)
+    End Sub
+
+    <Fact>
     Public Sub KmOrMilesIsKeptAsPreferenceAndShownInTheSummary()
         Dim an = makeRoute()
         click(an, "mnuViewKm_Click")
