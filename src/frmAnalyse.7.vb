@@ -15,6 +15,12 @@ Imports ValreRa.modAnalyse
 Partial Public Class frmAnalyse
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Pictures drawn on the page. Mono's printing (libgdiplus) reads them only when the page
+    ''' ends, after PrintPage returns, so they are disposed at the next print instead of here.
+    ''' </summary>
+    Private printPictures As New List(Of Bitmap)
+
     Private Sub pdocAnalyse_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdocAnalyse.PrintPage
         Dim font As New Font("Ariel", 12, FontStyle.Bold)
         Dim height As Integer
@@ -37,6 +43,10 @@ Partial Public Class frmAnalyse
         Dim factor As Single
 
         Try
+            For Each p As Bitmap In printPictures
+                p.Dispose()
+            Next
+            printPictures.Clear()
             Dim settings As PageSettings = pdocAnalyse.DefaultPageSettings
             ' Margins are in hundredths of an inch. All later positions are measured from these
             ' four values.
@@ -131,7 +141,7 @@ Partial Public Class frmAnalyse
 
                     bmAlt.Dispose()
                     bmDetails.Dispose()
-                    bmMap.Dispose()
+                    printPictures.Add(bmMap)
                     bm1.Dispose()
                     bmStatus.Dispose()
 
@@ -167,7 +177,7 @@ Partial Public Class frmAnalyse
 
                     e.Graphics.DrawImage(bmDetails, xpos, ypos, width, height)
                     bm1.Dispose()
-                    bmDetails.Dispose()
+                    printPictures.Add(bmDetails)
                 Case frmAnalyse.eAnalysisVars.analyseDuration
                     bmAlt = _
                     New Bitmap(CInt(width * scale), CInt(height * scale))
@@ -315,7 +325,7 @@ Partial Public Class frmAnalyse
             End Select
 
             ' This is the summary box bitmap. The map tab's panel bitmap was disposed earlier.
-            bmStatus.Dispose()
+            printPictures.Add(bmStatus)
             g.Dispose()
 
             pen.Width = 2

@@ -68,8 +68,9 @@ Partial Public Class frmDataView
                 Case publics.programType.track
             End Select
 
-            ' The mask limits setupColumns to the low bits of the options value.
-            setupColumns(columnsInUse And 536870911UL)
+            ' The whole options value, so the distance decimals (bits 29 and 30) chosen in Options
+            ' apply again when the window opens.
+            setupColumns(columnsInUse)
             prefs = preferenceOptions
             mnuSettingsInterpolation.Checked = Not ((prefs And preferances.interpolation) = 0)
             MRUlist = New classMRUlist("valrera", mnuFileRecent, 5, "MruListProfiles")

@@ -51,11 +51,11 @@ Partial Public Class frmDataView
                 If sData.interpolation <> CInt(mnuSettingsInterpolation.Checked) Then
                     needsUpdateSave = True
                 End If
-                ' AndAlso short-circuits, so the prompt only appears for an absolute drive path
-                ' such as "C:\x.bin" that exists. The file's write time must also be more than 5
-                ' seconds past lastMD. UNC and relative paths are never checked.
+                ' AndAlso short-circuits, so the prompt only appears for a full path such as
+                ' "C:\x.bin" that exists. The file's write time must also be more than 5 seconds
+                ' past lastMD. Relative paths are never checked.
                 If sData.filePath.Length > 3 AndAlso _
-                        sData.filePath.Substring(1, 2) = ":\" AndAlso _
+                        IO.Path.IsPathRooted(sData.filePath) AndAlso _
                         My.Computer.FileSystem.FileExists(sData.filePath) AndAlso _
                         My.Computer.FileSystem.GetFileInfo(sData.filePath).LastWriteTimeUtc > (sData.lastMD.AddSeconds(5)) AndAlso _
                         MessageBox.Show(String.Format("The file ""{0}"" has been altered since it was last loaded." & vbCrLf & _
@@ -434,10 +434,10 @@ Partial Public Class frmDataView
             Next
             ' Set after the mask loop, so the admin flag overrides the user's choice for these
             ' columns.
-            dgvStats.Columns("filePath").Visible = sf.admin
+            dgvStats.Columns("FilePath").Visible = sf.admin
             dgvStats.Columns("lastModDate").Visible = sf.admin
             dgvStats.Columns("index").Visible = sf.admin
-            dgvStats.Columns("filePath").Visible = sf.admin
+            dgvStats.Columns("FilePath").Visible = sf.admin
 
             ' Bits 29 and 30 give 0 to 3, which becomes 1 to 4 decimal places. For example, cols =
             ' &H20000000 gives units 1 and format "N2".

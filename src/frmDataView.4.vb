@@ -277,7 +277,7 @@ Partial Public Class frmDataView
                             j -= 1
                         Next
 
-                    Case "weather", "file", "user", "Resort", "serial"
+                    Case "weather", "file", "user", "resort", "serial"
                         j = rows - 1
 
                         For r = 0 To rows - 2

@@ -101,9 +101,9 @@ Partial Public Class frmDataView
                 , ByVal interp As Boolean)
             ' An empty IDname falls back to sf.IDname.
             If anal.IDname <> "" Then name = anal.IDname Else name = sf.IDname
-            ' Only the part after the last backslash is kept, so "C:\trips\a.gpx" becomes "a.gpx";
-            ' a name with no backslash is kept whole because LastIndexOf returns -1.
-            fileName = fn.Substring(fn.LastIndexOf("\") + 1)
+            ' Only the part after the last backslash (or slash) is kept, so "C:\trips\a.gpx" becomes
+            ' "a.gpx"; a name with neither is kept whole because LastIndexOfAny returns -1.
+            fileName = fn.Substring(fn.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
             location = anal.resort
             _when = anal.tripDate
             weather = anal.Weather
@@ -136,10 +136,10 @@ Partial Public Class frmDataView
             maxLatGforce = CSng(anal.maxLatGforce)
             maxAccellGforce = CSng(anal.maxAccellGforce)
             maxDecellGforce = CSng(anal.maxDecellGforce)
-            ' Only a name with a drive letter, such as "C:\...", keeps its path and reads the
-            ' file's last write time in UTC.
+            ' Only a full path, such as "C:\..." (or "/..." under Mono), keeps its path and reads
+            ' the file's last write time in UTC.
             If fn.Length >= 3 Then
-                If fn.Substring(1, 2) = ":\" Then
+                If IO.Path.IsPathRooted(fn) Then
                     filePath = fn
                     lastMD = My.Computer.FileSystem.GetFileInfo(fn).LastWriteTimeUtc
                 End If
