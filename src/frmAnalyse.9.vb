@@ -242,7 +242,12 @@ Partial Public Class frmAnalyse
             captureMap()
             pdocAnalyse.DocumentName = getFileName()
             frm.document = pdocAnalyse
-            If frm.ShowDialog(Me) = DialogResult.OK Then pdocAnalyse.Print()
+            ' Mono's preview leaves its own (preview) controller on the document: put the
+            ' printer's back before printing.
+            Dim controller As Printing.PrintController = pdocAnalyse.PrintController
+            Dim result As DialogResult = frm.ShowDialog(Me)
+            pdocAnalyse.PrintController = controller
+            If result = DialogResult.OK Then pdocAnalyse.Print()
         Catch ex As Exception
             HandleException(Me.Name, ex)
         Finally
