@@ -306,27 +306,27 @@ Public Class StatsTests
     Public Sub OptionsColumnMaskShowsChosenColumnsAndIsKept()
         Dim dv = openQuickStats()
         Try
-            ' Add Vertical Ascent and Serial Number (tag "&H80000"), drop File name, 3 decimals.
+            ' Add Vertical Ascent and Serial Number (tag "&H80000"), drop File name, 2 decimals.
             Dim t = whenShown(Function()
                                   Dim f = Application.OpenForms.OfType(Of frmQuickStatsOptions).FirstOrDefault()
                                   If f Is Nothing OrElse Not f.Visible Then Return False
                                   field(Of CheckBox)(f, "_CheckBox6").Checked = True
                                   field(Of CheckBox)(f, "_CheckBox20").Checked = True
                                   field(Of CheckBox)(f, "_CheckBox2").Checked = False
-                                  field(Of NumericUpDown)(f, "_nudDecimals").Value = 3
+                                  field(Of NumericUpDown)(f, "_nudDecimals").Value = 2
                                   field(Of Button)(f, "_cmdOK").PerformClick()
                                   Return True
                               End Function)
             click(dv, "mnuSettingsOptions")
             t.Stop()
-            ' Default &H4000728F plus &H20 and &H80000, less &H2.
-            Assert.Equal(&H400872ADUI, publics.getRegKey("statsOptions", 0UI))
+            ' Default &H4000728F plus &H20 and &H80000, less &H2; decimals - 1 in bits 29 and 30.
+            Assert.Equal(&H200872ADUI, publics.getRegKey("statsOptions", 0UI))
             closeAll(dv)
             ' A new window takes the mask from the registry.
             dv = openQuickStats()
             Dim visible = grid(dv).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name)
             Assert.Equal({"user", "resort", "Dates", "ascent", "tDist", "dDist", "sSpeed", "mSpeed", "duration", "serial"}, visible)
-            Assert.Equal("N3", grid(dv).Columns("tDist").DefaultCellStyle.Format)
+            Assert.Equal("N2", grid(dv).Columns("tDist").DefaultCellStyle.Format)
         Finally
             closeAll(dv)
         End Try
