@@ -122,7 +122,7 @@ Public Class frmImportBinFile
                 tmpData = sr.ReadLine
                 ' Only lines with "$PMTK182" from the third character are used. Removing 13
                 ' characters leaves the 8-digit address field first.
-                If tmpData.Substring(2, 8) = "$PMTK182" Then
+                If tmpData.Length >= 10 AndAlso tmpData.Substring(2, 8) = "$PMTK182" Then
                     'PMTK182,6,03C0, FFFFFFFF,00000003,0000,01FD,00000001,00000000,FFFFFFFF,1402,FFFFFFFF,00000000,00000000,0003D0EF,*3E
                     tmpData = tmpData.Remove(0, 13)
 

@@ -49,6 +49,7 @@ Public Class frmImportGPX
         Dim filestream As FileStream = Nothing
         Dim serializer As XmlSerializer
         Dim distance As Double
+        Dim speedFactor As Single = 1
         Try
 
             Dim gpx As gpxType
@@ -73,6 +74,8 @@ Public Class frmImportGPX
                     ' rewriting its namespace in a temporary copy.
                     If s.Contains("http://www.topografix.com/GPX/1/0") Then
                         s = s.Replace("http://www.topografix.com/GPX/1/0", "http://www.topografix.com/GPX/1/1")
+                        ' GPX 1.0 gives <speed> in m/s; the analyser keeps km/h.
+                        speedFactor = 3.6F
                     End If
                     sb.Append(s & vbCrLf)
                 End While
@@ -136,7 +139,7 @@ Public Class frmImportGPX
                                     .binData(rec).altitude = Convert.ToSingle(waypoint.ele)
                                     .binData(rec).dates = waypoint.time
                                     If waypoint.speedSpecified = True Then
-                                        .binData(rec).velocity = Convert.ToSingle(waypoint.speed)
+                                        .binData(rec).velocity = Convert.ToSingle(waypoint.speed) * speedFactor
                                     Else
                                         ' A speed of -1 marks a point with no speed, to be worked
                                         ' out below.
@@ -176,8 +179,8 @@ Public Class frmImportGPX
 
                     With analyse
                         If .binData(ctr).velocity < 0 Then
-                            distance = calcDistance(New PointF(.binData(ctr).latitude, .binData(ctr).longditude), _
-                            New PointF(analyse.binData(ctr + 1).latitude, analyse.binData(ctr + 1).longditude)) / 1000
+                            distance = calcDistance(New PointF(.binData(ctr).longditude, .binData(ctr).latitude), _
+                            New PointF(analyse.binData(ctr + 1).longditude, analyse.binData(ctr + 1).latitude)) / 1000
                             If analyse.binData(ctr + 1).dates.Subtract(.binData(ctr).dates).TotalHours > 0 Then
                                 .binData(ctr).velocity = CSng(distance / _
                                 analyse.binData(ctr + 1).dates.Subtract(.binData(ctr).dates).TotalHours)

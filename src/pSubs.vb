@@ -693,8 +693,8 @@ Module pSubs
                     If flatCount = 10 Then
                       altLevel = calcAlt(start, an.localBinData)
                       If VdirOld = dirType.down Then
-                        If setColour(kmlData, "ff0000ff", an.lineWidthGoogle, onGround) Then
-                          kmlData.AppendLine(coord)
+                        If setColour(sbSegment, "ff0000ff", an.lineWidthGoogle, onGround) Then
+                          sbSegment.AppendLine(coord)
                         End If
                         VdirOld = dirType.up
                       End If
@@ -705,8 +705,8 @@ Module pSubs
                     If flatCount < -3 Then                                      '    large fall vOption 0 (hysterisis)"
                       altLevel = calcAlt(start, an.localBinData)
                       If VdirOld = dirType.up Then
-                        If setColour(kmlData, "ff00ff00", an.lineWidthGoogle, onGround) Then
-                          kmlData.AppendLine(coord)
+                        If setColour(sbSegment, "ff00ff00", an.lineWidthGoogle, onGround) Then
+                          sbSegment.AppendLine(coord)
                         End If
                         VdirOld = dirType.down
                       End If
@@ -2854,6 +2854,7 @@ Module pSubs
       writeMultiCSVfile = False
     Finally
       If sw IsNot Nothing Then sw.Close()
+      If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
     End Try
   End Function
 
