@@ -50,7 +50,7 @@ Partial Public Class frmGErender
                             picInfo.Add(newPic, fnameFullPath)
 
                             dgvPictures.Rows(cnt).Cells("Path").Value = fnameFullPath
-                            dgvPictures.Rows(cnt).Cells("Title").Value = fnameFullPath.Substring(fnameFullPath.LastIndexOf("\") + 1)
+                            dgvPictures.Rows(cnt).Cells("Title").Value = IO.Path.GetFileName(fnameFullPath)
                             dgvPictures.Rows(cnt).Cells("SelectItem").Value = 0
                             ' params(15) holds the icon index. The same index is used for
                             ' imageArray, the iconIndex cell and cbbIcons.
@@ -159,7 +159,7 @@ Partial Public Class frmGErender
         gps.params(9).info = "0"
         gps.params(10).info = "0"
         gps.params(15).info = CStr(32)
-        gps.params(16).title = ""
+        gps.params(16).info = ""
         gps.changed = True
         ' clear stays True until a new title or icon is set, and either of those resets it to
         ' False.
@@ -443,7 +443,7 @@ Partial Public Class frmGErender
                     ' EndsWith is case sensitive. A title of "IMG_01.JPG" is saved as
                     ' "IMG_01.jpg", and "x.png" becomes "x.jpg".
                     If Not photoNames.EndsWith(".jpg") Then photoNames = photoNames.Substring(0, photoNames.LastIndexOf(".")) & ".jpg"
-                    scaledPhot.Save(photoNames, Imaging.ImageFormat.Jpeg)
+                    scaledPhot.Save(photoNames.Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
                     zpFile.AddFile(photoNames, "photo")
                     fNames.Add(photoNames)
 
@@ -468,7 +468,7 @@ Partial Public Class frmGErender
             For Each p As Object In iNames
                 img = imageArray(CInt(p))
                 photoNames = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & nameArray(CInt(p)) & ".png"
-                img.Save(photoNames, Imaging.ImageFormat.Png)
+                img.Save(photoNames.Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Png)
                 zpFile.AddFile(photoNames, "icons")
                 fNames.Add(photoNames)
             Next

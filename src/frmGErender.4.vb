@@ -327,7 +327,7 @@ Partial Public Class frmGErender
                 dateArray = dateArray(0).Split("/")
                 ' Only a first date part between 1991 and 2999 is accepted.
                 If (dateArray(0)) > 1990 And (dateArray(0)) < 3000 Then
-                    d = CDate(String.Format("#{0}/{1}/{2} {3}:{4}:{5}#", dateArray(2), dateArray(1), dateArray(0), timeArray(0), timeArray(1), timeArray(2)))
+                    d = New Date(CInt(dateArray(0)), CInt(dateArray(1)), CInt(dateArray(2)), CInt(timeArray(0)), CInt(timeArray(1)), CInt(timeArray(2)))
                 Else
                     ' One bad date stops the whole run. Pictures already matched in this run keep
                     ' their new values.
@@ -436,7 +436,7 @@ Partial Public Class frmGErender
                     dgvPictures.Rows(i).Cells("Title").Style.BackColor = Color.LightGreen
                     '-  save the original file
                     If My.Computer.FileSystem.FileExists(f & "_original") Then
-                        nm = f.Substring(f.LastIndexOf("\") + 1)
+                        nm = IO.Path.GetFileName(f)
                         nm = nm.Substring(0, nm.LastIndexOf(".")) & ".bak"
                         n = f.Substring(0, f.LastIndexOf(".")) & ".bak"
                         If My.Computer.FileSystem.FileExists(n) Then My.Computer.FileSystem.DeleteFile(n)
@@ -511,7 +511,9 @@ Partial Public Class frmGErender
         Try
             If e.Index >= 0 Then
                 e.Graphics.DrawImage(imageArray(e.Index), 0, 0)
-                cbbIcons.SelectedIndex = e.Index
+                ' The icon at the top of the list is the one chosen (Mono's list shows several
+                ' items; choosing each as it is drawn would repaint the list without end).
+                If e.Bounds.Top = 0 Then cbbIcons.SelectedIndex = e.Index
             End If
         Catch ex As Exception
             HandleException(Me.Name, ex)
