@@ -2,17 +2,17 @@ Public Class frmSetImageTitle
     Friend cancel As Boolean
     Friend changed As Object = True
     ''' <summary>
-    ''' Hide leaves the form undisposed, so the caller can still read cancel and the title after the
-    ''' dialog closes.
+    ''' Closing a dialog leaves the form undisposed, so the caller can still read cancel and the
+    ''' title after it. (Hide alone leaves the owner disabled under Mono.)
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Me.cancel = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.cancel = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
 

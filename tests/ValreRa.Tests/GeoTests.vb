@@ -205,6 +205,42 @@ Public Class GeoTests
         withDialogs(Sub() callPrivate(frm, "tsGEsaveToPicture_Click"))
         Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription """ & pic1 & """ """ & pic2 & """"))
         Console.WriteLine(String.Join(",", Directory.GetFiles(dir)))
+        ' time adjust
+        withDialogs(Sub() callPrivate(frm, "mnuSettingsSetCamTime_Click"), dialogOf(Of frmGEtimeAdjust)(Sub(d)
+                                                                                                          DirectCast(field(d, "_nudSeconds"), NumericUpDown).Value = 20
+                                                                                                          DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                                                                      End Sub))
+        Console.WriteLine("cam " & CInt(field(frm, "camAdjustSeconds")) & " enabled " & frm.Enabled)
+        callPrivate(frm, "cmdGeocode_Click")
+        For Each p As EXIFgps_info In picInfo
+            Console.WriteLine(String.Join("|", p.params.Select(Function(x) x.info)))
+        Next
+        ' title
+        Dim cms As ContextMenuStrip = field(frm, "_cmsDGVPicture")
+        field(frm, "rovingRow")
+        frm.GetType().GetField("rovingRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CShort(1))
+        withDialogs(Sub() callPrivate(frm, "cmsDGVsetImageTitle_Click"), dialogOf(Of frmSetImageTitle)(Sub(d)
+                                                                                                          d.txtImageTitle.Text = "Red ball"
+                                                                                                          DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                                                                      End Sub))
+        Console.WriteLine("title " & DirectCast(picInfo(2), EXIFgps_info).params(16).info & " enabled " & frm.Enabled)
+        Dim cbb As ComboBox = field(frm, "_cbbIcons")
+        cbb.SelectedIndex = 17
+        callPrivate(frm, "dgvPictures_Click", CShort(3), CShort(1))
+        callPrivate(frm, "tsGEsaveToPicture_Click")
+        Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP:all """ & pic1 & """ """ & pic2 & """"))
+        withDialogs(Sub() callPrivate(frm, "tsGEpictureExport_Click"), dialogOf(Of frmGEshow)(Sub(d) DirectCast(field(d, "_cmdOK"), Button).PerformClick()))
+        Console.WriteLine("temp kmz " & File.Exists(Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "GEroute.kmz")))
+        modFTP.websiteAvailable = True
+        withDialogs(Sub() callPrivate(frm, "mnuExportGEserver_Click"), dialogOf(Of frmSaveFileName)(Sub(d)
+                                                                                                       d.txtFileName.Text = "geotest"
+                                                                                                       DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                                                                   End Sub), messageBox())
+        Console.WriteLine("ftp " & File.Exists("/srv/ftp/valrera/geotest.kmz"))
+        dgv.Rows(0).Cells("SelectItem").Value = 1
+        callPrivate(frm, "cmdClear_Click")
+        callPrivate(frm, "tsGEsaveToPicture_Click")
+        Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP:all """ & pic1 & """ """ & pic2 & """"))
         frm.Close()
     End Sub
 #End Region
