@@ -137,14 +137,14 @@ Public Class frmHedCamSync
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' The form is hidden rather than closed, so the caller can still read record, cancel and
-        ' filmPosition.
-        Me.Hide()
+        ' Closing a dialog leaves the form undisposed, so the caller can still read record, cancel
+        ' and filmPosition. (Hide alone leaves HedCam disabled under Mono.)
+        Me.Close()
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         cancel = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cbSTFP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbSTFP.CheckedChanged

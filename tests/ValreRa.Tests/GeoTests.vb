@@ -31,7 +31,7 @@ Public Class GeoTests
     End Sub
 
 #Region "Helpers"
-    Private Function makeRoute() As String
+    Private Function makeRoute(Optional ByVal stepSeconds As Integer = 10) As String
         Dim fn As String = Path.Combine(dir, "route.gbf")
         Dim an As New frmAnalyse(Nothing)
         pSubs.initialiseBinData(an)
@@ -39,7 +39,7 @@ Public Class GeoTests
         ReDim an.binData(60)
         For i As Integer = 0 To 60
             pSubs.initialiseBinDataRecord(an.binData(i))
-            an.binData(i).dates = routeStart.AddSeconds(10 * i)
+            an.binData(i).dates = routeStart.AddSeconds(stepSeconds * i)
             an.binData(i).latitude = 51.5 + i * 0.001
             an.binData(i).longditude = -0.1 + i * 0.001
             an.binData(i).altitude = 100 + i
@@ -143,7 +143,8 @@ Public Class GeoTests
     Private Shared Function dialogOf(Of T As Form)(ByVal answer As Action(Of T)) As Func(Of Form, Boolean)
         Return Function(f As Form)
                    If TypeOf f IsNot T Then Return False
-                   answer(DirectCast(f, T))
+                   ' Later, so that a dialog the answer opens is answered by the next tick.
+                   f.BeginInvoke(Sub() answer(DirectCast(f, T)))
                    Return True
                End Function
     End Function
@@ -161,6 +162,54 @@ Public Class GeoTests
 #End Region
 
 #Region "GeoTagger"
+    <Fact>
+    Public Sub ProbeHed()
+        Dim route As String = makeRoute(1)
+        Dim video As String = Path.Combine(dir, "x.mp4")
+        Dim psi As New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=duration=4:size=320x240:rate=25 """ & video & """") With {.UseShellExecute = False}
+        Process.Start(psi).WaitForExit()
+        Dim ff As String = Path.Combine(Application.StartupPath, "ffmpeg.exe")
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmHedCam).Assembly.Location), "ffmpeg.exe"), ff, True)
+        Dim frm As New frmHedCam()
+        frm.Show()
+        withDialogs(Sub() callPrivate(frm, "mnuFileOpenRoute_Click"), fileDialog(route))
+        withDialogs(Sub() callPrivate(frm, "mnuFileOpenVideo_Click"), fileDialog(video))
+        Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
+        Dim sw = Stopwatch.StartNew()
+        Do While sw.ElapsedMilliseconds < 1500
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Console.WriteLine("pos " & player.Ctlcontrols.currentPosition & " record " & CInt(field(frm, "record")))
+        Dim speedo = field(frm, "speedo")
+        Console.WriteLine("speedNow " & CSng(field(speedo, "speedNow")) & " change " & CSng(field(speedo, "speedChange")) & " upd " & CInt(field(speedo, "speedUpdates")))
+        player.Ctlcontrols.pause()
+        withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"), dialogOf(Of frmHedCamSync)(Sub(d)
+                                                                                                      d.record = 10
+                                                                                                      DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                                                                  End Sub))
+        Console.WriteLine("after sync record " & CInt(field(frm, "record")) & " enabled " & frm.Enabled)
+        Dim outFile As String = Path.Combine(dir, "out.mp4")
+        withDialogs(Sub() callPrivate(frm, "mnuFileExport_Click"),
+                    dialogOf(Of frmHedCamExport)(Sub(d) callPrivate(d, "mnuOptionsSelectSize_Click")),
+                    dialogOf(Of frmHedCamExportInsertSize)(Sub(d)
+                                                               DirectCast(field(d, "_tbSize"), TrackBar).Value = 60
+                                                               callPrivate(d, "tbSize_Scroll")
+                                                               DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                           End Sub),
+                    dialogOf(Of frmHedCamExport)(Sub(d)
+                                                     Console.WriteLine("insert " & CInt(field(d, "insertWid")) & "x" & CInt(field(d, "insertHeight")))
+                                                     callPrivate(d, "mnuFileExport_Click")
+                                                 End Sub),
+                    fileDialog(outFile), messageBox())
+        Dim probe As New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & outFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(probe)
+            Console.WriteLine("duration " & p.StandardOutput.ReadToEnd())
+        End Using
+        frm.Close()
+        File.Delete(ff)
+    End Sub
+
     <Fact>
     Public Sub Probe()
         Console.WriteLine("StartupPath=" & Application.StartupPath & " culture=" & Globalization.CultureInfo.CurrentCulture.Name)
