@@ -102,7 +102,7 @@ Partial Class frmDuplicateImages
         'cb1
         '
         Me.cb1.DividerWidth = 2
-        Me.cb1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cb1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cb1.HeaderText = "-"
         Me.cb1.Name = "cb1"
         Me.cb1.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
@@ -127,7 +127,7 @@ Partial Class frmDuplicateImages
         '
         'cb2
         '
-        Me.cb2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cb2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cb2.HeaderText = "-"
         Me.cb2.Name = "cb2"
         Me.cb2.Width = 30
