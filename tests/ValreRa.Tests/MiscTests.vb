@@ -87,4 +87,144 @@ Public Class MiscTests
             IO.Directory.Delete(dir)
         End Try
     End Sub
+    <Fact>
+    Public Sub ShortcutsForTheEditionsAndTheirRemoval()
+        frmMain.setEdition(publics.programType.ski, False)
+        Dim dir As String = Application.StartupPath & "\"
+        Using frm As New frmShortcut(Nothing)
+            frm.Show()
+            For Each cb In {"_cbBike", "_cbTrack", "_cbViewer", "_cbHotKey", "_rbAlt"}
+                CType(field(frm, cb), Object).Checked = True
+            Next
+            CType(field(frm, "_tbChar"), TextBox).Text = "G"
+            CType(field(frm, "_cmdOK"), Button).PerformClick()
+        End Using
+        Dim ski = shortcut("ValreRa-Ski.lnk")
+        Assert.Equal(dir & "ValreRa.exe", ski("TargetPath"))
+        Assert.Equal("/Ski", ski("Arguments"))
+        Assert.Equal("Alt+G", ski("Hotkey"))
+        Assert.Equal(dir, ski("WorkingDirectory"))
+        ' Only the first shortcut gets the hot key.
+        Assert.Equal({"/Bike", ""}, {shortcut("ValreRa-Bike.lnk")("Arguments"), shortcut("ValreRa-Bike.lnk")("Hotkey")})
+        Assert.Equal("/Track", shortcut("ValreRa-Track.lnk")("Arguments"))
+        Assert.Equal(dir & "valrera-GT.exe", shortcut("ValreRa-GT.lnk")("TargetPath"))
+        ' Tools > Remove Shortcuts.
+        Using frm As New frmShortcut(Nothing)
+            frm.uninstall()
+        End Using
+        Dim desk As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        Assert.Empty(IO.Directory.GetFiles(desk, "ValreRa-*.lnk"))
+    End Sub
+
+    <Fact>
+    Public Sub EvaluationVersionMakesDemoAndImageViewerShortcuts()
+        frmMain.setEdition(publics.programType.ski, True)
+        Try
+            Dim frm As New frmShortcut(Nothing)
+            ' Its Load makes them without asking and closes the form.
+            frm.Show()
+            Assert.True(frm.IsDisposed OrElse Not frm.Visible)
+            Dim dir As String = Application.StartupPath & "\"
+            Assert.Equal(dir & "valrera.exe", shortcut("ValreRa-Demo.lnk")("TargetPath"))
+            Assert.Equal("", shortcut("ValreRa-Demo.lnk")("Arguments"))
+            Assert.Equal(dir & "valrera-IV.exe", shortcut("ValreRa-IV.lnk")("TargetPath"))
+        Finally
+            frmMain.setEdition(publics.programType.ski, False)
+            For Each f In IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "ValreRa-*.lnk")
+                IO.File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheEditionsTexts()
+        Dim titles As New List(Of String)
+        For Each ed In {publics.programType.ski, publics.programType.bike, publics.programType.track}
+            For Each viewer In {False, True}
+                If viewer AndAlso ed <> publics.programType.ski Then Continue For
+                frmMain.setEdition(ed, viewer)
+                Using frm As New frmHelp()
+                    Dim title As String = CType(field(frm, "_lblTitle"), Label).Text
+                    Assert.Equal(sf.rm.GetString("helpTitle"), title)
+                    Assert.EndsWith(sf.rm.GetString("label1Text2"), CType(field(frm, "_Label1"), Label).Text)
+                    Assert.Equal(Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor, CType(field(frm, "_lblOsVersion"), Label).Text)
+                    titles.Add(title)
+                End Using
+            Next
+        Next
+        frmMain.setEdition(publics.programType.ski, False)
+        Assert.Equal(4, titles.Distinct().Count())
+    End Sub
+
+    ''' <summary>
+    ''' Every form of the program opens without a missing resource: each is made with plain
+    ''' arguments (an empty trip analyser where it takes one); those made without arguments are
+    ''' also shown and closed, with the main form started as the program does. Message boxes and
+    ''' file dialogs a form opens are cancelled. Left out: frmMain (started here) and frmGErender,
+    ''' whose owner-drawn icon list repaints without end under Mono (the GeoTagger's area); frmHedCam
+    ''' is made but not shown (it looks for ffmpeg.exe beside the running program).
+    ''' </summary>
+    <Fact>
+    Public Sub EveryFormOpens()
+        Dim main As frmMain = startMain()
+        Dim an As New frmAnalyse(Nothing)
+        Dim failures As New List(Of String)
+        Dim out As New IO.StringWriter()
+        Dim console0 As IO.TextWriter = Console.Out
+        Console.SetOut(out)
+        Using tm = answer(Of Form)(Sub(f) f.DialogResult = DialogResult.Cancel)
+            For Each ty In GetType(frmMain).Assembly.GetTypes().Where(Function(x) GetType(Form).IsAssignableFrom(x))
+                If ty Is GetType(frmMain) OrElse ty Is GetType(frmGErender) Then Continue For
+                Dim ctor = ty.GetConstructors(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)(0)
+                Dim args As New List(Of Object)
+                For Each p In ctor.GetParameters()
+                    Dim pt As Type = If(p.ParameterType.IsByRef, p.ParameterType.GetElementType(), p.ParameterType)
+                    If pt Is GetType(frmAnalyse) Then
+                        args.Add(an)
+                    ElseIf pt.IsValueType Then
+                        args.Add(Activator.CreateInstance(pt))
+                    ElseIf pt.IsArray Then
+                        args.Add(Array.CreateInstance(pt.GetElementType(), 0))
+                    ElseIf pt Is GetType(Bitmap) Then
+                        args.Add(New Bitmap(10, 10))
+                    ElseIf pt Is GetType(String) Then
+                        args.Add("")
+                    Else
+                        args.Add(Nothing)
+                    End If
+                Next
+                Try
+                    Dim frm As Form = CType(ctor.Invoke(args.ToArray()), Form)
+                    If args.Count = 0 AndAlso ty IsNot GetType(frmHedCam) Then
+                        frm.Show()
+                        Application.DoEvents()
+                    End If
+                    frm.Close()
+                    frm.Dispose()
+                Catch ex As Exception
+                    Dim inner As Exception = If(ex.InnerException, ex)
+                    failures.Add(ty.Name & ": " & inner.GetType().Name & ": " & inner.Message)
+                End Try
+            Next
+        End Using
+        Console.SetOut(console0)
+        main.Close()
+        ' What the forms' handlers caught and reported about resources.
+        failures.AddRange(out.ToString().Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("resources")))
+        Assert.Empty(failures)
+    End Sub
+
+    ''' <summary>Closing the main form ends the analysers and the port's parser thread, so the process can end.</summary>
+    <Fact>
+    Public Sub ClosingMainEndsAnalysersAndPort()
+        Dim main As frmMain = startMain()
+        main.mnuFileAnalyse.PerformClick()
+        Dim an As frmAnalyse = sf.globalAnalyseCollection.Cast(Of frmAnalyse)().Last()
+        Assert.True(an.Visible)
+        Dim parser As Threading.Thread = CType(field(sf.m_CommPort, "hDataReceicedTask"), Threading.Thread)
+        main.Close()
+        Assert.False(an.Visible)
+        Assert.False(sf.globalAnalyseCollection.Contains(an.MyID))
+        Assert.True(parser.Join(2000))
+    End Sub
 End Class
