@@ -102,6 +102,7 @@ Partial Class frmDuplicateImages
         'cb1
         '
         Me.cb1.DividerWidth = 2
+        ' Flat: Mono's check box cells refuse Popup (the form would not open).
         Me.cb1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cb1.HeaderText = "-"
         Me.cb1.Name = "cb1"
@@ -127,6 +128,7 @@ Partial Class frmDuplicateImages
         '
         'cb2
         '
+        ' Flat: Mono's check box cells refuse Popup (the form would not open).
         Me.cb2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cb2.HeaderText = "-"
         Me.cb2.Name = "cb2"

@@ -97,6 +97,15 @@ Public Class MiscTests
                 CType(field(frm, cb), Object).Checked = True
             Next
             CType(field(frm, "_tbChar"), TextBox).Text = "G"
+            ' Help shows the help box; its OK closes it.
+            Dim helpText As String = ""
+            Using tm = answer(Of frmShortcutHelpBox)(Sub(f)
+                                                         helpText = f.Controls("txtHelp").Text
+                                                         f.AcceptButton.PerformClick()
+                                                     End Sub)
+                CType(field(frm, "_cmdHelp"), Button).PerformClick()
+            End Using
+            Assert.Contains("Hot-Key", helpText)
             CType(field(frm, "_cmdOK"), Button).PerformClick()
         End Using
         Dim ski = shortcut("ValreRa-Ski.lnk")
