@@ -223,17 +223,37 @@ Public Class MiscTests
         Assert.Empty(failures)
     End Sub
 
-    ''' <summary>Closing the main form ends the analysers and the port's parser thread, so the process can end.</summary>
+    ''' <summary>
+    ''' Closing the main form ends the analysers, closes the port and ends the port's parser
+    ''' thread, so the process can end. The port is one end of a socat pseudo-terminal pair.
+    ''' </summary>
     <Fact>
     Public Sub ClosingMainEndsAnalysersAndPort()
-        Dim main As frmMain = startMain()
-        main.mnuFileAnalyse.PerformClick()
-        Dim an As frmAnalyse = sf.globalAnalyseCollection.Cast(Of frmAnalyse)().Last()
-        Assert.True(an.Visible)
-        Dim parser As Threading.Thread = CType(field(sf.m_CommPort, "hDataReceicedTask"), Threading.Thread)
-        main.Close()
-        Assert.False(an.Visible)
-        Assert.False(sf.globalAnalyseCollection.Contains(an.MyID))
-        Assert.True(parser.Join(2000))
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "valrera-close-test")
+        IO.Directory.CreateDirectory(dir)
+        Dim port As String = IO.Path.Combine(dir, "com")
+        Dim socat As Diagnostics.Process = Diagnostics.Process.Start("socat", "pty,raw,echo=0,link=" & port & " pty,raw,echo=0,link=" & IO.Path.Combine(dir, "dev"))
+        Try
+            Dim main As frmMain = startMain()
+            main.mnuFileAnalyse.PerformClick()
+            Dim an As frmAnalyse = sf.globalAnalyseCollection.Cast(Of frmAnalyse)().Last()
+            Assert.True(an.Visible)
+            For i As Integer = 1 To 100
+                If IO.File.Exists(port) Then Exit For
+                Threading.Thread.Sleep(20)
+            Next
+            sf.m_CommPort.open(port, 115200)
+            Assert.True(sf.m_CommPort.isOpen())
+            Dim parser As Threading.Thread = CType(field(sf.m_CommPort, "hDataReceicedTask"), Threading.Thread)
+            main.Close()
+            Assert.False(an.Visible)
+            Assert.False(sf.globalAnalyseCollection.Contains(an.MyID))
+            Assert.False(sf.m_CommPort.isOpen())
+            Assert.True(parser.Join(2000))
+        Finally
+            socat.Kill()
+            socat.WaitForExit()
+            IO.Directory.Delete(dir, True)
+        End Try
     End Sub
 End Class
