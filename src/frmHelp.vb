@@ -23,8 +23,9 @@ Public Class frmHelp
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' Hides instead of closing, so this instance is not disposed and can be shown again.
-        Me.Hide()
+        ' Close (a dialog is not disposed by Close, so it can be shown again); Mono leaves the
+        ' owner disabled after Hide.
+        Me.Close()
     End Sub
 
     Private Sub cmdLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLocation.Click

@@ -26,14 +26,15 @@ Public Class frmPinPicker
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        Me.Hide()
+        ' Close, not Hide: Mono leaves the owner disabled after Hide.
+        Me.Close()
     End Sub
 
 
     Private Sub dgvIcons_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvIcons.CellContentClick
         cancel = False
 
-        imageIdx = e.RowIndex - 1
-        Me.Hide()
+        imageIdx = e.RowIndex
+        Me.Close()
     End Sub
 End Class

@@ -87,6 +87,21 @@ Public Class MiscTests
             IO.Directory.Delete(dir)
         End Try
     End Sub
+    ''' <summary>Double-clicking a pin of the options opens the picker; the pin clicked there is shown and the options stay usable.</summary>
+    <Fact>
+    Public Sub OptionsPinPickerChoosesTheClickedPin()
+        Using opts As New frmOptions()
+            opts.Show()
+            Dim click As Reflection.MethodInfo = GetType(frmPinPicker).GetMethod("dgvIcons_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Using tm = answer(Of frmPinPicker)(Sub(f) f.BeginInvoke(Sub() click.Invoke(f, {Nothing, New DataGridViewCellEventArgs(0, 2)})))
+                GetType(frmOptions).GetMethod("pcGE1_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(opts, {Nothing, EventArgs.Empty})
+            End Using
+            Assert.Same(opts.pinImages(2), CType(field(opts, "_pcGE1"), PictureBox).Image)
+            Assert.True(opts.Enabled)
+            opts.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ShortcutsForTheEditionsAndTheirRemoval()
         frmMain.setEdition(publics.programType.ski, False)
@@ -147,6 +162,18 @@ Public Class MiscTests
 
     <Fact>
     Public Sub AboutShowsTheEditionsTexts()
+        ' Help > About from the main form; OK gives the main form back.
+        Dim main As frmMain = startMain()
+        Dim shown As String = ""
+        Using tm = answer(Of frmHelp)(Sub(f)
+                                          shown = CType(field(f, "_lblTitle"), Label).Text
+                                          f.BeginInvoke(Sub() CType(field(f, "_cmdOK"), Button).PerformClick())
+                                      End Sub)
+            main.mnuHelpAbout.PerformClick()
+        End Using
+        Assert.Equal(sf.rm.GetString("helpTitle"), shown)
+        Assert.True(main.Enabled)
+        main.Close()
         Dim titles As New List(Of String)
         For Each ed In {publics.programType.ski, publics.programType.bike, publics.programType.track}
             For Each viewer In {False, True}
