@@ -87,6 +87,7 @@ Public Class MiscTests
             IO.Directory.Delete(dir)
         End Try
     End Sub
+
     ''' <summary>Double-clicking a pin of the options opens the picker; the pin clicked there is shown and the options stay usable.</summary>
     <Fact>
     Public Sub OptionsPinPickerChoosesTheClickedPin()
@@ -175,18 +176,17 @@ Public Class MiscTests
         Assert.True(main.Enabled)
         main.Close()
         Dim titles As New List(Of String)
-        For Each ed In {publics.programType.ski, publics.programType.bike, publics.programType.track}
-            For Each viewer In {False, True}
-                If viewer AndAlso ed <> publics.programType.ski Then Continue For
-                frmMain.setEdition(ed, viewer)
-                Using frm As New frmHelp()
-                    Dim title As String = CType(field(frm, "_lblTitle"), Label).Text
-                    Assert.Equal(sf.rm.GetString("helpTitle"), title)
-                    Assert.EndsWith(sf.rm.GetString("label1Text2"), CType(field(frm, "_Label1"), Label).Text)
-                    Assert.Equal(Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor, CType(field(frm, "_lblOsVersion"), Label).Text)
-                    titles.Add(title)
-                End Using
-            Next
+        ' Each edition and the evaluation version.
+        For Each ed In {Tuple.Create(publics.programType.ski, False), Tuple.Create(publics.programType.bike, False),
+                        Tuple.Create(publics.programType.track, False), Tuple.Create(publics.programType.ski, True)}
+            frmMain.setEdition(ed.Item1, ed.Item2)
+            Using frm As New frmHelp()
+                Dim title As String = CType(field(frm, "_lblTitle"), Label).Text
+                Assert.Equal(sf.rm.GetString("helpTitle"), title)
+                Assert.EndsWith(sf.rm.GetString("label1Text2"), CType(field(frm, "_Label1"), Label).Text)
+                Assert.Equal(Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor, CType(field(frm, "_lblOsVersion"), Label).Text)
+                titles.Add(title)
+            End Using
         Next
         frmMain.setEdition(publics.programType.ski, False)
         Assert.Equal(4, titles.Distinct().Count())
