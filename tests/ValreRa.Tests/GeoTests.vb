@@ -21,6 +21,8 @@ Public Class GeoTests
         frmMain.setEdition(publics.programType.ski, False)
         dir = Path.Combine(Path.GetTempPath(), "valrera-geo-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dir)
+        ' The open dialogs start in the last folder used (Mono's complains at one gone since).
+        publics.setPath(Path.Combine(dir, "route.gbf"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -162,135 +164,411 @@ Public Class GeoTests
 #End Region
 
 #Region "GeoTagger"
+    ''' <summary>
+    ''' Opens the GeoTagger as frmMain's Tools > GeoTagger does and adds the route and the pictures
+    ''' through their open dialogs. exif.jpg carries make, model and a date taken of 10:05:03;
+    ''' plain.jpg has no EXIF and a file date of 10:07:00; late.jpg was taken after the route ended.
+    ''' </summary>
+    Private Function openTagger(ByRef pics As String()) As frmGErender
+        Dim route As String = makeRoute()
+        Dim exif As String = makeJpeg("exif.jpg", Color.Blue)
+        exiftool("-overwrite_original -Make=TestCam -Model=T1 ""-DateTimeOriginal=2024:03:05 10:05:03"" """ & exif & """")
+        Dim plain As String = makeJpeg("plain.jpg", Color.Red)
+        File.SetLastWriteTime(plain, routeStart.AddMinutes(7))
+        Dim late As String = makeJpeg("late.jpg", Color.Green)
+        exiftool("-overwrite_original ""-DateTimeOriginal=2024:03:05 12:00:00"" """ & late & """")
+        pics = {exif, plain, late}
+
+        sf.GErender = New frmGErender()
+        sf.GErender.Show()
+        Dim frm As frmGErender = sf.GErender
+        withDialogs(Sub() callPrivate(frm, "mnuImportRoute_Click"), fileDialog(route))
+        For Each pic As String In pics
+            withDialogs(Sub() callPrivate(frm, "cmdAddPictures_Click"), fileDialog(pic))
+        Next
+        Return frm
+    End Function
+
+    Private Shared Function tags(ByVal frm As frmGErender, ByVal pic As String) As EXIFgps_info
+        Return DirectCast(DirectCast(field(frm, "picInfo"), Collection)(pic), EXIFgps_info)
+    End Function
+
+    ''' <summary>Closes what a test left open, answering "lose changes?" with OK.</summary>
+    Private Shared Sub closeForms()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.IsDisposed Then Continue For
+            Dim t As New Timer With {.Interval = 150}
+            AddHandler t.Tick, Sub()
+                                   For Each m As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       messageBox("OK")(m)
+                                   Next
+                               End Sub
+            t.Start()
+            f.Close()
+            t.Stop()
+            t.Dispose()
+        Next
+    End Sub
+
     <Fact>
-    Public Sub ProbeHed()
+    Public Sub AddPicturesReadsTheirExifOrFileDate()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Try
+            Dim dgv As DataGridView = field(frm, "_dgvPictures")
+            Assert.Equal(3, dgv.RowCount)
+            Assert.Equal("exif.jpg", dgv.Rows(0).Cells("Title").Value)
+            Dim exif As EXIFgps_info = tags(frm, pics(0))
+            Assert.Equal({"TestCam", "T1", "2024/03/05 10:05:03", "0", "0", "32"}, {exif.params(0).info, exif.params(1).info, exif.params(2).info, exif.params(7).info, exif.params(9).info, exif.params(15).info})
+            ' No EXIF: the file's date stands in for the date taken.
+            Dim plain As EXIFgps_info = tags(frm, pics(1))
+            Assert.Equal({"", "2024/03/05 10:07:00", "320", "240"}, {plain.params(0).info, plain.params(2).info, plain.params(13).info, plain.params(14).info})
+        Finally
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GeocodeTakesTheRoutePointNearestTheAdjustedTime()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Try
+            callPrivate(frm, "cmdGeocode_Click")
+            ' 10:05:03 is nearest the record of 10:05:00 (the 31st); 10:07:00 is the 43rd.
+            Assert.Equal(getStringFromGeo(51.53, False), tags(frm, pics(0)).params(7).info)
+            Assert.Equal("130.0", tags(frm, pics(0)).params(10).info)
+            Assert.Equal(getStringFromGeo(-0.058, True), tags(frm, pics(1)).params(9).info)
+            ' Further from the route than maxDiff: left without a position.
+            Assert.Equal("0", tags(frm, pics(2)).params(7).info)
+            Assert.False(tags(frm, pics(2)).changed)
+
+            ' The camera was 23 s fast: 10:05:03 becomes 10:04:40.
+            withDialogs(Sub() callPrivate(frm, "mnuSettingsSetCamTime_Click"),
+                        dialogOf(Of frmGEtimeAdjust)(Sub(d)
+                                                         DirectCast(field(d, "_nudSeconds"), NumericUpDown).Value = 23
+                                                         DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                     End Sub))
+            callPrivate(frm, "cmdGeocode_Click")
+            Assert.Equal(getStringFromGeo(51.528, False), tags(frm, pics(0)).params(7).info)
+            Assert.Equal("N", tags(frm, pics(0)).params(6).info)
+            Assert.Equal("W", tags(frm, pics(0)).params(8).info)
+        Finally
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesGpsTagsTitleAndIconAndClearRemovesThem()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Dim read As Func(Of String) = Function() exiftool("-S -n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP-valrera:all """ & pics(1) & """")
+        Try
+            callPrivate(frm, "cmdGeocode_Click")
+            ' The title from the picture list's menu; the GeoTagger must take clicks again after.
+            frm.GetType().GetField("rovingRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CShort(1))
+            withDialogs(Sub() callPrivate(frm, "cmsDGVsetImageTitle_Click"),
+                        dialogOf(Of frmSetImageTitle)(Sub(d)
+                                                          d.txtImageTitle.Text = "Red ball"
+                                                          DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                      End Sub))
+            Assert.True(frm.Enabled)
+            ' The pin icon: choose it in the list, click the row's icon cell.
+            DirectCast(field(frm, "_cbbIcons"), ComboBox).SelectedIndex = 17
+            callPrivate(frm, "dgvPictures_Click", CShort(3), CShort(1))
+            callPrivate(frm, "tsGEsaveToPicture_Click")
+            Dim saved As String = read()
+            Assert.Contains("GPSLatitude: 51.542", saved)
+            Assert.Contains("GPSLongitude: -0.058", saved)
+            Assert.Contains("GPSAltitude: 142", saved)
+            Assert.Contains("ImageDescription: Red ball", saved)
+            Assert.Contains("IconIndex: 17", saved)
+            ' The untouched picture is kept as .bak.
+            Assert.True(File.Exists(Path.Combine(dir, "plain.bak")))
+            ' A picture never tagged is not written.
+            Assert.DoesNotContain("GPS", exiftool("-S -GPS:all """ & pics(2) & """"))
+
+            Dim dgv As DataGridView = field(frm, "_dgvPictures")
+            dgv.Rows(1).Cells("SelectItem").Value = 1
+            callPrivate(frm, "cmdClear_Click")
+            callPrivate(frm, "tsGEsaveToPicture_Click")
+            Assert.Equal("", read().Trim)
+            ' A new icon after clearing brings back neither position nor title.
+            callPrivate(frm, "dgvPictures_Click", CShort(3), CShort(1))
+            callPrivate(frm, "tsGEsaveToPicture_Click")
+            Assert.Equal("IconIndex: 17", read().Trim)
+        Finally
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KmzExportHoldsRouteTaggedPicturesAndIcons()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Dim kmz As String = Path.Combine(dir, "trip.kmz")
+        Try
+            callPrivate(frm, "cmdGeocode_Click")
+            withDialogs(Sub() callPrivate(frm, "mnuExportGEfile_Click"), fileDialog(kmz))
+            Dim kml As String
+            Using z As New ZipArchive(File.OpenRead(kmz))
+                Assert.Equal({"GEroute.kml", "icons/scenic_area1.png", "photo/exif.jpg", "photo/plain.jpg"}, z.Entries.Select(Function(en) en.FullName).OrderBy(Function(n) n, StringComparer.Ordinal))
+                Using r As New StreamReader(z.GetEntry("GEroute.kml").Open())
+                    kml = r.ReadToEnd()
+                End Using
+            End Using
+            Assert.Contains("<name>exif</name>", kml)
+            Assert.Contains("<coordinates> -0.05800000,51.54200000,0.0</coordinates>", kml)
+            Assert.Contains("<href>icons/scenic_area1.png</href>", kml)
+            ' The thumbnails were temporary files.
+            Assert.False(File.Exists(Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "exif.jpg")))
+
+            ' Export to GE: with no Google Earth it says where GEroute.kmz is.
+            Dim temp As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "GEroute.kmz")
+            File.Delete(temp)
+            withDialogs(Sub() callPrivate(frm, "tsGEpictureExport_Click"), dialogOf(Of frmGEshow)(Sub(d) DirectCast(field(d, "_cmdOK"), Button).PerformClick()))
+            Assert.True(File.Exists(temp))
+        Finally
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KmzUploadsToTheFtpServer()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Dim name As String = "geotest" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            callPrivate(frm, "cmdGeocode_Click")
+            modFTP.websiteAvailable = True
+            ' The name dialog, then the message with the address (also put on the clipboard).
+            withDialogs(Sub() callPrivate(frm, "mnuExportGEserver_Click"),
+                        dialogOf(Of frmSaveFileName)(Sub(d)
+                                                         d.txtFileName.Text = name
+                                                         DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                     End Sub),
+                        messageBox())
+            Dim request = CType(Net.WebRequest.Create(internet.ftpServer & name & ".kmz"), Net.FtpWebRequest)
+            request.Method = Net.WebRequestMethods.Ftp.GetFileSize
+            request.Credentials = New Net.NetworkCredential(internet.ftpUsername, internet.ftpPassword)
+            Using response = CType(request.GetResponse(), Net.FtpWebResponse)
+                Assert.True(response.ContentLength > 1000)
+            End Using
+            ' The local package went after the upload.
+            Assert.False(File.Exists(name & ".kmz"))
+        Finally
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OptionsAreCheckedAndKept()
+        Dim pics() As String = Nothing
+        Dim frm As frmGErender = openTagger(pics)
+        Try
+            ' A photo size out of range is refused with a message; the good one is kept.
+            withDialogs(Sub() callPrivate(frm, "mnuSettingsOptions_Click"),
+                        dialogOf(Of frmGEoptions)(Sub(d)
+                                                      DirectCast(field(d, "_txtPhotoSize"), TextBox).Text = "800"
+                                                      DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                  End Sub),
+                        messageBox(),
+                        dialogOf(Of frmGEoptions)(Sub(d)
+                                                      DirectCast(field(d, "_txtPhotoSize"), TextBox).Text = "320"
+                                                      DirectCast(field(d, "_txtDiffTime"), TextBox).Text = "2"
+                                                      DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                  End Sub))
+            Assert.Equal(320UI, publics.getRegKey("photoSize", 0UI))
+            Assert.True(frm.Enabled)
+            ' maxDiff 2 s: 10:05:03 is 3 s from the nearest record, so it stays untagged.
+            callPrivate(frm, "cmdGeocode_Click")
+            Assert.Equal("0", tags(frm, pics(0)).params(7).info)
+            Assert.Equal(getStringFromGeo(51.542, False), tags(frm, pics(1)).params(7).info)
+        Finally
+            publics.setRegKey("photoSize", 240UI)
+            publics.setRegKey("maxDiff", 60UI)
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HelpFormsShowUntilTheBoxIsUnticked()
+        publics.setRegKey("GEhelpShowMe", 1UI)
+        Dim frm As New frmGErender()
+        sf.GErender = frm
+        Try
+            frm.Show()
+            Dim help As frmGEHelp = Application.OpenForms.OfType(Of frmGEHelp).Single()
+            DirectCast(field(help, "_cbShowMe"), CheckBox).Checked = False
+            callPrivate(help, "cmdClose_Click")
+            Assert.Equal(0UI, publics.getRegKey("GEhelpShowMe", 1UI))
+            Assert.False(New frmGEHelp().showMe)
+            ' Manual tagging shows its own hint while enabled.
+            callPrivate(frm, "cmdEnable_Click")
+            Assert.True(Application.OpenForms.OfType(Of frmGEManualHelp).Single().Visible)
+            callPrivate(frm, "cmdEnable_Click")
+            Assert.False(Application.OpenForms.OfType(Of frmGEManualHelp).Single().Visible)
+        Finally
+            publics.setRegKey("GEhelpShowMe", 1UI)
+            closeForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GeoStringConversions()
+        Assert.Equal("51 deg 30' 0.00"" N", getStringFromGeo(51.5, False))
+        Assert.Equal("0 deg 15' 0.00"" W", getStringFromGeo(-0.25, True))
+        Assert.Equal("33 deg 52' 4.80"" S", getStringFromGeo(-33.868, False))
+        ' Rounding to hundredths of a second carries into minutes and degrees.
+        Assert.Equal("11 deg 0' 0.00"" E", getStringFromGeo(10.9999999, True))
+        Assert.Equal(-33.868, getGeoFromString(getStringFromGeo(-33.868, False)), 6)
+        Assert.Equal(-0.25, getGeoFromString("-0.25"), 9)
+        Assert.Equal(151.2093, getGeoFromString("151 deg 12' 33.48"" E"), 6)
+        Assert.Equal(0.0, getGeoFromString("0"))
+        Assert.Equal(0.0, getGeoFromString(""))
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateImagesFindsCopiesAndDeletesTheTickedOne()
+        Dim a As String = makeJpeg("a.jpg", Color.Blue)
+        File.Copy(a, Path.Combine(dir, "b.jpg"))
+        makeJpeg("c.jpg", Color.Green)
+        Dim frm As New frmDuplicateImages()
+        Try
+            frm.Show()
+            DirectCast(field(frm, "_txtSource"), TextBox).Text = dir
+            callPrivate(frm, "cmdCompare_Click")
+            Dim dgv As DataGridView = field(frm, "_dgv1")
+            Assert.Equal(1, dgv.RowCount)
+            Dim pair = {CStr(dgv.Rows(0).Cells("Image1").Value), CStr(dgv.Rows(0).Cells("Image2").Value)}
+            Assert.Equal({"a.jpg", "b.jpg"}, pair.Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n))
+            dgv.Rows(0).Cells("cb2").Value = True
+            withDialogs(Sub() callPrivate(frm, "cmdDelete_Click"), messageBox("Yes"))
+            Assert.False(File.Exists(pair(1)))
+            Assert.True(File.Exists(pair(0)))
+            Assert.Equal(0, dgv.RowCount)
+        Finally
+            closeForms()
+        End Try
+    End Sub
+#End Region
+
+#Region "HedCam"
+    ''' <summary>
+    ''' Opens HedCam as Tools > HedCam does, with a route of one record a second and a 4 s test video.
+    ''' The program runs ffmpeg.exe from its own folder, which for the tests is the runner's: the
+    ''' wrapper is put there for the test.
+    ''' </summary>
+    Private Function openHedCam() As frmHedCam
         Dim route As String = makeRoute(1)
         Dim video As String = Path.Combine(dir, "x.mp4")
-        Dim psi As New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=duration=4:size=320x240:rate=25 """ & video & """") With {.UseShellExecute = False}
-        Process.Start(psi).WaitForExit()
-        Dim ff As String = Path.Combine(Application.StartupPath, "ffmpeg.exe")
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmHedCam).Assembly.Location), "ffmpeg.exe"), ff, True)
+        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=duration=4:size=320x240:rate=25 """ & video & """") With {.UseShellExecute = False}).WaitForExit()
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmHedCam).Assembly.Location), "ffmpeg.exe"), wrapper, True)
         Dim frm As New frmHedCam()
         frm.Show()
         withDialogs(Sub() callPrivate(frm, "mnuFileOpenRoute_Click"), fileDialog(route))
         withDialogs(Sub() callPrivate(frm, "mnuFileOpenVideo_Click"), fileDialog(video))
-        Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
+        Return frm
+    End Function
+
+    Private Shared ReadOnly Property wrapper As String
+        Get
+            Return Path.Combine(Application.StartupPath, "ffmpeg.exe")
+        End Get
+    End Property
+
+    Private Shared Sub wait(ByVal ms As Integer)
         Dim sw = Stopwatch.StartNew()
-        Do While sw.ElapsedMilliseconds < 1500
+        Do While sw.ElapsedMilliseconds < ms
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
-        Console.WriteLine("pos " & player.Ctlcontrols.currentPosition & " record " & CInt(field(frm, "record")))
-        Dim speedo = field(frm, "speedo")
-        Console.WriteLine("speedNow " & CSng(field(speedo, "speedNow")) & " change " & CSng(field(speedo, "speedChange")) & " upd " & CInt(field(speedo, "speedUpdates")))
-        player.Ctlcontrols.pause()
-        withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"), dialogOf(Of frmHedCamSync)(Sub(d)
-                                                                                                      d.record = 10
-                                                                                                      DirectCast(field(d, "_cmdOK"), Button).PerformClick()
-                                                                                                  End Sub))
-        Console.WriteLine("after sync record " & CInt(field(frm, "record")) & " enabled " & frm.Enabled)
-        Dim outFile As String = Path.Combine(dir, "out.mp4")
-        withDialogs(Sub() callPrivate(frm, "mnuFileExport_Click"),
-                    dialogOf(Of frmHedCamExport)(Sub(d) callPrivate(d, "mnuOptionsSelectSize_Click")),
-                    dialogOf(Of frmHedCamExportInsertSize)(Sub(d)
-                                                               DirectCast(field(d, "_tbSize"), TrackBar).Value = 60
-                                                               callPrivate(d, "tbSize_Scroll")
-                                                               DirectCast(field(d, "_cmdOK"), Button).PerformClick()
-                                                           End Sub),
-                    dialogOf(Of frmHedCamExport)(Sub(d)
-                                                     Console.WriteLine("insert " & CInt(field(d, "insertWid")) & "x" & CInt(field(d, "insertHeight")))
-                                                     callPrivate(d, "mnuFileExport_Click")
-                                                 End Sub),
-                    fileDialog(outFile), messageBox())
-        Dim probe As New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & outFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p = Process.Start(probe)
-            Console.WriteLine("duration " & p.StandardOutput.ReadToEnd())
-        End Using
-        frm.Close()
-        File.Delete(ff)
     End Sub
 
     <Fact>
-    Public Sub Probe()
-        Console.WriteLine("StartupPath=" & Application.StartupPath & " culture=" & Globalization.CultureInfo.CurrentCulture.Name)
-        Dim route As String = makeRoute()
-        Dim pic1 As String = makeJpeg("exif.jpg", Color.Blue)
-        exiftool("-overwrite_original -Make=TestCam -Model=T1 ""-DateTimeOriginal=2024:03:05 10:05:03"" """ & pic1 & """")
-        Dim pic2 As String = makeJpeg("plain.jpg", Color.Red)
-        File.SetLastWriteTime(pic2, routeStart.AddMinutes(7))
+    Public Sub HedCamPlaysWithTheRouteFollowingAndSyncs()
+        Dim frm As frmHedCam = openHedCam()
+        Try
+            Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
+            ' Opening the video plays it; the route record follows the play clock.
+            wait(1300)
+            Dim record As Integer = CInt(field(frm, "record"))
+            Assert.InRange(record, 1, 3)
+            player.Ctlcontrols.pause()
+            Dim paused As Double = player.Ctlcontrols.currentPosition
+            wait(400)
+            Assert.Equal(paused, player.Ctlcontrols.currentPosition)
+            Assert.Equal(record, CInt(field(frm, "record")))
+            ' Sync: the record chosen in frmHedCamSync becomes the route position.
+            withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"),
+                        dialogOf(Of frmHedCamSync)(Sub(d)
+                                                       DirectCast(field(d, "_tbRecord"), TrackBar).Value = 10
+                                                       callPrivate(d, "tbRecord_Scroll")
+                                                       DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                   End Sub))
+            Assert.Equal(10, CInt(field(frm, "record")))
+            Assert.True(frm.Enabled)
+        Finally
+            closeForms()
+            File.Delete(wrapper)
+        End Try
+    End Sub
 
-        Dim frm As New frmGErender()
-        sf.GErender = frm
-        frm.Show()
-        Console.WriteLine("shown")
-        withDialogs(Sub() callPrivate(frm, "mnuImportRoute_Click"), fileDialog(route))
-        Console.WriteLine("route")
-        withDialogs(Sub() callPrivate(frm, "cmdAddPictures_Click"), fileDialog(pic1))
-        withDialogs(Sub() callPrivate(frm, "cmdAddPictures_Click"), fileDialog(pic2))
-        Dim dgv As DataGridView = field(frm, "_dgvPictures")
-        Console.WriteLine("rows=" & dgv.RowCount)
-        Dim picInfo As Collection = field(frm, "picInfo")
-        For Each p As EXIFgps_info In picInfo
-            Console.WriteLine(String.Join("|", p.params.Select(Function(x) x.info)))
-        Next
-        Dim an As frmAnalyse = field(frm, "_m_analyse")
-        Console.WriteLine("records=" & an.localRecords)
-        callPrivate(frm, "cmdGeocode_Click")
-        For Each p As EXIFgps_info In picInfo
-            Console.WriteLine(String.Join("|", p.params.Select(Function(x) x.info)))
-        Next
-        Dim kmz As String = Path.Combine(dir, "out.kmz")
-        Dim sfd As SaveFileDialog = field(frm, "_sfd")
-        Console.WriteLine("sfd " & (sfd IsNot Nothing))
-        withDialogs(Sub() callPrivate(frm, "mnuExportGEfile_Click"), fileDialog(kmz))
-        Console.WriteLine("kmz exists " & File.Exists(kmz))
-        If File.Exists(kmz) Then
-            Using z As New ZipArchive(File.OpenRead(kmz))
-                For Each en In z.Entries
-                    Console.WriteLine("entry " & en.FullName)
-                Next
+    <Fact>
+    Public Sub GaugesDrawAKnownRecord()
+        Dim frm As frmHedCam = openHedCam()
+        Try
+            DirectCast(field(frm, "_AWMPlayer"), AxWMPLib.AxWindowsMediaPlayer).Ctlcontrols.pause()
+            DirectCast(field(frm, "_tmrRoute"), Timer).Enabled = False
+            DirectCast(field(frm, "_tmrUpdate"), Timer).Enabled = False
+            ' Record 30: 50 km/h at 130 m; the gauges ease there over the second to the next record.
+            callPrivate(frm, "updateDisplay", 30)
+            Dim speedo As modHedCam.speedoClass = field(frm, "speedo")
+            Dim alto As modHedCam.altometerClass = field(frm, "alto")
+            Assert.Equal(20, speedo.speedUpdates)
+            Dim face As Image = Nothing
+            For i As Integer = 1 To 20
+                face = speedo.updateSpeedo()
+                alto.updateAltimeter()
+            Next
+            Assert.Equal(50 / 1.609344, CSng(field(speedo, "speedNow")), 3)
+            Assert.Equal(130 / 0.3048, CSng(field(alto, "altNow")), 2)
+            Assert.Equal(New Size(600, 600), face.Size)
+        Finally
+            closeForms()
+            File.Delete(wrapper)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportMakesTheOverlayVideoWithTheChosenInsertSize()
+        Dim frm As frmHedCam = openHedCam()
+        Dim outFile As String = Path.Combine(dir, "out.mp4")
+        Try
+            withDialogs(Sub() callPrivate(frm, "mnuFileExport_Click"),
+                        dialogOf(Of frmHedCamExport)(Sub(d) callPrivate(d, "mnuOptionsSelectSize_Click")),
+                        dialogOf(Of frmHedCamExportInsertSize)(Sub(d)
+                                                                   DirectCast(field(d, "_tbSize"), TrackBar).Value = 59
+                                                                   callPrivate(d, "tbSize_Scroll")
+                                                                   DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                               End Sub),
+                        dialogOf(Of frmHedCamExport)(Sub(d)
+                                                         ' Sizes are made even.
+                                                         Assert.Equal({60, 60}, {CInt(field(d, "insertWid")), CInt(field(d, "insertHeight"))})
+                                                         callPrivate(d, "mnuFileExport_Click")
+                                                     End Sub),
+                        fileDialog(outFile),
+                        messageBox())
+            Dim probe As New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration:stream=width,height -of csv=p=0 """ & outFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Using p = Process.Start(probe)
+                Dim lines = p.StandardOutput.ReadToEnd().Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                Assert.Equal("320,240", lines(0).Trim)
+                Assert.Equal(4.0, Double.Parse(lines(1), Globalization.CultureInfo.InvariantCulture), 1)
             End Using
-        End If
-        withDialogs(Sub() callPrivate(frm, "tsGEsaveToPicture_Click"))
-        Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription """ & pic1 & """ """ & pic2 & """"))
-        Console.WriteLine(String.Join(",", Directory.GetFiles(dir)))
-        ' time adjust
-        withDialogs(Sub() callPrivate(frm, "mnuSettingsSetCamTime_Click"), dialogOf(Of frmGEtimeAdjust)(Sub(d)
-                                                                                                          DirectCast(field(d, "_nudSeconds"), NumericUpDown).Value = 20
-                                                                                                          DirectCast(field(d, "_cmdOK"), Button).PerformClick()
-                                                                                                      End Sub))
-        Console.WriteLine("cam " & CInt(field(frm, "camAdjustSeconds")) & " enabled " & frm.Enabled)
-        callPrivate(frm, "cmdGeocode_Click")
-        For Each p As EXIFgps_info In picInfo
-            Console.WriteLine(String.Join("|", p.params.Select(Function(x) x.info)))
-        Next
-        ' title
-        Dim cms As ContextMenuStrip = field(frm, "_cmsDGVPicture")
-        field(frm, "rovingRow")
-        frm.GetType().GetField("rovingRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CShort(1))
-        withDialogs(Sub() callPrivate(frm, "cmsDGVsetImageTitle_Click"), dialogOf(Of frmSetImageTitle)(Sub(d)
-                                                                                                          d.txtImageTitle.Text = "Red ball"
-                                                                                                          DirectCast(field(d, "_cmdOK"), Button).PerformClick()
-                                                                                                      End Sub))
-        Console.WriteLine("title " & DirectCast(picInfo(2), EXIFgps_info).params(16).info & " enabled " & frm.Enabled)
-        Dim cbb As ComboBox = field(frm, "_cbbIcons")
-        cbb.SelectedIndex = 17
-        callPrivate(frm, "dgvPictures_Click", CShort(3), CShort(1))
-        callPrivate(frm, "tsGEsaveToPicture_Click")
-        Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP:all """ & pic1 & """ """ & pic2 & """"))
-        withDialogs(Sub() callPrivate(frm, "tsGEpictureExport_Click"), dialogOf(Of frmGEshow)(Sub(d) DirectCast(field(d, "_cmdOK"), Button).PerformClick()))
-        Console.WriteLine("temp kmz " & File.Exists(Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "GEroute.kmz")))
-        modFTP.websiteAvailable = True
-        withDialogs(Sub() callPrivate(frm, "mnuExportGEserver_Click"), dialogOf(Of frmSaveFileName)(Sub(d)
-                                                                                                       d.txtFileName.Text = "geotest"
-                                                                                                       DirectCast(field(d, "_cmdOK"), Button).PerformClick()
-                                                                                                   End Sub), messageBox())
-        Console.WriteLine("ftp " & File.Exists("/srv/ftp/valrera/geotest.kmz"))
-        dgv.Rows(0).Cells("SelectItem").Value = 1
-        callPrivate(frm, "cmdClear_Click")
-        callPrivate(frm, "tsGEsaveToPicture_Click")
-        Console.WriteLine(exiftool("-n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP:all """ & pic1 & """ """ & pic2 & """"))
-        frm.Close()
+            Assert.True(frm.Enabled)
+        Finally
+            closeForms()
+            File.Delete(wrapper)
+        End Try
     End Sub
 #End Region
 
