@@ -129,9 +129,15 @@ Public Class GeoTests
         Assert.Equal(answers.Length, nextAnswer)
     End Sub
 
-    ''' <summary>Answers Mono's open/save file dialog with a full path.</summary>
+    ''' <summary>
+    ''' Answers Mono's open/save file dialog with a full path, on the third tick it is seen: closed
+    ''' sooner, the dialog's folder reader may still be running and fail on the gone window.
+    ''' </summary>
     Private Shared Function fileDialog(ByVal fn As String) As Func(Of Form, Boolean)
+        Dim seen As Integer = 0
         Return Function(f As Form)
+                   seen += 1
+                   If seen < 3 Then Return False
                    Dim combo = allControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                    Dim ok = allControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save")
                    If combo Is Nothing OrElse ok Is Nothing Then Return False
@@ -349,6 +355,7 @@ Public Class GeoTests
                         messageBox())
             Dim request = CType(Net.WebRequest.Create(internet.ftpServer & name & ".kmz"), Net.FtpWebRequest)
             request.Method = Net.WebRequestMethods.Ftp.GetFileSize
+            request.KeepAlive = False
             request.Credentials = New Net.NetworkCredential(internet.ftpUsername, internet.ftpPassword)
             Using response = CType(request.GetResponse(), Net.FtpWebResponse)
                 Assert.True(response.ContentLength > 1000)
