@@ -42,28 +42,35 @@ Public Class ImportExportTests
     End Function
 
     ''' <summary>
-    ''' Runs the job while a timer answers the windows it opens as a person would: a file dialog
+    ''' Runs the job while a timer answers the window it opens on top as a person would: a file dialog
     ''' gets the next of the names and Open/Save, the granularity dialog OK, a message box is noted
     ''' and closed. other answers any other window (True when it did).
     ''' </summary>
     Private Sub answering(ByVal names As String(), ByVal job As Action, Optional ByVal other As Func(Of Form, Boolean) = Nothing)
         Dim queue As New Queue(Of String)(names)
+        Dim answered As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If Not f.Visible Then Continue For
+                               ' Only one window is answered: an open file dialog, else the newest window.
+                               Dim shown = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).Reverse().ToList()
+                               Dim fileDialog = shown.FirstOrDefault(Function(x) x.GetType.FullName.EndsWith("CommonDialog+DialogForm") AndAlso Not answered.Contains(x))
+                               For Each f As Form In If(fileDialog IsNot Nothing, {fileDialog}, shown.Take(1))
                                    If other IsNot Nothing AndAlso other(f) Then Return
                                    Dim tn As String = f.GetType.FullName
                                    If tn.EndsWith("CommonDialog+DialogForm") Then
+                                       If Not answered.Add(f) Then Return
                                        Dim dlg As Object = f.GetType.GetField("owner", flags).GetValue(f)
-                                       CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = queue.Dequeue()
-                                       GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
+                                       Dim name As String = queue.Dequeue()
+                                       f.BeginInvoke(New Action(Sub()
+                                                                    CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = name
+                                                                    GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
+                                                                End Sub))
                                        Return
                                    ElseIf TypeOf f Is frmGoogleGranularity Then
                                        click(f, "cmdOK_Click")
                                        Return
                                    ElseIf tn.EndsWith("MessageBoxForm") Then
-                                       messages.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       messages.Add(f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", flags).GetValue(f)))
                                        f.Close()
                                        Return
                                    End If
@@ -297,7 +304,7 @@ Public Class ImportExportTests
         answering({fn}, Sub() click(frm, "cmdImport_Click"), Function(f)
                                                                ' The note of the skipped record.
                                                                If f.GetType.Name <> "MessageBoxForm" Then Return False
-                                                               messages.Add(f.Controls.Cast(Of Control).Select(Function(c) c.Text).LastOrDefault)
+                                                               messages.Add(CStr(f.GetType.GetField("msgbox_text", flags).GetValue(f)))
                                                                f.Close()
                                                                Return True
                                                            End Function)
@@ -471,7 +478,7 @@ Public Class ImportExportTests
     Public Sub GoogleEarthFileToServerShowsItsAddress()
         Dim an As frmAnalyse = trip()
         modFTP.websiteAvailable = True
-        Dim name As String = Nothing, address As String = Nothing, help As Boolean = False
+        Dim name As String = Nothing, address As String = Nothing, asked As Boolean = False, help As Boolean = False
         answering({}, Sub() click(an, "mnuFileExportServer_Click"), Function(f)
                                                                        If TypeOf f Is frmSaveFileName Then
                                                                            name = "route" & Guid.NewGuid.ToString("N")
@@ -481,8 +488,10 @@ Public Class ImportExportTests
                                                                            help = True
                                                                            f.Close()
                                                                        ElseIf TypeOf f Is frmExportGEorGM Then
+                                                                           If asked And Not help Then Return True
                                                                            address = field(Of Label)(f, "_lblGE").Text
                                                                            If help Then f.Close() Else clickLater(f, "cmdWTD_Click")
+                                                                           asked = True
                                                                        Else
                                                                            Return False
                                                                        End If
