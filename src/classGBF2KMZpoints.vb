@@ -10,7 +10,7 @@ Public Class classGBF2KMZpoints
         ' "icons" folder. Its path is kept so it can be deleted after saving.
         Dim fn As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & iconName & ".png"
 
-        icon.Save(fn, Imaging.ImageFormat.Png)
+        icon.Save(fn.Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Png)
         zip.AddFile(fn, "icons")
         fNames.Add(fn)
     End Sub

@@ -124,7 +124,7 @@ Module pSubs
           gr.DrawRectangle(Pens.Black, 0, 0, bm.Width - 1, bm.Height - 1)
 
           trackPath = My.Computer.FileSystem.SpecialDirectories.Temp
-          bm.Save(trackPath + "\track.png", System.Drawing.Imaging.ImageFormat.Png)
+          bm.Save((trackPath + "\track.png").Replace("\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
           ' track.png must be saved before this Clear, since the same bitmap is wiped and redrawn
           ' as the dot.
           gr.Clear(Color.White)
@@ -133,7 +133,7 @@ Module pSubs
           ' White becomes transparent, so only the dot shows. dot.png keeps the thumbnail's full
           ' size, with the dot in its middle.
           bm.MakeTransparent(Color.White)
-          bm.Save(trackPath + "\dot.png", System.Drawing.Imaging.ImageFormat.Png)
+          bm.Save((trackPath + "\dot.png").Replace("\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
           bmWid = bm.Width
           bmHid = bm.Height
 
@@ -448,7 +448,7 @@ Module pSubs
               Dim bm As Bitmap
               For channel As Int16 = 0 To 10
                 bm = New Bitmap(images(channel))
-                bm.Save(trackPath + "\" + bmNames(channel) + ".png", System.Drawing.Imaging.ImageFormat.Png)
+                bm.Save((trackPath + "\" + bmNames(channel) + ".png").Replace("\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
                 zip.AddFile(trackPath + "\" + bmNames(channel) + ".png", "image")
               Next
             End If

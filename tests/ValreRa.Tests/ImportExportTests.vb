@@ -24,6 +24,8 @@ Public Class ImportExportTests
         sf.consoleDebug = True
         frmMain.setEdition(publics.programType.ski, False)
         Directory.CreateDirectory(dir)
+        ' Mono's file dialog may fall back to the desktop folder, which a fresh home lacks.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         before = Application.OpenForms.OfType(Of frmAnalyse).ToList()
         main = New frmMain()
     End Sub
@@ -90,11 +92,17 @@ Public Class ImportExportTests
     End Sub
 
     ''' <summary>
-    ''' Clicks after the answering timer's tick has ended: Mono doesn't fire a timer again while its
-    ''' tick runs, so a dialog the click opens would not be answered.
+    ''' Clicks from a timer of its own: Mono doesn't fire a timer again while its tick runs, so a
+    ''' dialog the click opens from the answering timer's tick would not be answered.
     ''' </summary>
     Private Shared Sub clickLater(ByVal target As Control, ByVal handler As String)
-        target.BeginInvoke(New Action(Sub() click(target, handler)))
+        Dim once As New Timer With {.Interval = 10}
+        AddHandler once.Tick, Sub()
+                                  once.Stop()
+                                  click(target, handler)
+                                  once.Dispose()
+                              End Sub
+        once.Start()
     End Sub
 
     Private Shared Function field(Of T)(ByVal target As Object, ByVal name As String) As T
