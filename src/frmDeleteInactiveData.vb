@@ -78,7 +78,8 @@ Public Class frmDeleteInactiveData
                     If bu Is Nothing Then
                         bu = New buClass
                         ' The upper bound equals the source length, giving one spare element. Undo
-                        ' subtracts one when restoring records.
+                        ' subtracts two when restoring records: that element and the empty slot
+                        ' after the last record.
                         ReDim bu.bindata(.binData.Length)
                         .binData.CopyTo(bu.bindata, 0)
                         bu.trimStartIdx = .trimStartIdx
@@ -238,7 +239,7 @@ Public Class frmDeleteInactiveData
                 buDatum.bindata.CopyTo(routeDatum.binData, 0)
                 routeDatum.trimStartIdx = buDatum.trimStartIdx
                 routeDatum.trimEndIdx = buDatum.trimEndIdx
-                routeDatum.records = buDatum.bindata.Length - 1
+                routeDatum.records = buDatum.bindata.Length - 2
                 routeDatum.initialiseBinData(routeDatum)
             Next
             analyse.calcDetails(analyse)

@@ -404,17 +404,24 @@ Public Class AnalyseTests
     <Fact>
     Public Sub DeleteInactiveDataKeepsRecordsAboveTheThreshold()
         Dim an = makeRoute()
+        Dim dist As Double = an.wholeDistance
+        Dim kept As New List(Of pubs.binDataType)
         answer(Of frmDeleteInactiveData)(Sub(frm)
                                              ' 25.0 km/h: the lift at 20 km/h goes, the runs at 40 stay.
                                              ctl(Of TrackBar)(frm, "tbSensitivity").Value = 250
                                              ctl(Of Button)(frm, "cmdDelete").PerformClick()
+                                             kept.AddRange(an.binData.Take(an.records))
+                                             ' Undo brings back the route as it was.
+                                             ctl(Of Button)(frm, "cmdUndo").PerformClick()
                                              ctl(Of Button)(frm, "cmdCancel").PerformClick()
                                          End Sub)
         click(an, "mnuSettingsInactiveData_Click")
-        Assert.Equal(200, an.records)
-        Assert.Equal(200, an.localRecords)
-        Assert.True(an.localBinData.Take(200).All(Function(r) r.velocity = 40))
-        Assert.Equal(start.AddSeconds(400), an.localBinData(100).dates)
+        Assert.Equal(200, kept.Count)
+        Assert.True(kept.All(Function(r) r.velocity = 40))
+        Assert.Equal(start.AddSeconds(400), kept(100).dates)
+        Assert.Equal(300, an.records)
+        Assert.Equal(300, an.localRecords)
+        Assert.Equal(dist, an.wholeDistance, 9)
     End Sub
 
     <Fact>
