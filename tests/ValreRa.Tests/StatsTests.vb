@@ -55,9 +55,7 @@ Public Class StatsFixture
         an.trimEndIdx = an.records
         an.addRoute(an)
         writebinFile(fn, an, True)
-        an.changed = False
-        an.Close()
-        an.Dispose()
+        StatsTests.release(an)
         Return fn
     End Function
 
@@ -130,6 +128,21 @@ Public Class StatsTests
         Return f.GetType().Name = "MessageBoxForm"
     End Function
 
+    ''' <summary>Closes an analyser without questions and takes it out of the program's list.</summary>
+    Friend Shared Sub release(ByVal an As frmAnalyse)
+        an.changed = False
+        an.Close()
+        If sf.globalAnalyseCollection.Contains(an.MyID) Then sf.globalAnalyseCollection.Remove(an.MyID)
+        an.Dispose()
+    End Sub
+
+    ''' <summary>An analyser holding a trip, read as the program reads it, for its figures.</summary>
+    Private Shared Function figures(ByVal fn As String) As frmAnalyse
+        Dim an As New frmAnalyse(Nothing)
+        Assert.True(readBinFile(fn, an))
+        Return an
+    End Function
+
     Private Shared Function field(Of T)(ByVal o As Object, ByVal name As String) As T
         Return CType(o.GetType().GetField(name, NP).GetValue(o), T)
     End Function
@@ -173,6 +186,8 @@ Public Class StatsTests
         Dim t = answerFile(fn)
         click(dv, "mnuFileSaveAs")
         t.Stop()
+        ' Failing here, before anything asks whether to save, keeps a fault from leaving a dialog open.
+        Assert.True(IO.File.Exists(fn) AndAlso Not field(Of Boolean)(dv, "changed"), "not saved")
     End Sub
 
     Private Shared Sub closeAll(ByVal dv As frmDataView)
@@ -238,8 +253,7 @@ Public Class StatsTests
         Dim dv = openQuickStats()
         Try
             addTrips(dv)
-            Dim an As New frmAnalyse(Nothing)
-            readBinFile(fx.tripA, an)
+            Dim an = figures(fx.tripA)
             ' Two trips, then the average and totals rows.
             Assert.Equal(4, grid(dv).RowCount)
             Assert.Equal({"a.gbf", "b.gbf", "", ""}, Enumerable.Range(0, 4).Select(Function(r) CStr(cell(dv, r, "file"))))
@@ -252,7 +266,7 @@ Public Class StatsTests
             Assert.Equal("  0:14:56.000", cell(dv, 3, "duration"))
             ' The longest descent is marked pink.
             Assert.Equal(Color.Pink, grid(dv).Rows(0).Cells("descent").Style.BackColor)
-            an.Dispose()
+            release(an)
         Finally
             closeAll(dv)
         End Try
@@ -266,8 +280,6 @@ Public Class StatsTests
             addTrips(dv)
             Dim before = rowValues(dv)
             saveAs(dv, gsf)
-            Assert.True(IO.File.Exists(gsf))
-            Assert.False(field(Of Boolean)(dv, "changed"))
             click(dv, "mnuFileNew")
             Assert.Equal(0, grid(dv).RowCount)
             Dim t = answerFile(gsf)
@@ -401,10 +413,9 @@ Public Class StatsTests
             Assert.Equal("Total Distance (Km)", grid(dv).Columns("tDist").HeaderText)
             Assert.Equal(miles / 1.1507795 * 1.85318, CSng(cell(dv, 0, "tDist")), 3)
             ' Duration becomes down + up + flat time.
-            Dim an As New frmAnalyse(Nothing)
-            readBinFile(fx.tripA, an)
+            Dim an = figures(fx.tripA)
             Dim sum = an.downTime + an.upTime + an.flatTime
-            an.Dispose()
+            release(an)
             click(dv, "mnuSettingsDurationToAccumulativeTime")
             Assert.Equal(sum, TimeSpan.ParseExact(CStr(cell(dv, 0, "duration")).Trim(), "h\:mm\:ss\.fff", Nothing))
             ' Show Totals off drops the average and totals rows.
@@ -454,8 +465,7 @@ Public Class StatsTests
             click(an, "mnuFileSaveQS")
             t.Stop()
         Finally
-            an.changed = False
-            an.Close()
+            release(an)
         End Try
         dv = openQuickStats()
         Try
@@ -483,8 +493,7 @@ Public Class StatsTests
             ' The frame, the route and the two graphs.
             Assert.InRange(printedInk(since), 0.01, 0.5)
         Finally
-            an.changed = False
-            an.Close()
+            release(an)
         End Try
     End Sub
 
