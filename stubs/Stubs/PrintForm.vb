@@ -43,12 +43,14 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
         ''' <summary>
         ''' Takes the picture of the client area first, so a preview window can't cover it.
         ''' Mono's DrawToBitmap leaves out the child controls, so the picture is copied from the
-        ''' screen.
+        ''' screen; Mono can't copy what lies off the screen, so only the part on it is taken.
         ''' </summary>
         Public Sub Print()
             image = New Bitmap(Form.ClientSize.Width, Form.ClientSize.Height)
+            Dim origin As Point = Form.PointToScreen(Point.Empty)
+            Dim area As Rectangle = Rectangle.Intersect(New Rectangle(origin, Form.ClientSize), Screen.FromControl(Form).Bounds)
             Using g As Graphics = Graphics.FromImage(image)
-                g.CopyFromScreen(Form.PointToScreen(Point.Empty), Point.Empty, Form.ClientSize)
+                g.CopyFromScreen(area.Location, New Point(area.X - origin.X, area.Y - origin.Y), area.Size)
             End Using
 
             Using doc As New PrintDocument

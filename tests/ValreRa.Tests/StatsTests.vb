@@ -503,8 +503,6 @@ Public Class StatsTests
         Dim seen As New List(Of String)
         Try
             addTrips(dv)
-            ' The window as a user sees it: whole on the screen.
-            dv.Location = Point.Empty
             Dim t = answerForm(Function(f) TypeOf f Is PrintPreviewDialog, DialogResult.Cancel, seen)
             click(dv, "mnuFilePreview")
             t.Stop()
