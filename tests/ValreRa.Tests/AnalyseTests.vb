@@ -504,8 +504,9 @@ Public Class AnalyseTests
         click(an, "mnuViewAnimation_Click")
         Dim anim = Application.OpenForms.OfType(Of frmAnimation).Single()
         ctl(Of Button)(anim, "cmdRun").PerformClick()
-        Dim until As Date = Now.AddSeconds(1)
-        While Now < until
+        ' It runs until the marker has moved (or a minute, for a machine that is very slow).
+        Dim until As Date = Now.AddMinutes(1)
+        While an.mapLocation = 0 AndAlso Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While

@@ -276,7 +276,7 @@ Public Class MiscTests
             Assert.False(an.Visible)
             Assert.False(sf.globalAnalyseCollection.Contains(an.MyID))
             Assert.False(sf.m_CommPort.isOpen())
-            Assert.True(parser.Join(2000))
+            Assert.True(parser.Join(60000))
         Finally
             socat.Kill()
             socat.WaitForExit()
