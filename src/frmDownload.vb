@@ -172,6 +172,8 @@ Public Class frmDownload
                 downloading = False
                 cmdDownload.Text = "Download"
                 Dim analyse As New frmAnalyse(Nothing)
+                ' The download is the analyser's own route, as for the bin import.
+                analyse.routeCollection.Add(analyse, analyse.MyID)
                 initialiseBinData(analyse)
                 Dim bad As Integer = decodeLog(mem, analyse)
                 If bad <> 0 Then

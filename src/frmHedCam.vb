@@ -649,8 +649,7 @@ Partial Public Class frmHedCam
                 frame = New Bitmap(Image.FromStream(fs))
             End Using
 
-            'the export form splits the video's path on backslashes
-            myExport = New frmHedCamExport(frame, myVideo.Replace("/", "\"), segs, msk, tempFolder, Me)
+            myExport = New frmHedCamExport(frame, myVideo, segs, msk, tempFolder, Me)
             myExport.videoSize = frame.Size
             'e.g. "Stream #0:0: Video: h264, yuv420p, 1280x720, 25 fps, 25 tbr"
             fps = System.Text.RegularExpressions.Regex.Match(info, "(\d+(\.\d+)?) fps")

@@ -528,8 +528,7 @@ Public Class frmHedCamExport
         lblStatus.Visible = True
 
         lblStatus.Text = "Select output file"
-        ' inFile must contain a backslash; otherwise Substring gets a length of -1 and throws.
-        sfdVideo.InitialDirectory = inFile.Substring(0, inFile.LastIndexOf("\"))
+        sfdVideo.InitialDirectory = Path.GetDirectoryName(inFile)
         If sfdVideo.ShowDialog = Windows.Forms.DialogResult.OK Then
 
             outFile = sfdVideo.FileName

@@ -19,8 +19,8 @@ Module sf
     Friend useOldSkiLog As Boolean = False
     Friend globalAnalyseCollection As New Collection
     Friend consoleDebug As Boolean = False
-    ''' <summary>True for the evaluation (view only) version.</summary>
-    Friend ValreRaViewer As Boolean = False
+    ''' <summary>True for the evaluation (view only) version; only a licence read at the start clears it.</summary>
+    Friend ValreRaViewer As Boolean = True
     Friend admin As Boolean = False
     Friend IDname As String = ""
     Friend IDserial As Integer = 0

@@ -142,7 +142,8 @@ Public Class GeoTests
                    Dim ok = allControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save")
                    If combo Is Nothing OrElse ok Is Nothing Then Return False
                    combo.Text = fn
-                   ok.PerformClick()
+                   ' Later, so that a question the dialog then asks is answered by the next tick.
+                   f.BeginInvoke(Sub() ok.PerformClick())
                    Return True
                End Function
     End Function
@@ -483,13 +484,28 @@ Public Class GeoTests
         End Get
     End Property
 
-    Private Shared Sub wait(ByVal ms As Integer)
-        Dim sw = Stopwatch.StartNew()
-        Do While sw.ElapsedMilliseconds < ms
+    ''' <summary>Pumps messages until cond holds (or a minute, for a machine that is very slow).</summary>
+    Private Shared Sub waitUntil(ByVal cond As Func(Of Boolean))
+        Dim until As Date = Now.AddMinutes(1)
+        Do Until cond() OrElse Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Pauses the player, lets the route timer follow the position, and checks that the record
+    ''' shown is the first one not earlier than the route time of the player's position.
+    ''' </summary>
+    Private Shared Function pausedRecord(ByVal frm As frmHedCam, ByVal player As AxWMPLib.AxWindowsMediaPlayer) As Integer
+        player.Ctlcontrols.pause()
+        callPrivate(frm, "tmrRoute_Tick")
+        Dim record As Integer = CInt(field(frm, "record"))
+        Dim at As Date = CDate(field(frm, "routeTime")).AddMilliseconds(player.Ctlcontrols.currentPosition * 1000)
+        Dim an As frmAnalyse = frm.m_analyse
+        Assert.True(an.localBinData(record).dates >= at AndAlso an.localBinData(record - 1).dates < at, "record " & record & " at " & player.Ctlcontrols.currentPosition & " s")
+        Return record
+    End Function
 
     <Fact>
     Public Sub HedCamPlaysWithTheRouteFollowingAndSyncs()
@@ -497,14 +513,17 @@ Public Class GeoTests
         Try
             Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
             ' Opening the video plays it; the route record follows the play clock.
-            wait(1300)
-            Dim record As Integer = CInt(field(frm, "record"))
-            Assert.InRange(record, 1, 3)
-            player.Ctlcontrols.pause()
+            waitUntil(Function() player.Ctlcontrols.currentPosition >= 1)
+            Dim record As Integer = pausedRecord(frm, player)
             Dim paused As Double = player.Ctlcontrols.currentPosition
-            wait(400)
+            ' Paused, the clock and the record stay.
+            Application.DoEvents()
             Assert.Equal(paused, player.Ctlcontrols.currentPosition)
             Assert.Equal(record, CInt(field(frm, "record")))
+            ' Played on, the record moves on with the position.
+            player.Ctlcontrols.play()
+            waitUntil(Function() player.Ctlcontrols.currentPosition >= paused + 1)
+            Assert.True(pausedRecord(frm, player) > record)
             ' Sync: the record chosen in frmHedCamSync becomes the route position.
             withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"),
                         dialogOf(Of frmHedCamSync)(Sub(d)
@@ -540,6 +559,31 @@ Public Class GeoTests
             Assert.Equal(50 / 1.609344, CSng(field(speedo, "speedNow")), 3)
             Assert.Equal(130 / 0.3048, CSng(field(alto, "altNow")), 2)
             Assert.Equal(New Size(600, 600), face.Size)
+        Finally
+            closeForms()
+            File.Delete(wrapper)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportRefusesTheInputVideoAsItsOutput()
+        Dim frm As frmHedCam = openHedCam()
+        Dim video As String = Path.Combine(dir, "x.mp4")
+        Dim size As Long = New FileInfo(video).Length
+        Dim refused As Boolean = False
+        Try
+            ' The save dialog's own question (replace the file?) is answered OK.
+            withDialogs(Sub() callPrivate(frm, "mnuFileExport_Click"),
+                        dialogOf(Of frmHedCamExport)(Sub(d)
+                                                         callPrivate(d, "mnuFileExport_Click")
+                                                         refused = CBool(field(d, "cancel"))
+                                                         d.Close()
+                                                     End Sub),
+                        fileDialog(video),
+                        messageBox("OK"),
+                        messageBox("OK"))
+            Assert.True(refused)
+            Assert.Equal(size, New FileInfo(video).Length)
         Finally
             closeForms()
             File.Delete(wrapper)

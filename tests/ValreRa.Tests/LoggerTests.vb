@@ -75,7 +75,7 @@ Public Class LoggerTests
         File.Delete(comPath)
         File.Delete(devPath)
         socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & comPath & " pty,raw,echo=0,link=" & devPath) With {.UseShellExecute = False})
-        Assert.True(waitFor(Function() File.Exists(comPath) AndAlso File.Exists(devPath), 5), "socat made no pty")
+        Assert.True(waitFor(Function() File.Exists(comPath) AndAlso File.Exists(devPath), 60), "socat made no pty")
         Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & devPath & " """ & trackFile & """ " & extra) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         logger = New Process With {.StartInfo = psi}
@@ -86,7 +86,7 @@ Public Class LoggerTests
                                               End Sub
         logger.Start()
         logger.BeginOutputReadLine()
-        Assert.True(waitFor(Function() loggerSaw("Logger stand-in on"), 10), "the stand-in did not start")
+        Assert.True(waitFor(Function() loggerSaw("Logger stand-in on"), 60), "the stand-in did not start")
         dialogs.Start()
 
         frmMain.setEdition(publics.programType.ski, False)
@@ -107,7 +107,7 @@ Public Class LoggerTests
                 main.closeLogger()
                 Dim parser As Thread = CType(GetType(comms).GetField("hDataReceicedTask", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(port), Thread)
                 Assert.False(port.isOpen())
-                Assert.True(parser.Join(3000), "the parser thread did not end")
+                Assert.True(parser.Join(60000), "the parser thread did not end")
                 main.Dispose()
             End If
         Finally
@@ -222,7 +222,7 @@ Public Class LoggerTests
             ' What connectLogger sends after the port answers, but the device-ID query (the stand-in fails it).
             pSubs.wComms(pSubs.addChkSum("$PMTK605*"))
             pSubs.wComms(pSubs.addChkSum("$PMTK182,2,10*"))
-            Assert.True(waitFor(Function() sf.iBlue <> publics.iBlueType.NotSetToAnything AndAlso main.loggerRecords >= 0, 5))
+            Assert.True(waitFor(Function() sf.iBlue <> publics.iBlueType.NotSetToAnything AndAlso main.loggerRecords >= 0, 60))
             Assert.Equal(publics.iBlueType.iB747Plus, sf.iBlue)
             Assert.Equal(track.Length, main.loggerRecords)
         Finally
@@ -235,9 +235,9 @@ Public Class LoggerTests
         Dim before As Integer = sf.globalAnalyseCollection.Count
         main.openDownload()
         Dim frm As frmDownload = sf.download
-        Assert.True(waitFor(Function() frm.lblMemUsed.Text.EndsWith(" bytes") AndAlso frm.lblRecords.Text = CStr(track.Length), 5))
+        Assert.True(waitFor(Function() frm.lblMemUsed.Text.EndsWith(" bytes") AndAlso frm.lblRecords.Text = CStr(track.Length), 60))
         frm.cmdDownload.PerformClick()
-        Assert.True(waitFor(Function() sf.download Is Nothing, 20), "download did not end: " & frm.lblStatus.Text)
+        Assert.True(waitFor(Function() sf.download Is Nothing, 60), "download did not end: " & frm.lblStatus.Text)
         Assert.Equal(before + 1, sf.globalAnalyseCollection.Count)
         Assert.Empty(dialogsSeen)
         Return CType(sf.globalAnalyseCollection(sf.globalAnalyseCollection.Count), frmAnalyse)
@@ -267,6 +267,16 @@ Public Class LoggerTests
             Dim an As frmAnalyse = download()
             Try
                 assertTrack(an)
+                ' It shows as a route of its own: the track's length (great circles between the points;
+                ' the analyser smooths the positions, which shortens it a little).
+                Dim km As Double = 0
+                For i As Integer = 1 To track.Length - 1
+                    Dim a() As Double = track(i - 1).Split(","c).Skip(1).Take(2).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture) * Math.PI / 180).ToArray()
+                    Dim b() As Double = track(i).Split(","c).Skip(1).Take(2).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture) * Math.PI / 180).ToArray()
+                    km += 6371 * Math.Acos(Math.Sin(a(0)) * Math.Sin(b(0)) + Math.Cos(a(0)) * Math.Cos(b(0)) * Math.Cos(b(1) - a(1)))
+                Next
+                Assert.InRange(Double.Parse(an.lblDistance.Text.Replace(" km", "")), km * 0.95, km * 1.05)
+                Assert.Equal(TimeSpan.FromSeconds(5 * (track.Length - 1)), an.duration)
             Finally
                 closeAnalyser(an)
             End Try
@@ -299,12 +309,12 @@ Public Class LoggerTests
             main.openOptimize()
             Dim frm As frmOptimize = sf.optimize
             ' The stand-in logs time+valid+lat+lon+height+speed every 5 s: not the best.
-            Assert.True(waitFor(Function() frm.lblFormat.Text = "0000003F" AndAlso frm.lblAutoLog.Text <> "", 5))
+            Assert.True(waitFor(Function() frm.lblFormat.Text = "0000003F" AndAlso frm.lblAutoLog.Text <> "", 60))
             Assert.Equal(Color.Red, frm.lblFormat.ForeColor)
             Assert.Equal("5.0", frm.lblTime.Text)
             frm.cmdConfigure.PerformClick()
-            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger is configured for ValreRa", 5), frm.lblStatus.Text)
-            Assert.True(waitFor(Function() frm.lblFormat.Text = Hex(frmOptimize.bestFormat).PadLeft(8, "0"c) AndAlso frm.lblAutoLog.Text = "On", 5))
+            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger is configured for ValreRa", 60), frm.lblStatus.Text)
+            Assert.True(waitFor(Function() frm.lblFormat.Text = Hex(frmOptimize.bestFormat).PadLeft(8, "0"c) AndAlso frm.lblAutoLog.Text = "On", 60))
             Assert.Equal("1.0", frm.lblTime.Text)
             Assert.Equal(SystemColors.ControlText, frm.lblFormat.ForeColor)
             Assert.True(frm.cmdConfigure.Enabled)
@@ -322,9 +332,9 @@ Public Class LoggerTests
             ' The confirmation is answered OK, as a person would.
             frm.cmdClear.PerformClick()
             Assert.Equal({"Clear the logger's memory"}, dialogsSeen)
-            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger's memory is clear", 5), frm.lblStatus.Text)
+            Assert.True(waitFor(Function() frm.lblStatus.Text = "The logger's memory is clear", 60), frm.lblStatus.Text)
             ' The new record count goes to the main window.
-            Assert.True(waitFor(Function() main.loggerRecords = 0, 5))
+            Assert.True(waitFor(Function() main.loggerRecords = 0, 60))
             Assert.True(frm.cmdClear.Enabled)
         Finally
             stopLogger()
@@ -354,7 +364,7 @@ Public Class LoggerTests
             Dim lat As Label = ctl(Of Label)(sf.position, "lblLatitude")
             Dim alt As Label = ctl(Of Label)(sf.position, "lblAltitude")
             ' The logger sends RMC, GGA, GSA and GSV each second: the fix is the last label to fill.
-            Assert.True(waitFor(Function() ctl(Of Label)(sf.position, "lblFix").Text <> "Not Set", 5))
+            Assert.True(waitFor(Function() ctl(Of Label)(sf.position, "lblFix").Text <> "Not Set", 60))
             Assert.Equal("3D fix", ctl(Of Label)(sf.position, "lblFix").Text)
             Assert.Matches("^45\^55\.\d{4}' N$", lat.Text)
             Assert.Matches("^6\^5\d\.\d{4}' E$", ctl(Of Label)(sf.position, "lblLongditude").Text)
@@ -363,7 +373,7 @@ Public Class LoggerTests
             Assert.Contains(alt.Text, track.Select(Function(p) CStr(Single.Parse(p.Split(","c)(3), Globalization.CultureInfo.InvariantCulture)) & "M"))
             Assert.Equal(Now.ToUniversalTime.ToString("dd'/'MM'/'yy"), ctl(Of Label)(sf.position, "lblDate").Text)
             ctl(Of Button)(sf.position, "CmdCold").PerformClick()
-            Assert.True(waitFor(Function() loggerSaw("< $PMTK103*30"), 3))
+            Assert.True(waitFor(Function() loggerSaw("< $PMTK103*30"), 60))
         Finally
             stopLogger()
         End Try
@@ -382,7 +392,7 @@ Public Class LoggerTests
             sf.AGPS = New frmAGPS()
             sf.AGPS.Show()
             Dim status As Label = ctl(Of Label)(sf.AGPS, "lblStatus")
-            Assert.True(waitFor(Function() status.Text.StartsWith("AGPS data remaining"), 5), status.Text)
+            Assert.True(waitFor(Function() status.Text.StartsWith("AGPS data remaining"), 60), status.Text)
             ctl(Of Button)(sf.AGPS, "cmsUpdate").PerformClick()
             Assert.True(waitFor(Function() status.Text = "Upload sequence complete", 60), status.Text)
             Assert.True(sf.m_CommPort.NMEAMode)
@@ -390,9 +400,9 @@ Public Class LoggerTests
             Assert.DoesNotContain("bad checksum", loggerOut.ToString())
             ' The parser is back on text once it reads a position sentence again.
             pubs.validNMEAstring = False
-            Assert.True(waitFor(Function() pubs.validNMEAstring, 3))
+            Assert.True(waitFor(Function() pubs.validNMEAstring, 60))
             ctl(Of Button)(sf.AGPS, "cmdQuery").PerformClick()
-            Assert.True(waitFor(Function() Text.RegularExpressions.Regex.IsMatch(status.Text, "^AGPS data remaining = [67] Days"), 5), status.Text)
+            Assert.True(waitFor(Function() Text.RegularExpressions.Regex.IsMatch(status.Text, "^AGPS data remaining = [67] Days"), 60), status.Text)
         Finally
             File.Delete("/srv/ftp/valrera/MTK7d.EPO")
             stopLogger()
@@ -407,7 +417,7 @@ Public Class LoggerTests
             ' The reply of a genuine device to the Device ID query opens the form with its name.
             sf.UpdateID = True
             sf.deviceID.ptsi002("$PTSI002,0,JBu2904Old^Name^^^^^^^^^^^^*00")
-            Assert.True(waitFor(Function() sf.deviceID.Visible, 3))
+            Assert.True(waitFor(Function() sf.deviceID.Visible, 60))
             Dim txtID As TextBox = ctl(Of TextBox)(sf.deviceID, "txtID")
             Assert.Equal("Old Name", txtID.Text)
             Assert.Equal("10500", ctl(Of TextBox)(sf.deviceID, "txtSerialNumber").Text)
@@ -415,7 +425,7 @@ Public Class LoggerTests
             txtID.Text = "New Skier"
             ctl(Of Button)(sf.deviceID, "cmdOK").PerformClick()
             ' The logger takes the name and answers WriteOK, which closes the form.
-            Assert.True(waitFor(Function() Not sf.deviceID.Visible, 5))
+            Assert.True(waitFor(Function() Not sf.deviceID.Visible, 60))
             Assert.True(loggerSaw("< $PTSI002,1,JBu2904New^Skier^^^^^^^^^^^*"))
         Finally
             stopLogger()

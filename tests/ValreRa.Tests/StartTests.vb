@@ -17,9 +17,18 @@ Public Class StartTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub MainFormStartsAsEvaluationVersionWithoutLicence()
+    <Theory>
+    <InlineData("")>
+    <InlineData("7FFFFFFFFFFFFFFF7FFFFFFFFFFFFFFF")>
+    Public Sub MainFormStartsAsEvaluationVersionWithoutLicence(ByVal badProduct As String)
         clearLicence()
+        If badProduct <> "" Then
+            ' A trial whose dates Date.FromBinary can't read is no licence either.
+            publics.setRegKey("Activity", 202)
+            publics.setRegKey("Control", 199)
+            publics.setRegKeyS("Product", badProduct)
+        End If
+        sf.ValreRaViewer = False
         ' Answer the activation dialog the start offers as a user would: Cancel.
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
@@ -39,6 +48,7 @@ Public Class StartTests
             Assert.NotNull(sf.deviceID)
         Finally
             main.Close()
+            clearLicence()
         End Try
     End Sub
 
