@@ -12,6 +12,8 @@ Public Class frmPrintPreview
             pPrevCom.Document = document
             pPrevCom.Zoom = 0.25
             pPrevCom.UseAntiAlias = True
+            ' Under Mono a control filled into a form that sizes itself to its content gets 1x1.
+            Me.AutoSize = False
             Me.Controls.Add(pPrevCom)
 
             ' Selecting the 75% item raises SelectedIndexChanged, which replaces the 0.25 zoom set

@@ -484,10 +484,17 @@ Public Class StatsTests
             Dim t = answerForm(Function(f) f.GetType().Name = "DialogForm", DialogResult.Cancel, seen)
             click(an, "mnuFilePageSetup")
             t.Stop()
-            t = answerForm(Function(f) TypeOf f Is frmPrintPreview, DialogResult.Cancel, seen)
+            ' The preview shows the page: its control fills the window.
+            Dim preview As Size
+            t = answerForm(Function(f)
+                               If TypeOf f IsNot frmPrintPreview Then Return False
+                               preview = f.Controls.OfType(Of PrintPreviewControl)().Single().Size
+                               Return True
+                           End Function, DialogResult.Cancel, seen)
             click(an, "mnuFilePrintPreview")
             t.Stop()
             Assert.Equal(2, seen.Count)
+            Assert.True(preview.Width > 200 AndAlso preview.Height > 200, preview.ToString)
             Dim since = Now.AddSeconds(-1)
             click(an, "mnuFilePrint")
             ' The frame, the route and the two graphs.
