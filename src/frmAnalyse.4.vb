@@ -243,6 +243,12 @@ Partial Public Class frmAnalyse
             info.lonMax = -180
             info.latMin = 90
             info.latMax = -90
+            ' Durations and slopes are totalled over all the displayed routes, as distances are.
+            info.duration = TimeSpan.Zero
+            upSlopeSofar = 0
+            downSlopeSofar = 0
+            upSlopeCount = 0
+            downSlopeCount = 0
 
             For Each ifrmAnalyser In info.routeCollection
                 ' count is the position in routeCollection, whether the route is displayed or not.
@@ -296,10 +302,6 @@ Partial Public Class frmAnalyse
 
                     End With
 
-                    upSlopeSofar = 0
-                    downSlopeSofar = 0
-                    upSlopeCount = 0
-                    downSlopeCount = 0
                     skiedVertSoFar = 0
                     ascentSoFar = 0
                     descentSoFar = 0
@@ -747,6 +749,7 @@ Partial Public Class frmAnalyse
                         ' descentSoFar restart for each route.
                         info.vDecending += descentSoFar
                         info.vAscending += ascentSoFar
+                        info.duration += lastDateTime - firstDateTime
                         If count > 1 Then
                             ifrmAnalyser.vDecending = descentSoFar
                             ifrmAnalyser.vAscending = ascentSoFar
@@ -760,8 +763,6 @@ Partial Public Class frmAnalyse
 
             ' Rounds the half laps up. 3 becomes 2 and 4 becomes 2.
             info.laps = (info.laps + 1) \ 2
-
-            info.duration = lastDateTime - firstDateTime
 
             If downSlopeCount > 0 Then
                 info.downSlope = downSlopeSofar / downSlopeCount

@@ -61,7 +61,11 @@ Public Class frmResults
             alt(n + 1) = New PointF(leftM, topM + h)
             g.FillPolygon(Brushes.LightSteelBlue, alt)
             g.DrawLines(Pens.SteelBlue, line)
+            ' As in the speed graph, what falls outside the plot (a speed of -1 where none was
+            ' logged) is cut off at its frame.
+            g.SetClip(New Rectangle(leftM, topM, w, h + 1))
             g.DrawLines(Pens.Red, spd)
+            g.ResetClip()
             g.DrawRectangle(Pens.Black, leftM, topM, w, h)
 
             Dim f As New Font("Tahoma", 8)

@@ -29,14 +29,15 @@ Public Class AnalyseTests
     ''' <summary>
     ''' A ski day of 300 records, one every 2 s: 100 down a slope (2 m lower and 0.0002 degrees
     ''' further north, 22 m, each record: 40 km/h), 100 up a lift (2 m higher, 11 m, 20 km/h),
-    ''' 100 down again. The analyser takes it as the imports hand it over (addRoute).
+    ''' 100 down again. The analyser takes it as the imports hand it over (addRoute). A shorter
+    ''' day has fewer records and drops further on each step down.
     ''' </summary>
-    Private Function makeRoute() As frmAnalyse
+    Private Function makeRoute(Optional ByVal records As Integer = 300, Optional ByVal drop As Single = 2) As frmAnalyse
         Dim an As New frmAnalyse(Nothing)
         opened.Add(an)
         Dim lat As Double = 46.0, alt As Single = 2000
-        ReDim an.binData(300)
-        For i As Integer = 0 To 299
+        ReDim an.binData(records)
+        For i As Integer = 0 To records - 1
             Dim lift As Boolean = i >= 100 And i < 200
             initialiseBinDataRecord(an.binData(i))
             an.binData(i).dates = start.AddSeconds(2 * i)
@@ -46,9 +47,9 @@ Public Class AnalyseTests
             an.binData(i).velocity = If(lift, 20, 40)
             an.binData(i).fix = 1
             lat += If(lift, 0.0001, 0.0002)
-            alt += If(lift, 2, -2)
+            alt += If(lift, 2, -drop)
         Next
-        an.records = 300
+        an.records = records
         an.trimStartIdx = 0
         an.trimEndIdx = an.records
         an.addRoute(an)
@@ -184,17 +185,21 @@ Public Class AnalyseTests
         Assert.Equal(route.wholeDistance, an.wholeDistance, 9)
         Assert.Equal(route.vDecending, an.vDecending)
         Assert.Equal(1, an.routeCollection.Count)
-        ' Track: several routes at once, each its own trace.
+        ' Track: several routes at once, each its own trace; the totals cover them all.
         frmMain.setEdition(publics.programType.track, False)
         Try
             Dim fn2 As String = IO.Path.Combine(IO.Path.GetTempPath(), "analyse-open2.gbf")
-            IO.File.Copy(fn, fn2, True)
+            Dim route2 = makeRoute(150, 4)
+            writebinFile(fn2, route2, True)
             Dim multi As New frmAnalyse(Nothing)
             opened.Add(multi)
             answerFile("""" & fn & """ """ & fn2 & """")
             click(multi, "mnuFileOpen_Click")
             Assert.Equal(2, multi.routeCollection.Count)
-            Assert.Equal(2 * route.wholeDistance, multi.wholeDistance, 6)
+            Assert.Equal(route.wholeDistance + route2.wholeDistance, multi.wholeDistance, 6)
+            Assert.Equal(route.duration + route2.duration, multi.duration)
+            ' The average slope down is taken over both routes' slopes.
+            Assert.InRange(multi.downSlope, route2.downSlope + 0.001, route.downSlope - 0.001)
             IO.File.Delete(fn2)
         Finally
             frmMain.setEdition(publics.programType.ski, False)
