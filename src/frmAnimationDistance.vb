@@ -83,7 +83,7 @@ Public Class frmAnimationDistance
             redImage = New Bitmap(1, dgvStats.Rows.Item(0).Height)
 
             If sf.skiTheWorldChallenge Then
-                dgvStats.Columns("vertical").Visible = True
+                dgvStats.Columns("Vertical").Visible = True
             End If
 
             For x As Short = 0 To teams - 1

@@ -541,6 +541,68 @@ Public Class AnalyseTests
         Assert.Equal(-1, an.mapLocation)
     End Sub
 
+    ''' <summary>
+    ''' A challenge switch at the start offers the teams' table in the animation: one row a displayed
+    ''' route, named from animation.txt, filled as the animation runs, uploaded under the mode's name.
+    ''' </summary>
+    <Theory>
+    <InlineData("/Challenge", "distance.txt")>
+    <InlineData("/SWC", "swc_distance.txt")>
+    Public Sub ChallengeShowsTheTeamsDistancesAndUploadsThem(ByVal switch As String, ByVal uploaded As String)
+        Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "ski-log data files")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllLines(IO.Path.Combine(folder, "animation.txt"), {"2", "1001,Reds", "1002,Blues"})
+        Assert.Equal(publics.programType.track, frmMain.editionFromArgs({"/Track", switch}))
+        frmMain.setEdition(publics.programType.track, False)
+        Try
+            Assert.Equal(switch = "/SWC", sf.skiTheWorldChallenge)
+            Assert.Equal(switch = "/Challenge", sf.challange)
+            Dim reds = makeRoute(), blues = makeRoute(150, 4)
+            reds.IDserial = 1001 : blues.IDserial = 1002
+            Dim an As New frmAnalyse(Nothing)
+            opened.Add(an)
+            an.addRoute(reds)
+            an.addRoute(blues)
+            an.Show()
+            click(an, "mnuViewAnimation_Click")
+            Dim anim = Application.OpenForms.OfType(Of frmAnimation).Single()
+            Assert.True(ctl(Of Button)(anim, "cmdShowDistance").Visible)
+            ctl(Of Button)(anim, "cmdShowDistance").PerformClick()
+            Dim table = Application.OpenForms.OfType(Of frmAnimationDistance).Single()
+            Dim rows = ctl(Of DataGridView)(table, "dgvStats").Rows
+            Assert.Equal({"Reds", "Blues"}, rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("team").Value)))
+            Assert.Equal(switch = "/SWC", rows(0).Cells("vertical").Visible)
+            ' The fastest run: 90 records a step, to record 299 (the end of the longer route).
+            modFTP.websiteAvailable = True
+            ctl(Of TrackBar)(anim, "tbSpeed").Value = 5
+            click(anim, "tbSpeed_Scroll")
+            ctl(Of Button)(anim, "cmdRun").PerformClick()
+            Dim until As Date = Now.AddMinutes(1)
+            While ctl(Of Button)(anim, "cmdRun").Text <> "Run Animation" AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            Assert.Equal(reds.localBinData(299).distanceSoFar * 1.85318, CDbl(rows(0).Cells("distance").Value), 3)
+            Assert.Equal(CDbl(reds.localBinData(299).skiedVerticalSoFar), CDbl(rows(0).Cells("vertical").Value), 3)
+            ' The shorter route stays at its last record reached, record 90.
+            Assert.Equal(blues.localBinData(90).distanceSoFar * 1.85318, CDbl(rows(1).Cells("distance").Value), 3)
+            Assert.True(CSng(rows(0).Cells("distance").Value) > CSng(rows(1).Cells("distance").Value))
+            ctl(Of Button)(table, "cmdUpload").PerformClick()
+            Dim ftp As New Net.WebClient With {.Credentials = New Net.NetworkCredential(internet.ftpUsername, internet.ftpPassword)}
+            Dim lines = ftp.DownloadString(internet.ftpServer2 & uploaded).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Equal("2", lines(0))
+            Assert.StartsWith("Reds, ", lines(1))
+            Assert.StartsWith("Blues, ", lines(2))
+        Finally
+            For Each f In Application.OpenForms.OfType(Of frmAnimation).ToList()
+                f.Close()
+            Next
+            sf.challange = False
+            sf.skiTheWorldChallenge = False
+            frmMain.setEdition(publics.programType.ski, False)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ImportPoisPutsThemOnTheNearestRecord()
         ' A file of the same day with a point of interest at record 120 (the lift).
