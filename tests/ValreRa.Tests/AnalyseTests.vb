@@ -487,11 +487,13 @@ Public Class AnalyseTests
             For Each seg As frmAnalyse In segments
                 opened.Add(seg)
                 Assert.InRange(seg.localRecords, 59, 62)
-                Assert.InRange(seg.duration.TotalSeconds, 59, 62)
             Next
+            Assert.InRange(CType(segments(2), frmAnalyse).duration.TotalSeconds, 59, 62)
             Dim base = CType(segments(1), frmAnalyse)
             Assert.True(base.Visible)
             Assert.Equal(2, base.routeCollection.Count)
+            ' The analyser that shows both laps totals them.
+            Assert.InRange(base.duration.TotalSeconds, 118, 124)
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 ' The segments' quick statistics are left unsaved.
                 If TypeOf f Is frmDataView Then GetType(frmDataView).GetField("changed", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, False)
@@ -511,7 +513,7 @@ Public Class AnalyseTests
         ctl(Of Button)(anim, "cmdRun").PerformClick()
         ' It runs until the marker has moved (or a minute, for a machine that is very slow).
         Dim until As Date = Now.AddMinutes(1)
-        While an.mapLocation = 0 AndAlso Now < until
+        While an.mapLocation <= 0 AndAlso Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While

@@ -265,7 +265,8 @@ Public Class MiscTests
             main.mnuFileAnalyse.PerformClick()
             Dim an As frmAnalyse = sf.globalAnalyseCollection.Cast(Of frmAnalyse)().Last()
             Assert.True(an.Visible)
-            For i As Integer = 1 To 100
+            ' socat makes the pseudo terminal's link (a minute at most on a slow machine).
+            For i As Integer = 1 To 3000
                 If IO.File.Exists(port) Then Exit For
                 Threading.Thread.Sleep(20)
             Next

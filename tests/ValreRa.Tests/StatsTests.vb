@@ -208,18 +208,20 @@ Public Class StatsTests
         Return IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
     End Function
 
-    ''' <summary>Waits for a PDF newer than since and returns the share of dark pixels on its first page.</summary>
+    ''' <summary>
+    ''' Waits for a whole PDF (its %%EOF written) newer than since and returns the share of dark
+    ''' pixels on its first page.
+    ''' </summary>
     Private Shared Function printedInk(ByVal since As Date) As Double
         Dim pdf As IO.FileInfo = Nothing
-        Dim deadline = Now.AddSeconds(30)
-        While pdf Is Nothing AndAlso Now < deadline
+        Dim deadline = Now.AddMinutes(2)
+        While (pdf Is Nothing OrElse Not IO.File.ReadAllText(pdf.FullName).TrimEnd().EndsWith("%%EOF")) AndAlso Now < deadline
             Threading.Thread.Sleep(300)
             If IO.Directory.Exists(pdfFolder()) Then
                 pdf = New IO.DirectoryInfo(pdfFolder()).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= since AndAlso f.Length > 0).OrderBy(Function(f) f.LastWriteTime).LastOrDefault()
             End If
         End While
         Assert.True(pdf IsNot Nothing, "no PDF printed")
-        Threading.Thread.Sleep(500)
         Dim png = IO.Path.Combine(IO.Path.GetTempPath(), "valrera-stats-page")
         Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftoppm", String.Format("-r 30 -f 1 -l 1 -singlefile -png ""{0}"" ""{1}""", pdf.FullName, png)) With {.UseShellExecute = False})
             p.WaitForExit()
