@@ -512,11 +512,7 @@ Public Class AnalyseTests
         Dim anim = Application.OpenForms.OfType(Of frmAnimation).Single()
         ctl(Of Button)(anim, "cmdRun").PerformClick()
         ' It runs until the marker has moved (or a minute, for a machine that is very slow).
-        Dim until As Date = Now.AddMinutes(1)
-        While an.mapLocation <= 0 AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
+        waitFor(Function() an.mapLocation > 0, 60)
         ctl(Of Button)(anim, "cmdRun").PerformClick()
         ' The marker has moved along the route.
         Assert.True(an.mapLocation > 0)
@@ -579,11 +575,7 @@ Public Class AnalyseTests
             ctl(Of TrackBar)(anim, "tbSpeed").Value = 5
             click(anim, "tbSpeed_Scroll")
             ctl(Of Button)(anim, "cmdRun").PerformClick()
-            Dim until As Date = Now.AddMinutes(1)
-            While ctl(Of Button)(anim, "cmdRun").Text <> "Run Animation" AndAlso Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
+            waitFor(Function() ctl(Of Button)(anim, "cmdRun").Text = "Run Animation", 60)
             Assert.Equal(reds.localBinData(299).distanceSoFar * 1.85318, CDbl(rows(0).Cells("distance").Value), 3)
             Assert.Equal(CDbl(reds.localBinData(299).skiedVerticalSoFar), CDbl(rows(0).Cells("vertical").Value), 3)
             ' The shorter route stays at its last record reached, record 90.

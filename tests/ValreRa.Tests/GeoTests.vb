@@ -484,15 +484,6 @@ Public Class GeoTests
         End Get
     End Property
 
-    ''' <summary>Pumps messages until cond holds (or a minute, for a machine that is very slow).</summary>
-    Private Shared Sub waitUntil(ByVal cond As Func(Of Boolean))
-        Dim until As Date = Now.AddMinutes(1)
-        Do Until cond() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-    End Sub
-
     ''' <summary>
     ''' Pauses the player, lets the route timer follow the position, and checks that the record
     ''' shown is the first one not earlier than the route time of the player's position.
@@ -513,7 +504,7 @@ Public Class GeoTests
         Try
             Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
             ' Opening the video plays it; the route record follows the play clock.
-            waitUntil(Function() player.Ctlcontrols.currentPosition >= 1)
+            waitFor(Function() player.Ctlcontrols.currentPosition >= 1, 60)
             Dim record As Integer = pausedRecord(frm, player)
             Dim paused As Double = player.Ctlcontrols.currentPosition
             ' Paused, the clock and the record stay.
@@ -522,7 +513,7 @@ Public Class GeoTests
             Assert.Equal(record, CInt(field(frm, "record")))
             ' Played on, the record moves on with the position.
             player.Ctlcontrols.play()
-            waitUntil(Function() player.Ctlcontrols.currentPosition >= paused + 1)
+            waitFor(Function() player.Ctlcontrols.currentPosition >= paused + 1, 60)
             Assert.True(pausedRecord(frm, player) > record)
             ' Sync: the record chosen in frmHedCamSync becomes the route position.
             withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"),

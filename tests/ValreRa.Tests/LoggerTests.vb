@@ -40,16 +40,6 @@ Public Class LoggerTests
 
     ' ---------------------------------------------------------------- helpers
 
-    ''' <summary>Pumps messages until cond holds or the time runs out; returns cond.</summary>
-    Private Shared Function waitFor(ByVal cond As Func(Of Boolean), ByVal seconds As Double) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do Until cond()
-            If Now > until Then Return cond()
-            Application.DoEvents()
-            Thread.Sleep(10)
-        Loop
-        Return True
-    End Function
 
     ''' <summary>A private control of a form (VB keeps a WithEvents control in the field _name).</summary>
     Private Shared Function ctl(Of T)(ByVal owner As Object, ByVal name As String) As T

@@ -266,10 +266,7 @@ Public Class MiscTests
             Dim an As frmAnalyse = sf.globalAnalyseCollection.Cast(Of frmAnalyse)().Last()
             Assert.True(an.Visible)
             ' socat makes the pseudo terminal's link (a minute at most on a slow machine).
-            For i As Integer = 1 To 3000
-                If IO.File.Exists(port) Then Exit For
-                Threading.Thread.Sleep(20)
-            Next
+            waitFor(Function() IO.File.Exists(port), 60)
             sf.m_CommPort.open(port, 115200)
             Assert.True(sf.m_CommPort.isOpen())
             Dim parser As Threading.Thread = CType(field(sf.m_CommPort, "hDataReceicedTask"), Threading.Thread)
