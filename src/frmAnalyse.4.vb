@@ -286,8 +286,8 @@ Partial Public Class frmAnalyse
                         .topSpeedDown = 0
                         .topSpeedFlat = 0
                         firstDateTime = Date.MinValue
-                        lastDateTime = localBinData(0).dates
-                        prevDateTime = localBinData(0).dates
+                        lastDateTime = .localBinData(0).dates
+                        prevDateTime = .localBinData(0).dates
                         .wholeDistance = 0
                         .maxLatGforce = 0
                         .maxAccellGforce = 0

@@ -398,12 +398,8 @@ Partial Public Class frmAnalyse
         zoomOut()
     End Sub
 
-    ''' <summary>
-    ''' The wheel zooms in (away from the user) or out; frmGErender passes its wheel here. Under Mono
-    ''' the wheel goes to the focused tab control and not on to the form; handled there, it goes no further.
-    ''' </summary>
-    Friend Sub frmAnalyse_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel, tbAnalyse.MouseWheel, tcDetails.MouseWheel
-        If TypeOf e Is HandledMouseEventArgs Then CType(e, HandledMouseEventArgs).Handled = True
+    ''' <summary>The wheel zooms in (away from the user) or out; frmGErender passes its wheel here.</summary>
+    Friend Sub frmAnalyse_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If e.Delta > 0 Then
             zoomIn()
         ElseIf e.Delta < 0 Then
