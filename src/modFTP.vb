@@ -173,10 +173,10 @@ Module modFTP
             request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
             request.Credentials = New System.Net.NetworkCredential(ftpUsername, ftpPassword)
             ' Copy the contents of the file to the request stream.
-            request.ContentLength = validationData.Length
-            Dim requestStream As System.IO.Stream = request.GetRequestStream()
             data = System.Text.Encoding.UTF8.GetBytes(validationData)
-            requestStream.Write(data, 0, validationData.Length)
+            request.ContentLength = data.Length
+            Dim requestStream As System.IO.Stream = request.GetRequestStream()
+            requestStream.Write(data, 0, data.Length)
             requestStream.Close()
             resp = request.GetResponse()
             If consoleDebug Then Console.WriteLine("Activation data written, status {0}", resp.StatusDescription)
@@ -388,10 +388,10 @@ Module modFTP
             request.Credentials = New System.Net.NetworkCredential(ftpUsername, ftpPassword)
 
             ' Copy the contents of the file to the request stream.
-            request.ContentLength = installdata.Length
-            Dim requestStream As System.IO.Stream = request.GetRequestStream()
             data = System.Text.Encoding.UTF8.GetBytes(installdata)
-            requestStream.Write(data, 0, installdata.Length)
+            request.ContentLength = data.Length
+            Dim requestStream As System.IO.Stream = request.GetRequestStream()
+            requestStream.Write(data, 0, data.Length)
             requestStream.Close()
 
             resp = request.GetResponse
@@ -433,10 +433,10 @@ Module modFTP
             request.Credentials = New System.Net.NetworkCredential(ftpUsername, ftpPassword)
 
             ' Copy the contents of the file to the request stream.
-            request.ContentLength = usagedata.Length
-            Dim requestStream As System.IO.Stream = request.GetRequestStream()
             data = System.Text.Encoding.UTF8.GetBytes(usagedata)
-            requestStream.Write(data, 0, usagedata.Length)
+            request.ContentLength = data.Length
+            Dim requestStream As System.IO.Stream = request.GetRequestStream()
+            requestStream.Write(data, 0, data.Length)
             requestStream.Close()
 
             resp = request.GetResponse
@@ -473,10 +473,10 @@ Module modFTP
             request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
             request.Credentials = New System.Net.NetworkCredential(ftpUsername, ftpPassword)
             ' Copy the contents of the file to the request stream.
-            request.ContentLength = text.Length
-            Dim requestStream As System.IO.Stream = request.GetRequestStream()
             data = System.Text.Encoding.UTF8.GetBytes(text)
-            requestStream.Write(data, 0, text.Length)
+            request.ContentLength = data.Length
+            Dim requestStream As System.IO.Stream = request.GetRequestStream()
+            requestStream.Write(data, 0, data.Length)
             requestStream.Close()
 
             Dim resp As System.Net.FtpWebResponse = request.GetResponse
