@@ -209,6 +209,7 @@ Public Class frmHedCamExport
                                 caller.caller.m_analyse.newRoute = False
                             End If
                             caller.caller.m_analyse.mapLocation = recordCnt
+                            g.Clear(Color.LightGray)
                             caller.caller.m_analyse.multiRoute(g, bm.Width - 2, bm.Height - 2, 0, New Point(0, 0))
                             caller.caller.m_analyse.useOldRoutePicMap = True
 
