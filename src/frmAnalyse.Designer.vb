@@ -902,7 +902,7 @@ Partial Class frmAnalyse
         '
         Me.lblFileHeader.Location = New System.Drawing.Point(33, 31)
         Me.lblFileHeader.Name = "lblFileHeader"
-        Me.lblFileHeader.Size = New System.Drawing.Size(120, 13)
+        Me.lblFileHeader.Size = New System.Drawing.Size(120, 14)
         Me.lblFileHeader.TabIndex = 3
         Me.lblFileHeader.Text = "Filename"
         Me.lblFileHeader.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -911,7 +911,7 @@ Partial Class frmAnalyse
         '
         Me.Label2.Location = New System.Drawing.Point(183, 31)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(97, 13)
+        Me.Label2.Size = New System.Drawing.Size(97, 14)
         Me.Label2.TabIndex = 5
         Me.Label2.Text = "Total Distance"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1448,7 +1448,7 @@ Partial Class frmAnalyse
         Me.lblUserDesc4.ForeColor = System.Drawing.Color.White
         Me.lblUserDesc4.Location = New System.Drawing.Point(3, 15)
         Me.lblUserDesc4.Name = "lblUserDesc4"
-        Me.lblUserDesc4.Size = New System.Drawing.Size(201, 16)
+        Me.lblUserDesc4.Size = New System.Drawing.Size(201, 17)
         Me.lblUserDesc4.TabIndex = 7
         Me.lblUserDesc4.Text = "User Description"
         Me.lblUserDesc4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1486,7 +1486,7 @@ Partial Class frmAnalyse
         Me.lblUserDesc3.ForeColor = System.Drawing.Color.White
         Me.lblUserDesc3.Location = New System.Drawing.Point(3, 15)
         Me.lblUserDesc3.Name = "lblUserDesc3"
-        Me.lblUserDesc3.Size = New System.Drawing.Size(201, 16)
+        Me.lblUserDesc3.Size = New System.Drawing.Size(201, 17)
         Me.lblUserDesc3.TabIndex = 7
         Me.lblUserDesc3.Text = "User Description"
         Me.lblUserDesc3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1524,7 +1524,7 @@ Partial Class frmAnalyse
         Me.lblUserDesc2.ForeColor = System.Drawing.Color.White
         Me.lblUserDesc2.Location = New System.Drawing.Point(3, 15)
         Me.lblUserDesc2.Name = "lblUserDesc2"
-        Me.lblUserDesc2.Size = New System.Drawing.Size(201, 16)
+        Me.lblUserDesc2.Size = New System.Drawing.Size(201, 17)
         Me.lblUserDesc2.TabIndex = 7
         Me.lblUserDesc2.Text = "User Description"
         Me.lblUserDesc2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1562,7 +1562,7 @@ Partial Class frmAnalyse
         Me.lblUserDesc1.ForeColor = System.Drawing.Color.White
         Me.lblUserDesc1.Location = New System.Drawing.Point(3, 15)
         Me.lblUserDesc1.Name = "lblUserDesc1"
-        Me.lblUserDesc1.Size = New System.Drawing.Size(201, 16)
+        Me.lblUserDesc1.Size = New System.Drawing.Size(201, 17)
         Me.lblUserDesc1.TabIndex = 7
         Me.lblUserDesc1.Text = "User Description"
         Me.lblUserDesc1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1734,7 +1734,7 @@ Partial Class frmAnalyse
         Me.lblLifts.Location = New System.Drawing.Point(49, 43)
         Me.lblLifts.Margin = New System.Windows.Forms.Padding(0)
         Me.lblLifts.Name = "lblLifts"
-        Me.lblLifts.Size = New System.Drawing.Size(30, 13)
+        Me.lblLifts.Size = New System.Drawing.Size(30, 14)
         Me.lblLifts.TabIndex = 11
         Me.lblLifts.Text = "0"
         Me.lblLifts.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1948,7 +1948,7 @@ Partial Class frmAnalyse
         Me.lblFlatDist.Location = New System.Drawing.Point(31, 41)
         Me.lblFlatDist.Margin = New System.Windows.Forms.Padding(0)
         Me.lblFlatDist.Name = "lblFlatDist"
-        Me.lblFlatDist.Size = New System.Drawing.Size(42, 13)
+        Me.lblFlatDist.Size = New System.Drawing.Size(42, 14)
         Me.lblFlatDist.TabIndex = 13
         Me.lblFlatDist.Text = "0.0"
         Me.lblFlatDist.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2029,7 +2029,7 @@ Partial Class frmAnalyse
         Me.lblFlatSpdAv.Location = New System.Drawing.Point(57, 99)
         Me.lblFlatSpdAv.Margin = New System.Windows.Forms.Padding(0)
         Me.lblFlatSpdAv.Name = "lblFlatSpdAv"
-        Me.lblFlatSpdAv.Size = New System.Drawing.Size(38, 13)
+        Me.lblFlatSpdAv.Size = New System.Drawing.Size(38, 14)
         Me.lblFlatSpdAv.TabIndex = 19
         Me.lblFlatSpdAv.Text = "0.0"
         Me.lblFlatSpdAv.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2098,7 +2098,7 @@ Partial Class frmAnalyse
         Me.lblTotalSpdAv.Location = New System.Drawing.Point(57, 112)
         Me.lblTotalSpdAv.Margin = New System.Windows.Forms.Padding(0)
         Me.lblTotalSpdAv.Name = "lblTotalSpdAv"
-        Me.lblTotalSpdAv.Size = New System.Drawing.Size(38, 13)
+        Me.lblTotalSpdAv.Size = New System.Drawing.Size(38, 14)
         Me.lblTotalSpdAv.TabIndex = 13
         Me.lblTotalSpdAv.Text = "0.0"
         Me.lblTotalSpdAv.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2143,7 +2143,7 @@ Partial Class frmAnalyse
         Me.lblUpSpdAv.Location = New System.Drawing.Point(57, 43)
         Me.lblUpSpdAv.Margin = New System.Windows.Forms.Padding(0)
         Me.lblUpSpdAv.Name = "lblUpSpdAv"
-        Me.lblUpSpdAv.Size = New System.Drawing.Size(38, 13)
+        Me.lblUpSpdAv.Size = New System.Drawing.Size(38, 14)
         Me.lblUpSpdAv.TabIndex = 11
         Me.lblUpSpdAv.Text = "0.0"
         Me.lblUpSpdAv.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2214,7 +2214,7 @@ Partial Class frmAnalyse
         Me.lblDnSpdAv.Location = New System.Drawing.Point(34, 41)
         Me.lblDnSpdAv.Margin = New System.Windows.Forms.Padding(0)
         Me.lblDnSpdAv.Name = "lblDnSpdAv"
-        Me.lblDnSpdAv.Size = New System.Drawing.Size(40, 13)
+        Me.lblDnSpdAv.Size = New System.Drawing.Size(40, 14)
         Me.lblDnSpdAv.TabIndex = 11
         Me.lblDnSpdAv.Text = "0.0"
         Me.lblDnSpdAv.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2273,7 +2273,7 @@ Partial Class frmAnalyse
         Me.Label3.ForeColor = System.Drawing.Color.White
         Me.Label3.Location = New System.Drawing.Point(3, 3)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(206, 16)
+        Me.Label3.Size = New System.Drawing.Size(206, 17)
         Me.Label3.TabIndex = 0
         Me.Label3.Text = "Route Summary"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.TopCenter

@@ -204,7 +204,7 @@ Partial Class frmDuplicateImages
         Me.lblMatchTxt.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.lblMatchTxt.Location = New System.Drawing.Point(106, 680)
         Me.lblMatchTxt.Name = "lblMatchTxt"
-        Me.lblMatchTxt.Size = New System.Drawing.Size(88, 13)
+        Me.lblMatchTxt.Size = New System.Drawing.Size(88, 14)
         Me.lblMatchTxt.TabIndex = 9
         Me.lblMatchTxt.Text = "0"
         Me.lblMatchTxt.TextAlign = System.Drawing.ContentAlignment.MiddleLeft

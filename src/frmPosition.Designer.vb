@@ -426,7 +426,7 @@ Partial Class frmPosition
         '
         Me.lblMSL.Location = New System.Drawing.Point(9, 199)
         Me.lblMSL.Name = "lblMSL"
-        Me.lblMSL.Size = New System.Drawing.Size(136, 13)
+        Me.lblMSL.Size = New System.Drawing.Size(136, 14)
         Me.lblMSL.TabIndex = 29
         Me.lblMSL.Text = "Altitude Mode = MSL"
         Me.lblMSL.TextAlign = System.Drawing.ContentAlignment.MiddleRight
