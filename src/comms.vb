@@ -553,7 +553,6 @@ validNMEAstring:
                     Loop
                     noCommsTimer = 5
                 End If
-                Application.DoEvents()
             Catch ex As Exception
                 MessageBox.Show("Error occured while parsing serial data string" & vbCrLf & ex.Message, "Serial parser error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' A parse error drops every chunk still queued, but the partial text in rBuff is
