@@ -30,9 +30,9 @@ Public Class AnalyseTests
     ''' A ski day of 300 records, one every 2 s: 100 down a slope (2 m lower and 0.0002 degrees
     ''' further north, 22 m, each record: 40 km/h), 100 up a lift (2 m higher, 11 m, 20 km/h),
     ''' 100 down again. The analyser takes it as the imports hand it over (addRoute). A shorter
-    ''' day has fewer records and drops further on each step down.
+    ''' day has fewer records and drops further on each step down; a later one starts later seconds on.
     ''' </summary>
-    Private Function makeRoute(Optional ByVal records As Integer = 300, Optional ByVal drop As Single = 2) As frmAnalyse
+    Private Function makeRoute(Optional ByVal records As Integer = 300, Optional ByVal drop As Single = 2, Optional ByVal later As Integer = 0) As frmAnalyse
         Dim an As New frmAnalyse(Nothing)
         opened.Add(an)
         Dim lat As Double = 46.0, alt As Single = 2000
@@ -40,7 +40,7 @@ Public Class AnalyseTests
         For i As Integer = 0 To records - 1
             Dim lift As Boolean = i >= 100 And i < 200
             initialiseBinDataRecord(an.binData(i))
-            an.binData(i).dates = start.AddSeconds(2 * i)
+            an.binData(i).dates = start.AddSeconds(later + 2 * i)
             an.binData(i).latitude = lat
             an.binData(i).longditude = 7.0
             an.binData(i).altitude = alt
@@ -200,6 +200,12 @@ Public Class AnalyseTests
             Assert.Equal(route.duration + route2.duration, multi.duration)
             ' The average slope down is taken over both routes' slopes.
             Assert.InRange(multi.downSlope, route2.downSlope + 0.001, route.downSlope - 0.001)
+            ' Routes added to an analyser that holds a later route of its own are each timed from their own start.
+            Dim holder = makeRoute(150, 4, 3600)
+            Dim own As TimeSpan = holder.duration
+            answerFile(fn)
+            click(holder, "mnuFileOpen_Click")
+            Assert.Equal(route.duration + own, holder.duration)
             IO.File.Delete(fn2)
         Finally
             frmMain.setEdition(publics.programType.ski, False)
@@ -549,7 +555,7 @@ Public Class AnalyseTests
     Public Sub ChallengeShowsTheTeamsDistancesAndUploadsThem(ByVal switch As String, ByVal uploaded As String)
         Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "ski-log data files")
         IO.Directory.CreateDirectory(folder)
-        IO.File.WriteAllLines(IO.Path.Combine(folder, "animation.txt"), {"2", "1001,Reds", "1002,Blues"})
+        IO.File.WriteAllLines(IO.Path.Combine(folder, "animation.txt"), {"2", "1001,Équipe Zürich Ålesund", "1002,Blues"})
         Assert.Equal(publics.programType.track, frmMain.editionFromArgs({"/Track", switch}))
         frmMain.setEdition(publics.programType.track, False)
         Try
@@ -568,7 +574,7 @@ Public Class AnalyseTests
             ctl(Of Button)(anim, "cmdShowDistance").PerformClick()
             Dim table = Application.OpenForms.OfType(Of frmAnimationDistance).Single()
             Dim rows = ctl(Of DataGridView)(table, "dgvStats").Rows
-            Assert.Equal({"Reds", "Blues"}, rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("team").Value)))
+            Assert.Equal({"Équipe Zürich Ålesund", "Blues"}, rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("team").Value)))
             Assert.Equal(switch = "/SWC", rows(0).Cells("vertical").Visible)
             ' The fastest run: 90 records a step, to record 299 (the end of the longer route).
             modFTP.websiteAvailable = True
@@ -582,11 +588,15 @@ Public Class AnalyseTests
             Assert.Equal(blues.localBinData(90).distanceSoFar * 1.85318, CDbl(rows(1).Cells("distance").Value), 3)
             Assert.True(CSng(rows(0).Cells("distance").Value) > CSng(rows(1).Cells("distance").Value))
             ctl(Of Button)(table, "cmdUpload").PerformClick()
-            Dim ftp As New Net.WebClient With {.Credentials = New Net.NetworkCredential(internet.ftpUsername, internet.ftpPassword)}
-            Dim lines = ftp.DownloadString(internet.ftpServer2 & uploaded).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            ' The upload arrives whole: the team name's UTF-8 bytes take no room from the end.
+            Dim ftp As New Net.WebClient With {.Credentials = New Net.NetworkCredential(internet.ftpUsername, internet.ftpPassword), .Encoding = System.Text.Encoding.UTF8}
+            Dim text As String = ftp.DownloadString(internet.ftpServer2 & uploaded)
+            Assert.EndsWith(vbLf, text)
+            Dim lines = text.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal("2", lines(0))
-            Assert.StartsWith("Reds, ", lines(1))
+            Assert.StartsWith("Équipe Zürich Ålesund, ", lines(1))
             Assert.StartsWith("Blues, ", lines(2))
+            Assert.Equal(CDbl(rows(1).Cells("vertical").Value), CDbl(lines(2).Split(","c)(2)), 1)
         Finally
             For Each f In Application.OpenForms.OfType(Of frmAnimation).ToList()
                 f.Close()

@@ -606,6 +606,23 @@ Public Class GeoTests
                 Assert.Equal("320,240", lines(0).Trim)
                 Assert.Equal(4.0, Double.Parse(lines(1), Globalization.CultureInfo.InvariantCulture), 1)
             End Using
+            ' The route inset (the light grey slot) shows the current position alone: as the marker
+            ' moves up the route, its dark pixels (the route and one marker) stay about as many.
+            Dim dark As New List(Of Integer)
+            Dim cols As IEnumerable(Of Integer) = Nothing, rows As IEnumerable(Of Integer) = Nothing
+            For Each t In {"0.5", "2", "3.5"}
+                Dim png As String = Path.Combine(dir, "f" & t & ".png")
+                Process.Start(New ProcessStartInfo("ffmpeg", "-v error -ss " & t & " -i """ & outFile & """ -frames:v 1 """ & png & """") With {.UseShellExecute = False}).WaitForExit()
+                Using bm As New Bitmap(png)
+                    Dim grey = Function(x As Integer, y As Integer) {bm.GetPixel(x, y).R, bm.GetPixel(x, y).G, bm.GetPixel(x, y).B}.All(Function(c) Math.Abs(c - 211) < 25)
+                    If cols Is Nothing Then
+                        cols = Enumerable.Range(0, bm.Width).Where(Function(x) Enumerable.Range(0, bm.Height).Count(Function(y) grey(x, y)) > 20).ToList()
+                        rows = Enumerable.Range(0, bm.Height).Where(Function(y) cols.Count(Function(x) grey(x, y)) > 20).ToList()
+                    End If
+                    dark.Add((From x In cols, y In rows Where bm.GetPixel(x, y).GetBrightness < 0.35).Count)
+                End Using
+            Next
+            Assert.All(dark, Sub(n) Assert.InRange(n, dark(0) * 0.8, dark(0) * 1.2))
             Assert.True(frm.Enabled)
         Finally
             closeForms()
