@@ -435,27 +435,49 @@ Public Class GeoTests
         Assert.Equal(0.0, getGeoFromString(""))
     End Sub
 
+    ''' <summary>
+    ''' Duplicate Images opens from the Google Earth tour's Video group, which only the /Video switch
+    ''' shows. The tour form is opened as the analyser's Google Earth Tour opens it.
+    ''' </summary>
     <Fact>
-    Public Sub DuplicateImagesFindsCopiesAndDeletesTheTickedOne()
+    Public Sub DuplicateImagesFromTheTourFindsCopiesAndDeletesTheTickedOne()
         Dim a As String = makeJpeg("a.jpg", Color.Blue)
         File.Copy(a, Path.Combine(dir, "b.jpg"))
         makeJpeg("c.jpg", Color.Green)
-        Dim frm As New frmDuplicateImages()
+        Dim an As New frmAnalyse(Nothing)
+        Dim pair As String() = Nothing
+        Dim rowsAfter As Integer = -1
         Try
-            frm.Show()
-            DirectCast(field(frm, "_txtSource"), TextBox).Text = dir
-            callPrivate(frm, "cmdCompare_Click")
-            Dim dgv As DataGridView = field(frm, "_dgv1")
-            Assert.Equal(1, dgv.RowCount)
-            Dim pair = {CStr(dgv.Rows(0).Cells("Image1").Value), CStr(dgv.Rows(0).Cells("Image2").Value)}
+            For Each switches In {({"/Ski"}), ({"/Ski", "/Video"})}
+                sf.video = False
+                frmMain.editionFromArgs(switches)
+                Dim gex As frmGEapi = New frmGEapi(an)
+                gex.thisFrm = gex
+                gex.Show()
+                Assert.Equal(switches.Length = 2, DirectCast(field(gex, "_gbVideo"), GroupBox).Visible)
+            Next
+            Dim tour As frmGEapi = Application.OpenForms.OfType(Of frmGEapi).Last()
+            withDialogs(Sub() DirectCast(field(tour, "_cmdDuplicates"), Button).PerformClick(),
+                        dialogOf(Of frmDuplicateImages)(Sub(d)
+                                                            DirectCast(field(d, "_txtSource"), TextBox).Text = dir
+                                                            callPrivate(d, "cmdCompare_Click")
+                                                            Dim dgv As DataGridView = field(d, "_dgv1")
+                                                            Assert.Equal(1, dgv.RowCount)
+                                                            pair = {CStr(dgv.Rows(0).Cells("Image1").Value), CStr(dgv.Rows(0).Cells("Image2").Value)}
+                                                            dgv.Rows(0).Cells("cb2").Value = True
+                                                            callPrivate(d, "cmdDelete_Click")
+                                                            rowsAfter = dgv.RowCount
+                                                            d.Close()
+                                                        End Sub),
+                        messageBox("Yes"))
             Assert.Equal({"a.jpg", "b.jpg"}, pair.Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n))
-            dgv.Rows(0).Cells("cb2").Value = True
-            withDialogs(Sub() callPrivate(frm, "cmdDelete_Click"), messageBox("Yes"))
             Assert.False(File.Exists(pair(1)))
             Assert.True(File.Exists(pair(0)))
-            Assert.Equal(0, dgv.RowCount)
+            Assert.Equal(0, rowsAfter)
         Finally
+            sf.video = False
             closeForms()
+            an.Dispose()
         End Try
     End Sub
 #End Region

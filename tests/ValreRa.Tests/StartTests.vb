@@ -75,6 +75,10 @@ Public Class StartTests
         Assert.Equal(publics.programType.bike, frmMain.editionFromArgs({"/Bike"}))
         Assert.Equal(publics.programType.track, frmMain.editionFromArgs({"/track"}))
         Assert.Equal(publics.programType.ski, frmMain.editionFromArgs(New String() {}))
+        Assert.False(sf.video)
+        Assert.Equal(publics.programType.ski, frmMain.editionFromArgs({"/Ski", "/Video"}))
+        Assert.True(sf.video)
+        sf.video = False
         Dim titles As New List(Of String)
         For Each ed In {publics.programType.ski, publics.programType.bike, publics.programType.track}
             frmMain.setEdition(ed, False)
