@@ -314,6 +314,16 @@ Public Class AnalyseTests
         Assert.NotEqual(0, modAnalyse.preferenceOptions And modAnalyse.preferances.routeSumary)
         an.Show()
         Application.DoEvents()
+        ' A description given in Trip Details lies inside the Summary page, which the Ski edition narrows.
+        answer(Of frmDetails)(Sub(d)
+                                  ctl(Of CheckBox)(d, "cbEnable1").Checked = True
+                                  ctl(Of TextBox)(d, "txtDesc1").Text = "Powder"
+                                  ctl(Of Button)(d, "cmdOK").PerformClick()
+                              End Sub)
+        click(an, "mnuSettingsDetails_Click")
+        Dim page = ctl(Of TabPage)(an, "Summary"), desc = ctl(Of Label)(an, "lblUserDesc1")
+        Dim r = page.RectangleToClient(desc.RectangleToScreen(desc.ClientRectangle))
+        Assert.True(desc.Visible AndAlso r.Left >= 0 AndAlso r.Right <= page.ClientSize.Width, r.ToString())
         Assert.Equal(Format(an.vDecending * 3.2808399200439453, "##,##0.0"), ctl(Of Label)(an, "lblDnVert").Text)
         Assert.EndsWith(" mi", an.lblDistance.Text)
         ' Copy Summary as CSV gives the same figures in the same units.
