@@ -553,16 +553,17 @@ Partial Public Class frmAnalyse
             End If
         End Try
     End Sub
-    ' The panels keep the 2 px left and 3 px right margins of their anchors; Mono does not
-    ' anchor a hidden panel, so it misses the page's narrowing in the Ski edition.
     Private Sub setupUserData()
         Dim uY As Integer = 308
+        ' The panels keep the 2 px left and 3 px right margins of their anchors; Mono does not
+        ' anchor a hidden panel, so it misses the page's narrowing in the Ski edition.
+        Dim uWidth As Integer = Summary.ClientSize.Width - 5
         If (userDataEnables And 1) <> 0 Then
             panUser1.Visible = True
             lblUserPan1.Text = userDataTitle(0)
             lblUserDesc1.Text = userDataDesc(0)
             If userDataTitle(0) = "" Then lblUserPan1.Text = getRegKeyS("userTitle0", "")
-            panUser1.Bounds = New Rectangle(2, uY, Summary.ClientSize.Width - 5, panUser1.Height)
+            panUser1.Bounds = New Rectangle(2, uY, uWidth, panUser1.Height)
             uY += 36
         Else
             panUser1.Visible = False
@@ -572,7 +573,7 @@ Partial Public Class frmAnalyse
             lblUserPan2.Text = userDataTitle(1)
             lblUserDesc2.Text = userDataDesc(1)
             If userDataTitle(1) = "" Then lblUserPan2.Text = getRegKeyS("userTitle1", "")
-            panUser2.Bounds = New Rectangle(2, uY, Summary.ClientSize.Width - 5, panUser2.Height)
+            panUser2.Bounds = New Rectangle(2, uY, uWidth, panUser2.Height)
             uY += 36
         Else
             panUser2.Visible = False
@@ -582,7 +583,7 @@ Partial Public Class frmAnalyse
             lblUserPan3.Text = userDataTitle(2)
             lblUserDesc3.Text = userDataDesc(2)
             If userDataTitle(2) = "" Then lblUserPan3.Text = getRegKeyS("userTitle2", "")
-            panUser3.Bounds = New Rectangle(2, uY, Summary.ClientSize.Width - 5, panUser3.Height)
+            panUser3.Bounds = New Rectangle(2, uY, uWidth, panUser3.Height)
             uY += 36
         Else
             panUser3.Visible = False
@@ -592,7 +593,7 @@ Partial Public Class frmAnalyse
             lblUserPan4.Text = userDataTitle(3)
             lblUserDesc4.Text = userDataDesc(3)
             If userDataTitle(3) = "" Then lblUserPan4.Text = getRegKeyS("userTitle3", "")
-            panUser4.Bounds = New Rectangle(2, uY, Summary.ClientSize.Width - 5, panUser4.Height)
+            panUser4.Bounds = New Rectangle(2, uY, uWidth, panUser4.Height)
             uY += 36
         Else
             panUser4.Visible = False
