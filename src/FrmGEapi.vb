@@ -198,9 +198,9 @@ Public Class frmGEapi
             ' line.
             Select Case type
                 Case 0  'mouse down
-                    sb.Append(t1 & ": " & t1 & "; ")
-                    sb.Append(" screen x,y: " & t2 & "," & t3)
-                    sb.Append(" client x,y: " & t4 & "," & t5)
+                    sb.Append(t1 & ": " & t2 & "; ")
+                    sb.Append(" screen x,y: " & t3 & "," & t4)
+                    sb.Append(" client x,y: " & t5 & "," & t6)
                 Case 1  'mouse move
                     sb.Append(" screen x,y: " & t1 & "," & t2)
                     sb.Append(" client x,y: " & t3 & "," & t4)
@@ -252,11 +252,14 @@ Public Class frmGEapi
             End If
             showSpeedAlt()
             ' The flag is set before the spinner is moved, so the ValueChanged this raises is not
-            ' sent back to the page as a seek. updateProgress(Integer) clears it again. If the
-            ' value does not change, no event fires and the flag stays set until the next change.
-            inhibitNudProgress = True
+            ' sent back to the page as a seek. updateProgress(Integer) clears it again. The
+            ' flag is set only when the value changes, since otherwise no event fires.
             ' Maps progress onto the spinner's 0 to 200 scale, e.g. 150 of 600 gives 50.
-            nudProgress.Value = CDbl(progress) / CDbl(total) * nudProgress.Maximum
+            Dim nudNew As Decimal = CDec(CDbl(progress) / CDbl(total) * nudProgress.Maximum)
+            If nudNew <> nudProgress.Value Then
+                inhibitNudProgress = True
+                nudProgress.Value = nudNew
+            End If
             If arrDates IsNot Nothing Then
                 ' Dates are shown only while progress is below the array's upper bound. The index
                 ' is shifted down by one when above zero, so progress 10 shows arrDates(9).
@@ -303,6 +306,7 @@ Public Class frmGEapi
     ''' </summary>
     Public Sub updateProgress(ByVal val As Integer)
         Static progressVal As Integer
+        Static nudProgressVal As Decimal
         Dim args(0) As Object
         Try
             If Not inhibitNudProgress Then
@@ -312,12 +316,13 @@ Public Class frmGEapi
                         ' progressChangeFinished.
                         updateOK = False
                         progressVal = val
+                        nudProgressVal = nudProgress.Value
                         args(0) = val
                         invoke_javascript("changePathIndex", args)
                     Else
                         ' While a seek is outstanding, the spinner is put back to the last value
                         ' sent. This re-raises ValueChanged, but the gate is still closed.
-                        nudProgress.Value = progressVal
+                        nudProgress.Value = nudProgressVal
                     End If
                 End If
             Else
@@ -358,6 +363,8 @@ Public Class frmGEapi
             e.Graphics.DrawString(lblProgress.Text, f, b, lblProgress.Width - z.Width - 5, 3)
         Catch ex As Exception
             HandleException(Me.Name, ex)
+        Finally
+            b.Dispose()
         End Try
     End Sub
 
@@ -703,8 +710,8 @@ Public Class frmGEapi
     Private Declare Sub keybd_event Lib "user32" _
         (ByVal bVk As Byte, _
         ByVal bScan As Byte, _
-        ByVal dwFlags As Long, _
-        ByVal dwExtraInfo As Long)
+        ByVal dwFlags As Integer, _
+        ByVal dwExtraInfo As IntPtr)
     Public Sub getImage()
         Static frmCount As UInt32 = 0
         If Not busy Then
@@ -737,17 +744,17 @@ Public Class frmGEapi
                 bm = Nothing
 
             Catch ex As Exception
-
+                HandleException(Me.Name, ex)
             Finally
                 ' Cleared in Finally, so a failed capture does not block later ones. Errors in the
-                ' Catch above are discarded.
+                ' Catch above are reported.
                 busy = False
             End Try
         End If
     End Sub
     Private Sub backgroundSub()
         ' Only the key-down is sent, with scan code 1.
-        keybd_event(VK_SNAPSHOT, 1, 0&, 0&)
+        keybd_event(VK_SNAPSHOT, 1, 0, IntPtr.Zero)
     End Sub
     Private Sub cmdTakePicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTakePicture.Click
         Dim map As Bitmap
@@ -783,6 +790,9 @@ Public Class frmGEapi
         Catch ex As Exception
             HandleException(Me.Name, ex)
 
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If map IsNot Nothing Then map.Dispose()
         End Try
     End Sub
     Private Sub cmdDuplicates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDuplicates.Click
