@@ -42,7 +42,14 @@ Public Class classGBF2KMZpoints
 
             fn = My.Computer.FileSystem.SpecialDirectories.Temp & "\ValreRaRoute.kml"
             title = "GBF to KMZ points"
-            KMZpoints(fn, title)
+            If Not KMZpoints(fn, title) Then
+                zip.Dispose()
+                For Each fn In fNames
+                    My.Computer.FileSystem.DeleteFile(fn)
+                Next
+                zipFN = ""
+                Return zipFN
+            End If
 
             ' The KML goes at the archive root, beside the icons folder its styles point into.
             zip.AddFile(fn, "")
@@ -227,9 +234,9 @@ Public Class classGBF2KMZpoints
             For Each an As frmAnalyse In mAnalyse.routeCollection
                 If an.displayed = True Then
 
-                    ' kmSelected and filteredSelected are not set in this loop. They keep the
-                    ' values of the last displayed route from the loop above, and the speed track
-                    ' below also uses them.
+                    ' convertSpeed and getAlt read these fields, so they are set per route here too.
+                    filteredSelected = an.mnuViewFilter.Checked
+                    kmSelected = an.mnuViewKm.Checked
                     For x = 0 To (an.localRecords - 1)
                         LL = ("\t\t\t<Placemark>".Replace("\t", vbTab) & vbCrLf)
                         If x = 0 Then
@@ -280,6 +287,7 @@ Public Class classGBF2KMZpoints
             Dim c1 As Long
             For Each an As frmAnalyse In mAnalyse.routeCollection
                 If an.displayed = True Then
+                    filteredSelected = an.mnuViewFilter.Checked
                     For x = 0 To (an.localRecords - 1)
                         LL = ""
                         ' A segment placemark is opened only after the previous one was closed,
