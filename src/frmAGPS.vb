@@ -168,7 +168,7 @@ Public Class frmAGPS
         Dim rc As Boolean
         Dim readcount As Integer
         Dim reqFTP As FtpWebRequest
-        Dim response As FtpWebResponse
+        Dim response As FtpWebResponse = Nothing
         Dim reader As Stream
         Dim totalLen As Integer = 0
 
@@ -198,6 +198,8 @@ Public Class frmAGPS
         Catch ex As Exception
             MessageBox.Show("Failed to get EPO file from FTP server" + vbCrLf + ex.Message, "FTP Transfer error", _
 MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
     Dim SATinfo() As Byte
@@ -220,6 +222,7 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
                 blockCnt = 0
             Else
                 lblStatus.Text = "Failed to retrieve EPO data from FTP server"
+                Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
             publics.HandleException(Me.Name, ex)
