@@ -268,9 +268,10 @@ Partial Public Class frmAnalyse
                     writeMultiGPXfile(Me, fileSave.FileName, fn, Me)
                 End If
             End If
-            fileSave.Dispose()
         Catch ex As Exception
             HandleException(Me.Name, ex)
+        Finally
+            fileSave.Dispose()
         End Try
     End Sub
 
