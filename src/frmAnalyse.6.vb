@@ -104,7 +104,7 @@ Partial Public Class frmAnalyse
                     ' The distance factors differ from the speed factors, so top speeds use multv
                     ' while distances and averages use multd. Do not swap them. multa converts
                     ' metres to feet and multv converts km to miles.
-                    multd = 1.85318 : multa = 1 : multv = 1
+                    multd = 1.852 : multa = 1 : multv = 1
                 Else ' show miles
                     multd = 1.150779448023543 : multa = 3.2808399200439453 : multv = 0.621371192237334
                 End If
