@@ -266,7 +266,10 @@ Partial Public Class frmAnalyse
             ' default.
             defaultTrace = frm.dTrace
             frm.Close()
+            frm.Dispose()
             frm = Nothing
+        Else
+            frm.Dispose()
         End If
     End Sub
     Private Sub mnuTraceRemoveTrace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTraceRemoveTrace.Click
