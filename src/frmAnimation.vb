@@ -186,6 +186,7 @@ Public Class frmAnimation
                 initialiseStartLbls(loc)
             Else
                 tbDate.Value = tbDate.Minimum
+                initialiseStartLbls(tbDate.Value)
                 loc = tbDate.Maximum
                 cmdRun.Text = "Run Animation"
                 Timer1.Enabled = False
