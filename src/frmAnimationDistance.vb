@@ -57,6 +57,7 @@ Public Class frmAnimationDistance
                 Dim splitted() As String
                 Dim idx As Short = 0
                 FileOpen(1, My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ski-log data files\" & "animation.txt", OpenMode.Input)
+                Try
 
                 line = LineInput(1)    'first line is the amount of transmitters
                 numTeams = CShort(line)
@@ -74,7 +75,11 @@ Public Class frmAnimationDistance
                         Exit While
                     End If
                 End While
-                FileClose(1)
+                Catch ex As Exception
+                    HandleException(Me.Name, ex)
+                Finally
+                    FileClose(1)
+                End Try
             End If
 
             dgvStats.RowCount = teams
@@ -94,7 +99,7 @@ Public Class frmAnimationDistance
                 dgvStats.Rows.Item(x).Cells("idx").Value = index(x)    'store the index numbers
                 dgvStats.Rows.Item(x).Cells("distance").Value = 0.0
                 dgvStats.Rows.Item(x).Cells("vertical").Value = 0.0
-                dgvStats.Rows.Item(x).Cells("graphic").Value = redImage
+                dgvStats.Rows.Item(x).Cells("graphic").Value = New Bitmap(redImage)
                 For y As Short = 0 To UBound(teamName)
                     If Not teamName(y) Is Nothing Then
                         If teamName(y).serial = serials(x) Then
@@ -131,6 +136,13 @@ Public Class frmAnimationDistance
         End Try
     End Sub
 
+    Private Function compareCells(ByVal a As Object, ByVal b As Object) As Integer
+        If IsNumeric(a) AndAlso IsNumeric(b) Then Return CSng(a).CompareTo(CSng(b))
+        If IsNumeric(a) Then Return -1
+        If IsNumeric(b) Then Return 1
+        Return String.Compare(CStr(a), CStr(b))
+    End Function
+
     Private ascend As Short
     Private previousColumn As DataGridViewColumn
     Private currentColumn As DataGridViewColumn
@@ -152,11 +164,11 @@ Public Class frmAnimationDistance
                         For x = 0 To teams - 2
                             For y = 0 To j - 1
                                 If ascend = 0 Then
-                                    If CSng(dgvStats.Rows.Item(y).Cells(e.ColumnIndex).Value) > CSng(dgvStats.Rows.Item(y + 1).Cells(e.ColumnIndex).Value) Then
+                                    If compareCells(dgvStats.Rows.Item(y).Cells(e.ColumnIndex).Value, dgvStats.Rows.Item(y + 1).Cells(e.ColumnIndex).Value) > 0 Then
                                         swapIt(y)
                                     End If
                                 Else
-                                    If CSng(dgvStats.Rows.Item(y).Cells(e.ColumnIndex).Value) < CSng(dgvStats.Rows.Item(y + 1).Cells(e.ColumnIndex).Value) Then
+                                    If compareCells(dgvStats.Rows.Item(y).Cells(e.ColumnIndex).Value, dgvStats.Rows.Item(y + 1).Cells(e.ColumnIndex).Value) < 0 Then
                                         swapIt(y)
                                     End If
                                 End If
@@ -185,6 +197,7 @@ Public Class frmAnimationDistance
         Dim j() As Integer
         Dim redImage As Bitmap
         Dim drawer As Graphics
+        Dim oldImage As Image
 
         Try
             ReDim j(scores.Length)       'keeps track of which element to look at next
@@ -206,7 +219,10 @@ Public Class frmAnimationDistance
                         drawer = Graphics.FromImage(redImage)
                         'draw the bar for this score
                         drawer.FillRectangle(Brushes.Blue, 0, 0, redImage.Width, redImage.Height)
+                        drawer.Dispose()
+                        oldImage = TryCast(dgvStats.Rows.Item(y).Cells("graphic").Value, Image)
                         dgvStats.Rows.Item(y).Cells("graphic").Value = redImage
+                        If oldImage IsNot Nothing Then oldImage.Dispose()
                         ' Only the first matching row is updated.
                         Exit For
                     End If
