@@ -121,7 +121,7 @@ Public Class frmColourPicker
         upGoogle = Color.Red
         downGoogle = Color.Green
         flatGoogle = Color.Blue
-        lwGoogle = 1
+        lwGoogle = 2
 
         lblUpDirect.BackColor = upDirect
         lblDownDirect.BackColor = downDirect
@@ -133,6 +133,7 @@ Public Class frmColourPicker
         ' and sets changed.
         nudDirect.Value = 1
         nudGoogle.Value = 2
+        changed = True
 
     End Sub
 
