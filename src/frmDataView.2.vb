@@ -26,8 +26,13 @@ Partial Public Class frmDataView
             If My.Computer.FileSystem.FileExists(widFn) Then
                 fn = FreeFile()
                 FileOpen(fn, widFn, OpenMode.Binary, OpenAccess.Read)
-                FileGet(fn, wArray, , True)
-                FileClose(fn)
+                Try
+                    FileGet(fn, wArray, , True)
+                Catch ex As Exception
+                    ReDim wArray(1)
+                Finally
+                    FileClose(fn)
+                End Try
                 ' The loop stops before the last two entries. When it ends, clHeading points at
                 ' the window-width entry and clHeading + 1 at the height entry.
                 For clHeading = 0 To UBound(wArray) - 2
@@ -104,6 +109,7 @@ Partial Public Class frmDataView
                     Case DialogResult.Ignore
                     Case DialogResult.Yes
                         fileSaveNewVersion()
+                        If changed Then resp = DialogResult.Cancel
                     Case DialogResult.No
                     Case Else
 
@@ -399,8 +405,9 @@ Partial Public Class frmDataView
             For Each st In statsColl
                 st.serialaise(bw)
             Next
-            ' This does not clear changed. Only fileSaveNewVersion does that.
+            ' Clears changed once the data has been written.
             mnuFileSave.Enabled = False
+            changed = False
         Catch ex As Exception
             ' The exception is rethrown, so the caller must handle save failures.
             Throw ex
@@ -477,7 +484,11 @@ Partial Public Class frmDataView
     End Sub
 
     Private Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click
-        fileSaveSub(openFn)
+        Try
+            fileSaveSub(openFn)
+        Catch ex As Exception
+            HandleException(Me.Name, ex)
+        End Try
     End Sub
 
     Private Sub mnuFileSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSaveAs.Click
@@ -528,7 +539,7 @@ Partial Public Class frmDataView
                 ' Returns Abort without setting alreadyOpen.
                 GoTo openFileSubExit
             End If
-            fs = New FileStream(fn, FileMode.Open)
+            fs = New FileStream(fn, FileMode.Open, FileAccess.Read)
             br = New BinaryReader(fs)
             fs.Seek(0, SeekOrigin.Begin)
             ' Old-format files begin with the column count as an Integer, whose low two bytes come
@@ -551,6 +562,9 @@ Partial Public Class frmDataView
         Catch ex As Exception
             HandleException(Me.Name, ex)
             ans = DialogResult.Abort
+        Finally
+            If br IsNot Nothing Then br.Close()
+            If fs IsNot Nothing Then fs.Close()
         End Try
 openFileSubExit:
         Return ans
