@@ -89,6 +89,10 @@ Partial Public Class frmDataView
             setAllPinkCells()
             mnuFileSave.Enabled = False
             mnuFileSaveAs.Enabled = True
+            If reAnalyse Then
+                mnuFileSave.Enabled = True
+                changed = True
+            End If
             enableTotals(mnuSettingsTotals.Checked)
             sf.main.addNewFileToMRU(fn)
             ' In this format the mismatch only raises the warning. mnuFileSave stays disabled.
@@ -229,6 +233,9 @@ Partial Public Class frmDataView
                         Case "maxDeccellGforce"
                             FileGetObject(fh, temp1)
                             dataStruct.maxDecellGforce = CSng(temp1)
+                        Case "serial"
+                            FileGetObject(fh, temp1)
+                            dataStruct.serial = temp1
                     End Select
                 Next
 
