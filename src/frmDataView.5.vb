@@ -142,6 +142,8 @@ Partial Public Class frmDataView
                 If IO.Path.IsPathRooted(fn) Then
                     filePath = fn
                     lastMD = My.Computer.FileSystem.GetFileInfo(fn).LastWriteTimeUtc
+                Else
+                    filePath = ""
                 End If
             Else
                 filePath = ""
