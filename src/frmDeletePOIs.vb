@@ -130,6 +130,7 @@ Public Class frmDeletePOIs
                     bdata(.idx).rcr = bdata(.idx).rcr And (Not 16384)
                     analyse.binData(bdata(.idx).actualRecord).rcr = analyse.binData(bdata(.idx).actualRecord).rcr And (Not 16384)
                     analyse.invalidateAllMap(True)
+                    analyse.changed = True
                 End If
             End If
         End With
