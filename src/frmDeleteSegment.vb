@@ -210,7 +210,7 @@ Public Class frmDeleteSegment
             Else
                 mainAnalyser.invalidateAllMap(True)
                 cmdUpdate.Enabled = False
-                cmdDelete.Enabled = True
+                cmdDelete.Enabled = (tbStart.Value <> tbEnd.Value)
             End If
         Catch ex As System.Exception
             HandleException(Me.Name, ex)
@@ -239,7 +239,7 @@ Public Class frmDeleteSegment
     Private Sub tb_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles tbEnd.MouseUp, tbStart.MouseUp
         If cbUpdate.Checked = True Then
             mainAnalyser.invalidateAllMap(True)
-            cmdDelete.Enabled = True
+            cmdDelete.Enabled = (tbStart.Value <> tbEnd.Value)
             cmdUpdate.Enabled = False
         End If
 
@@ -309,17 +309,17 @@ Public Class frmDeleteSegment
                     .binData(j) = .binData(i)
                     j += 1
                 Next i
-                ReDim Preserve .binData(j)
+                ReDim Preserve .binData(j - 1)
 
 
                 'If anything has been loaded into the local display after the section just deleted
                 'then the it length is reduced by total records deleted
 
                 If start < .trimStartIdx Then
-                    If finish > .trimStartIdx Then
+                    If finish >= .trimStartIdx Then
                         .trimStartIdx = start
                     Else
-                        .trimStartIdx -= finish - start
+                        .trimStartIdx -= i - j
                     End If
                 End If
 
