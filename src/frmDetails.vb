@@ -342,8 +342,8 @@ Public Class frmDetails
             OpenFileDialog1.Title = "Restore Trip Details Profile"
 
             If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
-                Dim Stream As IO.Stream = OpenFileDialog1.OpenFile()
-                Dim SReader As New IO.StreamReader(Stream)
+                Using Stream As IO.Stream = OpenFileDialog1.OpenFile()
+                Using SReader As New IO.StreamReader(Stream)
 
                 ' Fewer than four values here, or fewer than eight on the next line, raises an
                 ' exception that goes to HandleException after some fields may already be set.
@@ -370,6 +370,8 @@ Public Class frmDetails
                 SReader.Dispose()
                 Stream.Close()
                 Stream.Dispose()
+                End Using
+                End Using
             End If
             OpenFileDialog1.Dispose()
         Catch ex As Exception
