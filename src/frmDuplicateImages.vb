@@ -52,6 +52,7 @@ Public Class frmDuplicateImages
 
 
         Try
+            cmdCompare.Enabled = False
             pbar1.Visible = True
             pbar1.Value = 0
             lblMatch.Visible = False
@@ -117,6 +118,7 @@ Public Class frmDuplicateImages
             lblMatch.Visible = True
             lblMatchTxt.Visible = True
             lblMatchTxt.Text = matchingRows
+            cmdCompare.Enabled = True
         End Try
     End Sub
 
@@ -222,7 +224,8 @@ Public Class frmDuplicateImages
                                 My.Computer.FileSystem.DeleteFile(dgv1.Rows(row).Cells("Image1").Value)
                             End If
                         End If
-                    ElseIf dgv1.Rows(row).Cells("cb2").Value Then
+                    End If
+                    If dgv1.Rows(row).Cells("cb2").Value Then
                         fileName = dgv1.Rows(row).Cells("Image2").Value
                         fileName = fileName.Substring(fileName.LastIndexOf("\"))
                         If My.Computer.FileSystem.FileExists(dgv1.Rows(row).Cells("Image2").Value) Then
@@ -305,7 +308,7 @@ Public Class frmDuplicateImages
             fbd1.ShowNewFolderButton = True
 
             If fbd1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                files = My.Computer.FileSystem.GetFiles(txtSource.Text, FileIO.SearchOption.SearchTopLevelOnly, directoryFilter)
+                files = My.Computer.FileSystem.GetFiles(fbd1.SelectedPath, FileIO.SearchOption.SearchTopLevelOnly, directoryFilter)
                 pbar1.Visible = True
                 pbar1.Value = 0
                 pbar1.Maximum = files.Count
@@ -317,8 +320,7 @@ Public Class frmDuplicateImages
                     filCtr = i + filesPerFolder - 1
                     ' Searches down from the block's last number for the highest pic file that
                     ' exists in the chosen folder, e.g. i = 350 starts at pic000699.jpg. The file
-                    ' count comes from txtSource, but the files are looked up in the dialog's
-                    ' folder.
+                    ' count also comes from the chosen folder.
                     Do While filCtr >= 0
                         If My.Computer.FileSystem.FileExists(fbd1.SelectedPath & String.Format("\pic{0}.jpg", Format(filCtr, "000000"))) Then
                             Exit Do
@@ -326,7 +328,7 @@ Public Class frmDuplicateImages
                         filCtr -= 1
                     Loop
                     ' Stops splitting when no numbered file is found at or below the block's end.
-                    If filCtr < 0 Then Exit Sub
+                    If filCtr < 0 Then Exit For
                     j = filCtr
                     ' The block number becomes the folder name, e.g. foldCtr 2 gives "\fol002".
                     destFolder = String.Format("\fol{0}", Format(foldCtr, "000"))
