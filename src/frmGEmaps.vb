@@ -50,8 +50,8 @@ Public Class frmGEmaps
         For k As Integer = 0 To caller.localRecords - 1
             ' Each value keeps at least one and up to seven decimals and ends with a comma, e.g.
             ' 51.5 gives "51.5,".
-            lats.Append(String.Format("{0:#0.0######},", caller.localBinData(k).latitude).ToString)
-            lngs.Append(String.Format("{0:#0.0######},", caller.localBinData(k).longditude).ToString)
+            lats.Append(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:#0.0######},", caller.localBinData(k).latitude).ToString)
+            lngs.Append(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:#0.0######},", caller.localBinData(k).longditude).ToString)
         Next k
     End Sub
 
@@ -88,6 +88,10 @@ Public Class frmGEmaps
 
         Catch ex As Exception
             publics.HandleException(Me.Name, ex)
+        Finally
+            If originalCulture IsNot Nothing Then
+                System.Threading.Thread.CurrentThread.CurrentCulture = originalCulture
+            End If
         End Try
     End Sub
 
