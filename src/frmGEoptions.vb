@@ -9,6 +9,7 @@ Public Class frmGEoptions
     ''' </summary>
     Private Function testValue(ByVal value As String, ByVal min As Integer, ByVal max As Integer) As Boolean
         If value = "" Then Return False
+        If Not IsNumeric(value) Then Return False
         If CDbl(value) < min Then Return False
         If CDbl(value) > max Then Return False
         Return True
