@@ -495,10 +495,17 @@ Public Class frmHedCamExport
                     ' A fresh route image is drawn at preview size on every paint.
                     resize = New Bitmap(availSpaceX, availSpaceY)
                     resizeW = Graphics.FromImage(resize)
-                    caller.m_analyse.useOldRoutePicMap = False
-                    caller.m_analyse.multiRoute(resizeW, resize.Width - 2, resize.Height - 2, 0, New Point(0, 0))
-                    caller.m_analyse.useOldRoutePicMap = True
+                    [lock].WaitOne()
+                    Try
+                        caller.m_analyse.useOldRoutePicMap = False
+                        caller.m_analyse.multiRoute(resizeW, resize.Width - 2, resize.Height - 2, 0, New Point(0, 0))
+                        caller.m_analyse.useOldRoutePicMap = True
+                    Finally
+                        [lock].ReleaseMutex()
+                    End Try
                     e.Graphics.DrawImage(resize, sn * availSpaceX + sn * 4, 0, availSpaceX, availSpaceY)
+                    resizeW.Dispose()
+                    resize.Dispose()
                     sn = sn + 1
                 End If
 
@@ -560,6 +567,7 @@ Public Class frmHedCamExport
             pbarSeconds.Maximum = (n - startRecord) + 10
             progressMode = 0
             progress = 0
+            cancel = False
             tmrProgres.Enabled = True
             ' A fixed border stops resizing during export, because phase 3 computes the overlay
             ' position from the current pbInsert and pbMain layout.
@@ -651,6 +659,7 @@ Public Class frmHedCamExport
                 ps.StartInfo.RedirectStandardError = True
                 ps.StartInfo.CreateNoWindow = False
                 ps.Start()
+                Dim errorText As String = ps.StandardError.ReadToEnd()
                 While ps.HasExited = False
                     System.Threading.Thread.Sleep(10)
                     Application.DoEvents()
@@ -660,11 +669,17 @@ Public Class frmHedCamExport
                 Dim line As String
                 objReader = ps.StandardError
                 line = objReader.ReadLine()
+                Dim exitCode As Integer = ps.ExitCode
                 ps.Close()
                 ps.Dispose()
 
-                status = "Finished"
-                progressMode = 5
+                If exitCode <> 0 Then
+                    MessageBox.Show("Error: Video export failed." & vbCrLf & errorText, "Export failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cancel = True
+                Else
+                    status = "Finished"
+                    progressMode = 5
+                End If
 
             Else
                 Thread.Sleep(500)
@@ -672,6 +687,7 @@ Public Class frmHedCamExport
 
         Catch ex As Exception
             HandleException("clsExport", ex)
+            cancel = True
         End Try
     End Sub
 
