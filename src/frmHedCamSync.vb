@@ -74,7 +74,10 @@ Public Class frmHedCamSync
 
             If MessageBox.Show("End of data reached and Tag not found" + vbCrLf + _
                                "Continue from begining ?", "End of data", _
-                               MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then Exit Sub
+                               MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then
+                cmdFindSyncForward.Enabled = True
+                Exit Sub
+            End If
             ' Setting -1 makes the next pass start at record 0.
             i = -1
         Loop
@@ -126,7 +129,10 @@ Public Class frmHedCamSync
 
             If MessageBox.Show("End of data reached and Tag not found" + vbCrLf + _
                                "Continue from end ?", "End of data", _
-                               MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then Exit Sub
+                               MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then
+                cmdFindSyncBack.Enabled = True
+                Exit Sub
+            End If
             ' The next pass restarts from the last record.
             i = m_analyse.localRecords
         Loop
