@@ -115,15 +115,20 @@ Public Class frmImportGPX
 
                     Try
 
+                        If track.trkseg Is Nothing Then Continue For
+
                         ' minTime holds the time of the first point imported. Import stops at any
                         ' later track that starts no later than that time.
-                        If trksegcnt > 0 AndAlso track.trkseg(0).trkpt(0).time <= minTime Then
+                        If trksegcnt > 0 AndAlso track.trkseg.Length > 0 AndAlso track.trkseg(0).trkpt IsNot Nothing AndAlso _
+                           track.trkseg(0).trkpt.Length > 0 AndAlso track.trkseg(0).trkpt(0).time <= minTime Then
 
                             Exit For
 
                         End If
 
                         For Each segment In track.trkseg
+
+                            If segment.trkpt Is Nothing OrElse segment.trkpt.Length = 0 Then Continue For
 
                             ' The upper bound is rec plus the point count, which leaves one unused
                             ' slot after the last record. analyse.records, not the array length,
@@ -166,6 +171,8 @@ Public Class frmImportGPX
                         Next
 
                     Catch ex As Exception
+
+                        Throw
 
                     End Try
 
