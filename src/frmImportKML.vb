@@ -56,10 +56,13 @@ Public Class frmImportKML
                         line = line.TrimStart(" ")
                         line = line.TrimStart(vbTab)
                         If line <> "" AndAlso line(0) = "<" Then   ' Line is a KML Header so remember the tag
-                            ' Later lines count as coordinates only when this text, up to the last
-                            ' ">", is exactly "<coordinates>".
-                            lastTag = line.Substring(0, line.LastIndexOfAny(">") + 1)
-                        Else
+                            ' The rest of this line and later lines count as coordinates only when
+                            ' this text, up to the first ">", is exactly "<coordinates>".
+                            lastTag = line.Substring(0, line.IndexOf(">"c) + 1)
+                            line = line.Substring(lastTag.Length)
+                        End If
+                        If line.IndexOf("<"c) >= 0 Then line = line.Substring(0, line.IndexOf("<"c))
+                        If line <> "" Then
                             Select Case lastTag
                                 Case "<coordinates>"   ' we have a coordinate so expand array and store
                                     For Each number In line.Split(" ")
@@ -73,17 +76,16 @@ Public Class frmImportKML
                                             System.Windows.Forms.Application.DoEvents()
 
                                             ' Each tuple is longitude,latitude,altitude; a tuple
-                                            ' without altitude throws at parts(2) and goes to
-                                            ' HandleException.
+                                            ' without altitude gets altitude 0.
                                             parts = number.Split(",")
                                             analyse.binData(inrec).dates = startDateTime
-                                            analyse.binData(inrec).altitude = CType(parts(2), Single)
+                                            analyse.binData(inrec).altitude = If(parts.Length > 2, Single.Parse(parts(2), System.Globalization.CultureInfo.InvariantCulture), 0.0F)
                                             analyse.binData(inrec).cog = 0
                                             analyse.binData(inrec).dgps = 0
                                             analyse.binData(inrec).fix = 2
                                             analyse.binData(inrec).hdop = 0
-                                            analyse.binData(inrec).latitude = CType(parts(1), Double)
-                                            analyse.binData(inrec).longditude = CType(parts(0), Double)
+                                            analyse.binData(inrec).latitude = Double.Parse(parts(1), System.Globalization.CultureInfo.InvariantCulture)
+                                            analyse.binData(inrec).longditude = Double.Parse(parts(0), System.Globalization.CultureInfo.InvariantCulture)
                                             analyse.binData(inrec).rcr = 0
                                             analyse.binData(inrec).velocity = 0
                                             inrec += 1
@@ -116,6 +118,9 @@ Public Class frmImportKML
                 sr.Close()
                 sr.Dispose()
                 Me.Close()
+            Else
+                Me.cmdImport.Enabled = True
+                Me.cmdExit.Enabled = True
             End If
         End Try
     End Sub
