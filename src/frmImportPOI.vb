@@ -60,6 +60,7 @@ Public Class frmImportPOI
                 Me.Hide()
             End If
         Catch ex As Exception
+            publics.HandleException(Me.Name, ex)
         Finally
             Cursor = Windows.Forms.Cursors.Default
             gtAnalyse.Close()
