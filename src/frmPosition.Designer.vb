@@ -78,7 +78,7 @@ Partial Class frmPosition
         '
         Me.lblLatitude.BackColor = System.Drawing.Color.White
         Me.lblLatitude.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.hpPosition.SetHelpKeyword(Me.lblLatitude, "Altitude")
+        Me.hpPosition.SetHelpKeyword(Me.lblLatitude, "Latitude")
         Me.hpPosition.SetHelpNavigator(Me.lblLatitude, System.Windows.Forms.HelpNavigator.KeywordIndex)
         Me.lblLatitude.Location = New System.Drawing.Point(77, 15)
         Me.lblLatitude.Name = "lblLatitude"
