@@ -51,10 +51,12 @@ Public Class frmPosition
             Else
                 sendData = info.Split("*")
                 sendDatarmc = sendData(0).Split(",")
-                posnUI.speed = sendDatarmc(7)
-                ' Field 7 is speed in knots; 1 knot is 1.852 km/h, so 10 knots shows as "18.5
-                ' km/h".
-                lblSpeed.Text = Format(CDbl(posnUI.speed) * 1.852, "##0.0 km/h")
+                If sendDatarmc(7) <> "" Then
+                    posnUI.speed = sendDatarmc(7)
+                    ' Field 7 is speed in knots; 1 knot is 1.852 km/h, so 10 knots shows as "18.5
+                    ' km/h".
+                    lblSpeed.Text = Format(CDbl(posnUI.speed) * 1.852, "##0.0 km/h")
+                End If
                 posnUI.course = sendDatarmc(8)
                 lblCourse.Text = posnUI.course
                 posnUI.UTCtime = sendDatarmc(1)
@@ -267,6 +269,7 @@ Public Class frmPosition
             e.Graphics.DrawString("W", gf, Brushes.Black, 2, g)
             e.Graphics.DrawString("E", gf, Brushes.Black, w - 20, g)
             
+            gf.Dispose()
             gf = New Font("Ariel", 9)
             ' Static, so the outline is built only once from the first bitmap size; this relies on
             ' pc3Dview keeping its size.
@@ -285,7 +288,7 @@ Public Class frmPosition
             'first satillite trails
             If cbShowTrails.Checked Then
                 For i = 0 To UBound(sats)           'for each satillite
-                    If sats(i).loc.elevation >= 0 Then      'if satillite being tracked
+                    If sats(i).loc.elevation >= 0 AndAlso sats(i).trail IsNot Nothing Then      'if satillite being tracked
                         'draw each segment
                         theta = PI2 * sats(i).trail(0).azimuth / 360
                         pt1.X = f + Math.Sin(theta) * (90 - sats(i).trail(0).elevation)
@@ -344,9 +347,16 @@ Public Class frmPosition
                     az += 1
                 End If
             Next
+            Dim oldImage As Image = pc3Dview.Image
             pc3Dview.Image = bm
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         Catch ex As Exception
             HandleException(Me.Name, ex)
+        Finally
+            gf.Dispose()
+            dataPen.Dispose()
+            g2.Dispose()
+            If pc3Dview.Image IsNot bm Then bm.Dispose()
         End Try
         
     End Sub
