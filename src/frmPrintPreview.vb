@@ -15,6 +15,7 @@ Public Class frmPrintPreview
             ' Under Mono a control filled into a form that sizes itself to its content gets 1x1.
             Me.AutoSize = False
             Me.Controls.Add(pPrevCom)
+            pPrevCom.BringToFront()
 
             ' Selecting the 75% item raises SelectedIndexChanged, which replaces the 0.25 zoom set
             ' above. It must follow the creation of pPrevCom because the handler uses it.
