@@ -56,7 +56,7 @@ Public Class frmRotate
                     cmdApply.Enabled = False
                 Else
                     MessageBox.Show("Data entered in this field must be numeric and " & vbCrLf & "in the range 0 to 360", "Numeric data only", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtAngle.Text = 360
+                    txtAngle.Text = tbRotate.Value
                 End If
             Else
                 MessageBox.Show("Data entered in this field must be numeric and " & vbCrLf & "in the range 0 to 360", "Numeric data only", MessageBoxButtons.OK, MessageBoxIcon.Error)
