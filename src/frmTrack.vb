@@ -186,7 +186,7 @@ Public Class frmTrack
                 analyse.trackData.stopEnabled = False
             Else
                 If analyse.trackData.trackStop < 0 Then analyse.trackData.trackStop = 0
-                Me.tbDate.Value = trackStop
+                Me.tbDate.Value = analyse.trackData.trackStop
                 analyse.trackData.stopEnabled = True
                 Me.rbStart.Checked = True
                 rbStop.Enabled = True
@@ -410,7 +410,7 @@ Public Class frmTrack
                     ' copied from.
                     firstBinData.actualRecord = firstBinData.actualRecord - 1
                     timeDiff = dataAN.localBinData(sp + 1).dates.Subtract(dataAN.localBinData(sp).dates).TotalMilliseconds
-                    timeDiff = timeDiff * (dsp - dep) / dsp
+                    timeDiff = timeDiff * dep / dsp
                     firstBinData.dates = firstBinData.dates.AddMilliseconds(timeDiff)
                     firstBinData.poi = ""
                     firstBinData.rcr = 0
@@ -456,9 +456,9 @@ Public Class frmTrack
                         newIndex += 1
                     Next
                     ' After the loop, index and i both equal idx + 1. The closing record is a copy
-                    ' of record idx + 1 moved onto the crossing point, with its time taken from
+                    ' of record idx moved onto the crossing point, with its time taken from
                     ' the interval between records idx and idx + 1.
-                    lastBinData = dataAN.localBinData(index)
+                    lastBinData = dataAN.localBinData(index - 1)
                     lastBinData.latitude = endCrossingPoint.y
                     lastBinData.longditude = endCrossingPoint.x
                     timeDiff = dataAN.localBinData(i).dates.Subtract(dataAN.localBinData(i - 1).dates).TotalMilliseconds
@@ -571,7 +571,7 @@ Public Class frmTrack
                                     startPos = index + 1
                                 Else
                                     If testCrossingFromLatLon(analyse.trackData.paLoc, analyse.trackData.pbloc, index, lastIdx, startPos, dAN, analyse) Then
-                                        startPos = index + 1
+                                        startPos = index
                                     End If
                                     intervalStart = dAN.localBinData(index).dates
                                 End If
