@@ -4,6 +4,7 @@ Public Class frmTrim
     Private endIdx As Integer
     Private initialStartIdx As Integer
     Private initialEndIdx As Integer
+    Private initialChanged As Boolean
     Private analyse As frmAnalyse
     Private mainAnalyser As frmAnalyse
     Private lastSlider As TrackBar
@@ -46,6 +47,7 @@ Public Class frmTrim
             tbEnd.LargeChange = Math.Min(tbEnd.Maximum \ 20, 100) 'sets so that one page is 5%
             ' This is kept for Cancel to restore.
             initialEndIdx = analyse.trimEndIdx
+            initialChanged = mainAnalyser.changed
 
             initialiseEndLbls()
         Catch ex As Exception
@@ -229,7 +231,8 @@ Public Class frmTrim
             analyse.trimEndIdx = initialEndIdx
             analyse.trimStartIdx = initialStartIdx
             analyse.initialiseBinData(analyse)
-            analyse.invalidateAllMap(True)
+            mainAnalyser.invalidateAllMap(True)
+            mainAnalyser.changed = initialChanged
             cmdUpdate.Enabled = False
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
