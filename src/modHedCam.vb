@@ -81,8 +81,10 @@ Module modHedCam
                                        ByVal angle As Double) As Image
             ' The side is the larger of width and height. The resolution is taken from img's
             ' Graphics.
+            Dim imgGr As Drawing.Graphics = Drawing.Graphics.FromImage(img)
             Dim bmp As New Bitmap(Math.Max(img.Width, img.Height), Math.Max(img.Width, img.Height), _
-                Drawing.Graphics.FromImage(img))
+                imgGr)
+            imgGr.Dispose()
 
             Dim g As Drawing.Graphics = Graphics.FromImage(bmp)
 
@@ -105,6 +107,8 @@ Module modHedCam
                 'draw to the graphics object
                 g.DrawImage(img, corners)
             Catch err As Exception : Call HandleException("DrawImageRotatedAroundCenter", err)
+            Finally
+                g.Dispose()
             End Try
             Return bmp
 
@@ -143,7 +147,7 @@ Module modHedCam
         Private gb As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(b)
         Friend Function updateAltimeter() As Image
             Dim value As Short
-            Dim tmpgr As Graphics
+            Dim tmpgr As Graphics = Nothing
             Dim ones As Short
             Dim tens As Short
             Dim hund As Short
@@ -184,13 +188,17 @@ Module modHedCam
                     ' The large needle turns once per 100 units and the small one once per 1000.
                     ' At altNow 250 the large needle is at a half turn and the small one at a
                     ' quarter turn clockwise.
-                    tmpgr.DrawImage(DrawImageRotatedAroundCenter(New Point(c.Width \ 2, c.Height \ 2), c, (Math.PI * 2 - (Math.PI * 2) * (altNow Mod 100) / 100)), _
-                                              CInt((bm.Width - c.Width) \ 2), CInt((bm.Height - c.Height) \ 2))
-                    tmpgr.DrawImage(DrawImageRotatedAroundCenter(New Point(b.Width \ 2, b.Height \ 2), b, (Math.PI * 2 - (Math.PI * 2) * (altNow Mod 1000) / 1000)), _
-                                             CInt((bm.Width - b.Width) \ 2), CInt((bm.Height - b.Height) \ 2))
+                    Using rot As Image = DrawImageRotatedAroundCenter(New Point(c.Width \ 2, c.Height \ 2), c, (Math.PI * 2 - (Math.PI * 2) * (altNow Mod 100) / 100))
+                        tmpgr.DrawImage(rot, CInt((bm.Width - c.Width) \ 2), CInt((bm.Height - c.Height) \ 2))
+                    End Using
+                    Using rot As Image = DrawImageRotatedAroundCenter(New Point(b.Width \ 2, b.Height \ 2), b, (Math.PI * 2 - (Math.PI * 2) * (altNow Mod 1000) / 1000))
+                        tmpgr.DrawImage(rot, CInt((bm.Width - b.Width) \ 2), CInt((bm.Height - b.Height) \ 2))
+                    End Using
 
                 End If
             Catch err As Exception : Call HandleException("updateAltimeter", err)
+            Finally
+                If tmpgr IsNot Nothing Then tmpgr.Dispose()
             End Try
             Return bm
         End Function
@@ -281,8 +289,9 @@ Module modHedCam
                     g.DrawImage(bmF, 0, 0)
 
                     ' On the 1000 scale, speed 250 puts the needle a quarter turn clockwise.
-                    g.DrawImage(DrawImageRotatedAroundCenter(New Point(b.Width \ 2, b.Height \ 2), c, ((Math.PI * 2) - (Math.PI * 2) * speedNow / highSpeed)), _
-                        CInt((bm.Width - b.Width) \ 2), CInt((bm.Height - b.Height) \ 2))
+                    Using rot As Image = DrawImageRotatedAroundCenter(New Point(b.Width \ 2, b.Height \ 2), c, ((Math.PI * 2) - (Math.PI * 2) * speedNow / highSpeed))
+                        g.DrawImage(rot, CInt((bm.Width - b.Width) \ 2), CInt((bm.Height - b.Height) \ 2))
+                    End Using
                 End If
             Catch err As Exception : Call HandleException("UpdateSpeedo", err)
             End Try
@@ -333,8 +342,9 @@ Module modHedCam
 
                     angleNow += angleChange
                     ' Heading 90 gives 3*pi/2 counterclockwise, which is a quarter turn clockwise.
-                    g.DrawImage(DrawImageRotatedAroundCenter(New Point(cp.Width \ 2, cp.Height \ 2), cp, ((Math.PI * 2) - (Math.PI * 2) * angleNow / 360)), _
-                                                                (c.Width - cp.Width) \ 2, (c.Height - cp.Height) \ 2)
+                    Using rot As Image = DrawImageRotatedAroundCenter(New Point(cp.Width \ 2, cp.Height \ 2), cp, ((Math.PI * 2) - (Math.PI * 2) * angleNow / 360))
+                        g.DrawImage(rot, (c.Width - cp.Width) \ 2, (c.Height - cp.Height) \ 2)
+                    End Using
                     g.Dispose()
                 End If
             Catch err As Exception : Call HandleException("UpdateCompassRose", err)
@@ -435,6 +445,7 @@ Module modHedCam
                     g.DrawImage(bmN, New Rectangle(5 + bmN.Width * 0, 5, bmN.Width, 49), calcRect(59, hund, remainder, CShort(bmN.Width), 49), GraphicsUnit.Pixel)
                     bug += 1
                     altNow += altChange
+                    g.Dispose()
                     g = System.Drawing.Graphics.FromImage(bmAlt)
                     ' The two fills clear the tall window used by the two lowest wheels and the
                     ' shorter band used by the upper three.
@@ -459,6 +470,7 @@ Module modHedCam
                     g.DrawImage(bmN, New Rectangle(5 + bmN.Width * 0, 43, bmN.Width, 45), calcRect(59, tenThou, remainder, CShort(bmN.Width), 45), GraphicsUnit.Pixel)
 
                     tiltNow += tiltChange
+                    g.Dispose()
                     g = System.Drawing.Graphics.FromImage(bm)
 
                     ' The tilt image moves 8 pixels per unit, so tilt 5 lowers it by 40. It is
@@ -471,10 +483,12 @@ Module modHedCam
                     bug += 1
                     ' rollNow is passed as radians, not degrees. A positive roll turns the overlay
                     ' counterclockwise.
-                    g.DrawImage(DrawImageRotatedAroundCenter(New Point(bmRoll.Width \ 2, bmRoll.Height \ 2), bmRoll, rollNow), _
-                                                                (bm.Width - bmRoll.Width) \ 2, (bm.Height - bmRoll.Height) \ 2)
+                    Using rot As Image = DrawImageRotatedAroundCenter(New Point(bmRoll.Width \ 2, bmRoll.Height \ 2), bmRoll, rollNow)
+                        g.DrawImage(rot, (bm.Width - bmRoll.Width) \ 2, (bm.Height - bmRoll.Height) \ 2)
+                    End Using
                     bug += 1
                     angleNow += angleChange
+                    bmCompass.Dispose()
                     bmCompass = My.Resources.mfds_compass
                     bug += 1
                     ' The rotated compass is square with side max(width, height). Only its top
@@ -495,6 +509,7 @@ Module modHedCam
 
                     ' bmSpeed is reused for the heading readout. This works only because the speed
                     ' panel has already been copied onto bm above.
+                    g.Dispose()
                     g = System.Drawing.Graphics.FromImage(bmSpeed)
                     g.FillRectangle(Brushes.Red, 5, 5, bmSpeed.Width - 10, bmSpeed.Height - 10)
                     Dim dabel As Single
@@ -503,7 +518,7 @@ Module modHedCam
                     If angleNow < 0 Then
                         dabel = angleNow + 360
                     Else
-                        dabel = angleNow
+                        dabel = angleNow Mod 360
                     End If
                     value = CShort(Math.Truncate(dabel))
                     hund = CShort((value Mod 1000) \ 100)
@@ -516,12 +531,15 @@ Module modHedCam
                     g.DrawImage(bmN, New Rectangle(5 + bmN.Width * 1, 5, bmN.Width, 49), calcRect(59, tens, remainder, CShort(bmN.Width), 49), GraphicsUnit.Pixel)
                     g.DrawImage(bmN, New Rectangle(5 + bmN.Width * 0, 5, bmN.Width, 49), calcRect(59, hund, remainder, CShort(bmN.Width), 49), GraphicsUnit.Pixel)
 
+                    g.Dispose()
                     g = System.Drawing.Graphics.FromImage(bm)
                     g.DrawImage(bmSpeed, New Rectangle(CInt((bm.Width - bmSpeed.Width) \ 2), bm.Height - 150, bmSpeed.Width, bmSpeed.Height))
 
                     g.Dispose()
                 End If
             Catch err As Exception : Call HandleException("UpdateSpeedo", err)
+            Finally
+                If g IsNot Nothing Then g.Dispose()
             End Try
             Return bm
         End Function
