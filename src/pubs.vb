@@ -393,9 +393,10 @@ Module pubs
         ''' the status overload when that difference matters.
         ''' </summary>
         Friend Function getNextInfo() As String
-            ' The scan always starts at slot 0, so once blockCount has wrapped past 31, a newer
-            ' line in a low slot is returned before an older one in a higher slot.
-            For tIdx As Short = 0 To UBound(buff)
+            ' The scan starts at the slot after the last one written, which holds the oldest line,
+            ' so lines come back in the order written even once blockCount has wrapped past 31.
+            For n As Short = 0 To 31
+                Dim tIdx As Integer = (blockCount + n) And 31
                 If buff(tIdx).busy Then
                     buff(tIdx).busy = False
                     blocksUsedCrt -= 1S
@@ -411,7 +412,8 @@ Module pubs
         ''' </summary>
         Friend Function getNextInfo(ByRef info As String) As Short
             'ref status: 0=no data, 1=valid, 2=invalid
-            For tIdx As Short = 0 To UBound(buff)
+            For n As Short = 0 To 31
+                Dim tIdx As Integer = (blockCount + n) And 31
                 If buff(tIdx).busy Then
                     buff(tIdx).busy = False
                     blocksUsedCrt -= 1S
