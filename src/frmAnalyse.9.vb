@@ -39,7 +39,7 @@ Partial Public Class frmAnalyse
 
         With an
             If .mnuViewKm.Checked Then
-                multd = 1.85318 : multa = 1 : multv = 1
+                multd = 1.852 : multa = 1 : multv = 1
                 dUnit = "km" : sUnit = "km/h" : aUnit = "m"
             Else
                 multd = 1.150779448023543 : multa = 3.2808399200439453 : multv = 0.621371192237334

@@ -208,8 +208,8 @@ Public Class frmAnimationDistance
                     ' pair, so ser and idx must be parallel to scores and vertical.
                     If dgvStats.Rows.Item(y).Cells("serial").Value = ser(x) And dgvStats.Rows.Item(y).Cells("idx").Value = idx(x) Then
                         ' The shown distance is the raw score scaled by this constant, so a score
-                        ' of 10 shows as 18.53 with the N2 format.
-                        dgvStats.Rows.Item(y).Cells("distance").Value = scores(x) * 1.85318
+                        ' of 10 shows as 18.52 with the N2 format.
+                        dgvStats.Rows.Item(y).Cells("distance").Value = scores(x) * 1.852
                         dgvStats.Rows.Item(y).Cells("vertical").Value = vertical(x)        'vertical as is as there is no conversion
                         ' Bar width is the graphic column width scaled by score over maxDistance,
                         ' at least 1 pixel. With width 200, score 5 and maxDistance 20 the bar is

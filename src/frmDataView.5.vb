@@ -278,7 +278,7 @@ Partial Public Class frmDataView
                             , ByVal km As Boolean _
                             , ByVal accumDistance As Boolean)
             ' Distances and average speeds are multiplied by dFac and top speed by sFac; for
-            ' example 10 Nm shows as 11.51 miles, or as 18.53 km in metric.
+            ' example 10 Nm shows as 11.51 miles, or as 18.52 km in metric.
             Dim dFac As Single = 1.1507795          ' Nm to miles
             Dim sFac As Single = 0.6213712          ' km to miles
             Dim hFac As Single = 3.28084            ' metres to feet
@@ -287,7 +287,7 @@ Partial Public Class frmDataView
             Dim r As DataGridViewRow
             Try
                 If km Then          ' if displaying metric
-                    dFac = 1.85318       ' Nm (Nautical Miles) to km
+                    dFac = 1.852       ' Nm (Nautical Miles) to km
                     sFac = 1
                     hFac = 1
                 End If

@@ -490,12 +490,12 @@ Module pSubs
         If units = True Then
           r = Format((.vDecending), "##,##0.0 m")
           u = Format((.vAscending), "##,##0.0 m")
-          ' Distances are held in a unit that 1.85318 turns into km and 1.150779… into miles, so
-          ' 10 reads as 18.53 km or 11.51 miles.
-          tripTime = Format(((.downDistance + .flatDistance) * 1.85318), "##,##0.0# km")
-          totalDist = Format(((.downDistance + .flatDistance + .upDistance) * 1.85318), "##,##0.0# km")
-          avgDownSpeed = Format(((.downDistance * 1.85318) / .downTime.TotalHours), "#,##0 km/h")
-          avgTotalSpeed = Format((((.downDistance + .flatDistance + .upDistance) * 1.85318) / (.downTime + .flatTime + .upTime).TotalHours), "#,##0 km/h")
+          ' Distances are held in a unit that 1.852 turns into km and 1.150779… into miles, so
+          ' 10 reads as 18.52 km or 11.51 miles.
+          tripTime = Format(((.downDistance + .flatDistance) * 1.852), "##,##0.0# km")
+          totalDist = Format(((.downDistance + .flatDistance + .upDistance) * 1.852), "##,##0.0# km")
+          avgDownSpeed = Format(((.downDistance * 1.852) / .downTime.TotalHours), "#,##0 km/h")
+          avgTotalSpeed = Format((((.downDistance + .flatDistance + .upDistance) * 1.852) / (.downTime + .flatTime + .upTime).TotalHours), "#,##0 km/h")
           maxSpeedDown = Format(.topSpeedDown, "##0 km/h")
           maxSpeed = Format(.topSpeed, "##0 km/h")
           ' % multiplies by 100, so 1800 s up out of 7200 s shows "25%/". / is floating-point

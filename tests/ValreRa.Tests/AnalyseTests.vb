@@ -57,7 +57,7 @@ Public Class AnalyseTests
     End Function
 
     Private Shared Function km(ByVal an As frmAnalyse) As Double
-        Return an.wholeDistance * 1.85318
+        Return an.wholeDistance * 1.852
     End Function
 
     ''' <summary>Calls a private handler of a form as its control would.</summary>
@@ -592,10 +592,10 @@ Public Class AnalyseTests
             click(anim, "tbSpeed_Scroll")
             ctl(Of Button)(anim, "cmdRun").PerformClick()
             waitFor(Function() ctl(Of Button)(anim, "cmdRun").Text = "Run Animation", 60)
-            Assert.Equal(reds.localBinData(299).distanceSoFar * 1.85318, CDbl(rows(0).Cells("distance").Value), 3)
+            Assert.Equal(reds.localBinData(299).distanceSoFar * 1.852, CDbl(rows(0).Cells("distance").Value), 3)
             Assert.Equal(CDbl(reds.localBinData(299).skiedVerticalSoFar), CDbl(rows(0).Cells("vertical").Value), 3)
             ' The shorter route stays at its last record reached, record 90.
-            Assert.Equal(blues.localBinData(90).distanceSoFar * 1.85318, CDbl(rows(1).Cells("distance").Value), 3)
+            Assert.Equal(blues.localBinData(90).distanceSoFar * 1.852, CDbl(rows(1).Cells("distance").Value), 3)
             Assert.True(CSng(rows(0).Cells("distance").Value) > CSng(rows(1).Cells("distance").Value))
             ctl(Of Button)(table, "cmdUpload").PerformClick()
             ' The upload arrives whole: the team name's UTF-8 bytes take no room from the end.

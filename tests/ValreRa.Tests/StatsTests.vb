@@ -413,7 +413,7 @@ Public Class StatsTests
             Dim miles = CSng(cell(dv, 0, "tDist"))
             click(dv, "mnuSettingsKm")
             Assert.Equal("Total Distance (Km)", grid(dv).Columns("tDist").HeaderText)
-            Assert.Equal(miles / 1.1507795 * 1.85318, CSng(cell(dv, 0, "tDist")), 3)
+            Assert.Equal(miles / 1.1507795 * 1.852, CSng(cell(dv, 0, "tDist")), 3)
             ' Duration becomes down + up + flat time.
             Dim an = figures(fx.tripA)
             Dim sum = an.downTime + an.upTime + an.flatTime
