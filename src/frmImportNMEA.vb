@@ -34,7 +34,7 @@ Public Class frmImportNMEA
             If part2.Length > 10 And part2(9) <> "" And part2(11) <> "" Then
                 ' Altitude is GGA field 9 (above mean sea level) plus field 11 (geoid separation),
                 ' e.g. 120.5 + 47.3 = 167.8.
-                bd.altitude = CSng(part2(9)) + CSng(part2(11))
+                bd.altitude = CSng(Val(part2(9)) + Val(part2(11)))
             End If
         Catch ex As Exception
             publics.HandleException(Me.Name, ex)
