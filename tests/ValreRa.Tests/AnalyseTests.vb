@@ -415,6 +415,8 @@ Public Class AnalyseTests
                                     End Sub)
         click(an, "mnuSettingsDelSeg_Click")
         Assert.Equal(200, an.records)
+        ' The track keeps its one spare slot past the last record, and no stale record.
+        Assert.Equal(201, an.binData.Length)
         Assert.Equal(200, an.localRecords)
         Assert.Equal(start.AddSeconds(198), an.localBinData(99).dates)
         Assert.Equal(start.AddSeconds(400), an.localBinData(100).dates)
@@ -506,6 +508,11 @@ Public Class AnalyseTests
             Next
             Assert.InRange(CType(segments(2), frmAnalyse).duration.TotalSeconds, 59, 62)
             Dim base = CType(segments(1), frmAnalyse)
+            ' The first lap closes at the crossing, within the second after its last record;
+            ' the next lap goes on from the record after that crossing.
+            Dim lastRec As Date = base.binData(base.records - 2).dates
+            Assert.InRange(base.binData(base.records - 1).dates, lastRec, lastRec.AddSeconds(1))
+            Assert.Equal(lastRec.AddSeconds(1), CType(segments(2), frmAnalyse).binData(1).dates)
             Assert.True(base.Visible)
             Assert.Equal(2, base.routeCollection.Count)
             ' The analyser that shows both laps totals them.

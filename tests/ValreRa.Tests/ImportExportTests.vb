@@ -271,9 +271,13 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub KmlImportOfTupleWithoutAltitudeShowsNoAnalyser()
-        Assert.Null(import("mnuImportKML", writeFile("flat.kml",
-            "<coordinates>" & vbLf & "7.0,46.0 7.001,46.001 7.002,46.002 7.003,46.003 7.004,46.004" & vbLf & "</coordinates>"), kmlForm()))
+    Public Sub KmlImportReadsTuplesWithoutAltitudeOnTheTagsLine()
+        Dim an As frmAnalyse = import("mnuImportKML", writeFile("flat.kml",
+            "<LineString>" & vbLf & "  <coordinates>7.0,46.0 7.001,46.001 7.002,46.002 7.003,46.003 7.004,46.004</coordinates>" & vbLf & "</LineString>"), kmlForm())
+        Assert.NotNull(an)
+        Assert.Equal(5, an.records)
+        Assert.Equal(46.004, an.binData(4).latitude, 6)
+        Assert.Equal(0.0F, an.binData(4).altitude)
     End Sub
 
     ''' <summary>A logger record of format &amp;H3F (time, fix, lat, lon, height, speed) as hex.</summary>

@@ -281,6 +281,14 @@ Public Class StatsTests
         Try
             addTrips(dv)
             Dim before = rowValues(dv)
+            ' New asks to save; Yes, then cancelling Save As, keeps the table.
+            Dim seen As New List(Of String)
+            Dim yes = answerForm(AddressOf isMessage, DialogResult.Yes, seen)
+            Dim cancel = answerForm(Function(f) f.GetType().Name = "DialogForm", DialogResult.Cancel, seen)
+            click(dv, "mnuFileNew")
+            yes.Stop()
+            cancel.Stop()
+            Assert.Equal(before, rowValues(dv))
             saveAs(dv, gsf)
             click(dv, "mnuFileNew")
             Assert.Equal(0, grid(dv).RowCount)
