@@ -59,22 +59,22 @@ Public Class frmAnimationDistance
                 FileOpen(1, My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ski-log data files\" & "animation.txt", OpenMode.Input)
                 Try
 
-                line = LineInput(1)    'first line is the amount of transmitters
-                numTeams = CShort(line)
-                ' This gives numTeams + 1 slots, but the loop fills at most numTeams of them.
-                ' Unfilled slots stay Nothing, which the lookup below skips.
-                ReDim teamName(numTeams)
-                While Not EOF(1)
-                    line = LineInput(1)
-                    splitted = line.Split(",")
-                    ' Each line is "serial,name". Only the text up to the next comma becomes the
-                    ' name.
-                    teamName(idx) = New teamNames(CInt(splitted(0)), splitted(1))
-                    idx += 1
-                    If idx >= numTeams Then
-                        Exit While
-                    End If
-                End While
+                    line = LineInput(1)    'first line is the amount of transmitters
+                    numTeams = CShort(line)
+                    ' This gives numTeams + 1 slots, but the loop fills at most numTeams of them.
+                    ' Unfilled slots stay Nothing, which the lookup below skips.
+                    ReDim teamName(numTeams)
+                    While Not EOF(1)
+                        line = LineInput(1)
+                        splitted = line.Split(",")
+                        ' Each line is "serial,name". Only the text up to the next comma becomes the
+                        ' name.
+                        teamName(idx) = New teamNames(CInt(splitted(0)), splitted(1))
+                        idx += 1
+                        If idx >= numTeams Then
+                            Exit While
+                        End If
+                    End While
                 Catch ex As Exception
                     HandleException(Me.Name, ex)
                 Finally

@@ -343,34 +343,34 @@ Public Class frmDetails
 
             If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
                 Using Stream As IO.Stream = OpenFileDialog1.OpenFile()
-                Using SReader As New IO.StreamReader(Stream)
+                    Using SReader As New IO.StreamReader(Stream)
 
-                ' Fewer than four values here, or fewer than eight on the next line, raises an
-                ' exception that goes to HandleException after some fields may already be set.
-                temp = SReader.ReadLine.Split(CChar(","))
-                ' VB converts the string for the numeric compare, so any nonzero number enables
-                ' the field; non-numeric text throws.
-                Me.cbEnable1.Checked = temp(0) <> 0
-                Me.cbEnable2.Checked = temp(1) <> 0
-                Me.cbEnable3.Checked = temp(2) <> 0
-                Me.cbEnable4.Checked = temp(3) <> 0
-                ' Setting these texts fires the title handlers, so restored titles are treated as
-                ' edited and are written to the registry on save.
-                temp = SReader.ReadLine.Split(CChar(","))
-                Me.txtTitle1.Text = temp(0)
-                Me.txtDesc1.Text = temp(1)
-                Me.txtTitle2.Text = temp(2)
-                Me.txtDesc2.Text = temp(3)
-                Me.txtTitle3.Text = temp(4)
-                Me.txtDesc3.Text = temp(5)
-                Me.txtTitle4.Text = temp(6)
-                Me.txtDesc4.Text = temp(7)
+                        ' Fewer than four values here, or fewer than eight on the next line, raises an
+                        ' exception that goes to HandleException after some fields may already be set.
+                        temp = SReader.ReadLine.Split(CChar(","))
+                        ' VB converts the string for the numeric compare, so any nonzero number enables
+                        ' the field; non-numeric text throws.
+                        Me.cbEnable1.Checked = temp(0) <> 0
+                        Me.cbEnable2.Checked = temp(1) <> 0
+                        Me.cbEnable3.Checked = temp(2) <> 0
+                        Me.cbEnable4.Checked = temp(3) <> 0
+                        ' Setting these texts fires the title handlers, so restored titles are treated as
+                        ' edited and are written to the registry on save.
+                        temp = SReader.ReadLine.Split(CChar(","))
+                        Me.txtTitle1.Text = temp(0)
+                        Me.txtDesc1.Text = temp(1)
+                        Me.txtTitle2.Text = temp(2)
+                        Me.txtDesc2.Text = temp(3)
+                        Me.txtTitle3.Text = temp(4)
+                        Me.txtDesc3.Text = temp(5)
+                        Me.txtTitle4.Text = temp(6)
+                        Me.txtDesc4.Text = temp(7)
 
-                SReader.Close()
-                SReader.Dispose()
-                Stream.Close()
-                Stream.Dispose()
-                End Using
+                        SReader.Close()
+                        SReader.Dispose()
+                        Stream.Close()
+                        Stream.Dispose()
+                    End Using
                 End Using
             End If
             OpenFileDialog1.Dispose()
