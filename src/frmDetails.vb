@@ -365,11 +365,6 @@ Public Class frmDetails
                         Me.txtDesc3.Text = temp(5)
                         Me.txtTitle4.Text = temp(6)
                         Me.txtDesc4.Text = temp(7)
-
-                        SReader.Close()
-                        SReader.Dispose()
-                        Stream.Close()
-                        Stream.Dispose()
                     End Using
                 End Using
             End If

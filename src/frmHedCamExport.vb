@@ -665,10 +665,6 @@ Public Class frmHedCamExport
                     Application.DoEvents()
                 End While
 
-                Dim objReader As StreamReader
-                Dim line As String
-                objReader = ps.StandardError
-                line = objReader.ReadLine()
                 Dim exitCode As Integer = ps.ExitCode
                 ps.Close()
                 ps.Dispose()
