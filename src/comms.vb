@@ -664,7 +664,7 @@ validNMEAstring:
     Friend Function write(ByVal wb() As Byte, ByRef wc As Int32) As Boolean
         write = True
         Try
-            If com.IsOpen Then
+            If com IsNot Nothing AndAlso com.IsOpen Then
                 com.Write(wb, 0, wc)
             Else
                 write = True

@@ -366,7 +366,7 @@ Partial Public Class frmAnalyse
                             gP = New Process()
                             Cursor = Cursors.WaitCursor
                             gVinfo = Nothing
-                            My.Computer.Network.DownloadFile("http://www.routetools.example/GoogleEarthWin.exe", gUpdate)
+                            My.Computer.Network.DownloadFile("https://www.routetools.example/GoogleEarthWin.exe", gUpdate)
                             Threading.Thread.SpinWait(10)
                             gP.StartInfo.FileName = gUpdate
                             gP.Start()

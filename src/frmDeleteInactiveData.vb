@@ -74,8 +74,8 @@ Public Class frmDeleteInactiveData
         Try
             For Each datum In analyse.routeCollection
                 With datum
-                    ' save copy for undo
-                    If bu Is Nothing Then
+                    ' save copy for undo, of each route, before its first edit
+                    If backup.Count < analyse.routeCollection.Count Then
                         bu = New buClass
                         ' The upper bound equals the source length, giving one spare element. Undo
                         ' subtracts two when restoring records: that element and the empty slot
@@ -96,7 +96,7 @@ Public Class frmDeleteInactiveData
                                 If loop1 + loop2 > .records Then
                                     Exit For
                                 End If
-                                If .binData(loop1).velocity > getSensitivity() Then
+                                If .binData(loop1 + loop2).velocity > getSensitivity() Then
                                     .binData(counter) = .binData(loop1)
                                     counter = counter + 1
                                     Exit For
@@ -175,7 +175,7 @@ Public Class frmDeleteInactiveData
         Try
             For Each datum In analyse.routeCollection
                 With datum
-                    If bu Is Nothing Then
+                    If backup.Count < analyse.routeCollection.Count Then
                         bu = New buClass
                         ReDim bu.bindata(.binData.Length)
                         .binData.CopyTo(bu.bindata, 0)
@@ -216,7 +216,7 @@ Public Class frmDeleteInactiveData
                         End If
                     End If
                 End With
-                analyse.initialiseBinData(analyse)
+                datum.initialiseBinData(datum)
                 analyse.calcDetails(analyse)
             Next
             analyse.invalidateAllMap(True)
@@ -235,8 +235,9 @@ Public Class frmDeleteInactiveData
             For loop1 = 1 To analyse.routeCollection.Count
                 routeDatum = analyse.routeCollection(loop1)
                 buDatum = backup.Item(loop1)
-                ReDim routeDatum.binData(buDatum.bindata.Length)
-                buDatum.bindata.CopyTo(routeDatum.binData, 0)
+                ' The route gets back its own length, without the snapshot's spare element.
+                ReDim routeDatum.binData(buDatum.bindata.Length - 2)
+                Array.Copy(buDatum.bindata, routeDatum.binData, routeDatum.binData.Length)
                 routeDatum.trimStartIdx = buDatum.trimStartIdx
                 routeDatum.trimEndIdx = buDatum.trimEndIdx
                 routeDatum.records = buDatum.bindata.Length - 2
@@ -246,8 +247,8 @@ Public Class frmDeleteInactiveData
             analyse.invalidateAllMap(True)
             analyse.changed = True
             cmdUndo.Enabled = False
-            ' Clearing bu lets the next delete take a new snapshot.
-            bu = Nothing
+            ' Clearing the backup lets the next delete take new snapshots.
+            backup.Clear()
             updateOrphans()
         Catch ex As Exception
             publics.HandleException(Me.Name, ex)

@@ -115,7 +115,7 @@ Public Class frmDeleteSegment
             Else
                 mainAnalyser.invalidateAllMap(True)
                 cmdUpdate.Enabled = False
-                cmdDelete.Enabled = True
+                cmdDelete.Enabled = (tbStart.Value <> tbEnd.Value)
             End If
         Catch ex As System.Exception
             HandleException(Me.Name, ex)

@@ -306,10 +306,12 @@ Public Class frmDetails
                                     CInt(Me.cbEnable3.Checked), _
                                     CInt(Me.cbEnable4.Checked))
                 scribe.AppendLine()
-                scribe.AppendFormat("{0}, {1},", Me.txtTitle1.Text, Me.txtDesc1.Text)
-                scribe.AppendFormat("{0}, {1},", Me.txtTitle2.Text, Me.txtDesc2.Text)
-                scribe.AppendFormat("{0}, {1},", Me.txtTitle3.Text, Me.txtDesc3.Text)
-                scribe.AppendFormat("{0}, {1}", Me.txtTitle4.Text, Me.txtDesc4.Text)
+                ' Each text is quoted, with its quotes doubled, so a comma in it stays in its field.
+                Dim q As Func(Of String, String) = Function(t) """" & t.Replace("""", """""") & """"
+                scribe.AppendFormat("{0},{1},", q(Me.txtTitle1.Text), q(Me.txtDesc1.Text))
+                scribe.AppendFormat("{0},{1},", q(Me.txtTitle2.Text), q(Me.txtDesc2.Text))
+                scribe.AppendFormat("{0},{1},", q(Me.txtTitle3.Text), q(Me.txtDesc3.Text))
+                scribe.AppendFormat("{0},{1}", q(Me.txtTitle4.Text), q(Me.txtDesc4.Text))
 
                 Dim Stream As System.IO.Stream = OpenFileDialog1.OpenFile()
                 Dim SWriter As New System.IO.StreamWriter(Stream)
@@ -355,8 +357,12 @@ Public Class frmDetails
                         Me.cbEnable3.Checked = temp(2) <> 0
                         Me.cbEnable4.Checked = temp(3) <> 0
                         ' Setting these texts fires the title handlers, so restored titles are treated as
-                        ' edited and are written to the registry on save.
-                        temp = SReader.ReadLine.Split(CChar(","))
+                        ' edited and are written to the registry on save. The texts may be quoted
+                        ' (a comma inside quotes stays in its field); spaces around a field are dropped.
+                        Using fields As New FileIO.TextFieldParser(SReader)
+                            fields.SetDelimiters(",")
+                            temp = fields.ReadFields()
+                        End Using
                         Me.txtTitle1.Text = temp(0)
                         Me.txtDesc1.Text = temp(1)
                         Me.txtTitle2.Text = temp(2)

@@ -195,7 +195,8 @@ Partial Public Class frmGErender
     Private Sub cmsDGVPicture_Opened(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmsDGVPicture.Opened
         dgvPictures.ClearSelection()
         ' rovingRow is the row last under the mouse. Selecting it shows which row the context menu
-        ' items will act on.
+        ' items will act on. Over the column header it is -1: no row, so the menu closes.
+        If rovingRow < 0 Then cmsDGVPicture.Close() : Exit Sub
         dgvPictures.Rows(rovingRow).Selected = True
     End Sub
 
@@ -524,7 +525,9 @@ Partial Public Class frmGErender
             ' frmGEshow is shown instead.
             kmlpath = CStr(My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\Google Earth.kmlfile\shell\open\command", "", Nothing))
             If kmlpath IsNot Nothing Then
-                p = New ProcessStartInfo(kmlpath)
+                ' The command is the program's path, quoted when it holds spaces, then its
+                ' arguments ("%1" for the file); the program alone is started.
+                p = New ProcessStartInfo(System.Text.RegularExpressions.Regex.Match(kmlpath, "^""[^""]*""|^\S+").Value.Trim(""""c))
                 p.WindowStyle = ProcessWindowStyle.Normal
                 p.UseShellExecute = False
                 p.Arguments = fn

@@ -510,7 +510,7 @@ Partial Public Class frmGErender
     Private Sub cbbIcons_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cbbIcons.DrawItem
         Try
             If e.Index >= 0 Then
-                e.Graphics.DrawImage(imageArray(e.Index), 0, 0)
+                e.Graphics.DrawImage(imageArray(e.Index), e.Bounds.X, e.Bounds.Y)
                 ' The icon at the top of the list is the one chosen (Mono's list shows several
                 ' items; choosing each as it is drawn would repaint the list without end).
                 If e.Bounds.Top = 0 Then cbbIcons.SelectedIndex = e.Index

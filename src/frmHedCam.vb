@@ -417,7 +417,8 @@ Partial Public Class frmHedCam
                     'get the milliseconds from the current data to the next
                     'we expect this data to change every 50 milliseconds
                     'based on samples every 10m
-                    timeDifference = CInt(.localBinData(rec + 1).dates.Subtract(.localBinData(rec).dates).TotalMilliseconds)
+                    'the last record has no next one: its gauges are set at once
+                    If rec + 1 < .localRecords Then timeDifference = CInt(.localBinData(rec + 1).dates.Subtract(.localBinData(rec).dates).TotalMilliseconds)
                     'set the speedometer
                     If pbSpeed.Visible Then speedo.drawSpeedo(ConvertKilometresToMiles(.localBinData(rec).velocity), _
                                                                      timeDifference \ tmrUpdate.Interval)
@@ -481,10 +482,10 @@ Partial Public Class frmHedCam
             'search forwards to the end
             'always update if we start after the start of the data,
             'even if we're short of the end of the first record
-            Do While record < m_analyse.localBinData.Length
+            Do While record < m_analyse.localRecords - 1
                 ' This loop stops at the first record at or after currentTime. So record ends as
-                ' the first sample not earlier than currentTime, or as localBinData.Length once
-                ' currentTime is past the last sample.
+                ' the first sample not earlier than currentTime, or as the last sample once
+                ' currentTime is past it.
                 If currentTime <= m_analyse.localBinData(record).dates Then Exit Do
                 record = record + 1
                 sameRecord = True
@@ -504,15 +505,16 @@ Partial Public Class frmHedCam
         Dim currentTime As Date
         Dim i As Int32
         Dim volumeLevel As Integer
+        videoPosition = e.newPosition
         currentTime = routeTime.AddMilliseconds(videoPosition * 1000)
         i = 0
         Try
 
             If Not (m_analyse Is Nothing) Then
-                ' The scan starts at the first record and stops at the first one stamped earlier
-                ' than currentTime. If there is none, record becomes localBinData.Length.
-                While i < m_analyse.localBinData.Length
-                    If currentTime > m_analyse.localBinData(i).dates Then
+                ' The scan starts at the first record and stops at the first one stamped at or
+                ' after currentTime. If there is none, record becomes the last sample.
+                While i < m_analyse.localRecords - 1
+                    If currentTime <= m_analyse.localBinData(i).dates Then
                         Exit While
                     End If
                     i = i + 1
@@ -558,8 +560,9 @@ Partial Public Class frmHedCam
                     currentTime = m_analyse.localBinData(record).dates.AddSeconds(-videoPosition)
                     'then reset the start record
                     i = record
-                    ' Walk back to the last record stamped at or before that start time.
-                    While i >= 0
+                    ' Walk back to the last record stamped at or before that start time, or to the
+                    ' first record when none is.
+                    While i > 0
                         If m_analyse.localBinData(i).dates <= currentTime Then Exit While
                         i = i - 1
                     End While

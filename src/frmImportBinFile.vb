@@ -211,9 +211,10 @@ Public Class frmImportBinFile
                                     ' so later offsets stay right.
                                     If recordFormat And &H1 Then
                                         ' "1/1/1970" reads the same with either day/month order.
-                                        ' Example: a value of 86400 gives 2 Jan 1970.
+                                        ' Example: a value of 86400 gives 2 Jan 1970, moved by the
+                                        ' chosen time zone.
                                         analyse.binData(blockCounter).dates = "1/1/1970"
-                                        analyse.binData(blockCounter).dates = analyse.binData(blockCounter).dates.AddSeconds(CDbl(pSubs.hex2int(tmpData.Substring(0, 8), True)))
+                                        analyse.binData(blockCounter).dates = analyse.binData(blockCounter).dates.AddSeconds(CDbl(pSubs.hex2int(tmpData.Substring(0, 8), True))).AddHours(localTimeZone)
                                         tmpData = tmpData.Remove(0, 8)
                                     End If
                                     If recordFormat And &H2 Then
@@ -297,6 +298,8 @@ Public Class frmImportBinFile
                                 Do
                                     idx = bufferData.IndexOf("2A", idx)
                                     If idx >= 0 Then
+                                        ' The next record's "2A" is not in the buffer yet: wait for more lines.
+                                        If idx + recordLength + 2 > bufferData.Length Then Exit While
                                         If bufferData.Substring(idx + recordLength, 2) = "2A" Then Exit Do
                                         idx = idx + 2
                                     Else
@@ -360,6 +363,7 @@ Public Class frmImportBinFile
                 cmdImport.Enabled = False
                 analyse.changed = True
                 errorRecords = 0
+                totalRecords = 0
                 ' Runs synchronously; analyseDataTask closes the reader in its Finally.
                 analyseDataTask(New IO.StreamReader(ogdBinImport.OpenFile))
             End If

@@ -31,7 +31,7 @@ Public Class frmImportNMEA
             ' The checksum after '*' is dropped, so the last comma field is not polluted by it.
             part = info.Split(New Char() {"*"c})
             part2 = part(0).Split(New Char() {","c})
-            If part2.Length > 10 And part2(9) <> "" And part2(11) <> "" Then
+            If part2.Length > 11 AndAlso part2(9) <> "" AndAlso part2(11) <> "" Then
                 ' Altitude is GGA field 9 (above mean sea level) plus field 11 (geoid separation),
                 ' e.g. 120.5 + 47.3 = 167.8.
                 bd.altitude = CSng(Val(part2(9)) + Val(part2(11)))
@@ -128,7 +128,9 @@ Public Class frmImportNMEA
         Catch ex As Exception
             publics.HandleException(Me.Name, ex)
         Finally
-            ' The stream is released even when parsing throws.
+            ' The stream is released, and the buttons given back, even when parsing throws.
+            cmdImport.Enabled = True
+            cmdExit.Enabled = True
             If nmaStream IsNot Nothing Then
                 nmaStream.Close()
                 nmaStream.Dispose()

@@ -13,7 +13,7 @@ Module modFTP
             Return True
         Catch ex As System.Net.WebException
             Dim response As System.Net.FtpWebResponse = ex.Response
-            If System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+            If response IsNot Nothing AndAlso System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                 Return False
             End If
         End Try
@@ -77,6 +77,8 @@ Module modFTP
             MessageBox.Show("Failed to send .kml/kmz file over FTP transfer" & vbCrLf &
                   ex.Message, "FTP Transfer error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return ""
+        Finally
+            If OldCultureInfo IsNot Nothing Then Threading.Thread.CurrentThread.CurrentCulture = OldCultureInfo
         End Try
     End Function
 

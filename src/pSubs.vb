@@ -461,6 +461,7 @@ Module pSubs
         HandleException("Class-createSmartTour", ex)
         createSmartTour = False
       Finally
+        If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
         If sw IsNot Nothing Then sw.Close()
       End Try
     End Function
@@ -917,6 +918,7 @@ Module pSubs
         HandleException("Class-createStandardRoute", ex)
         createStandardRoute = False
       Finally
+        If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
         If sw IsNot Nothing Then sw.Close()
       End Try
     End Function
@@ -2278,7 +2280,7 @@ Module pSubs
             sw.WriteLine("  </trk>")
             '   save waypoints
             If receiver.cmsPOI.Checked = True Then
-              If poiCount > 0 Then
+              If wayPtCount > 0 Then
                 poiCount = 1
                 For start = 0 To an.localRecords - 1
                   With an
@@ -2295,7 +2297,7 @@ Module pSubs
                   End With
                 Next
               End If
-              If wayPtCount > 0 Then
+              If poiCount > 0 Then
                 For start = 0 To an.localRecords - 1
                   With an
                     If .localBinData(start).poi <> "" Then
@@ -2318,6 +2320,7 @@ Module pSubs
     Catch ex As Exception
       MsgBox("Writing GPX file error" + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Writing BIN file error")
     Finally
+      If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
       If sw IsNot Nothing Then sw.Close() : sw.Dispose()
     End Try
   End Sub
@@ -2415,6 +2418,7 @@ Module pSubs
     Catch ex As Exception
       MsgBox("Writing GPX file error" + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Writing BIN file error")
     Finally
+      If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
       If sw IsNot Nothing Then sw.Close() : sw.Dispose()
     End Try
   End Sub
@@ -2482,6 +2486,7 @@ Module pSubs
     Catch ex As Exception
       MsgBox("Writing IGC file error" + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Writing IGC file error")
     Finally
+      If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
       If sw IsNot Nothing Then sw.Close() : sw.Dispose()
     End Try
   End Sub
@@ -2555,6 +2560,7 @@ Module pSubs
     Catch ex As Exception
       MsgBox("Writing NMEA file error" + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Writing NMEA file error")
     Finally
+      If objCulture IsNot Nothing Then System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
       If sw IsNot Nothing Then sw.Close() : sw.Dispose()
     End Try
   End Sub

@@ -339,6 +339,30 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub TripDetailsProfileRestoresItsTexts()
+        Dim an = makeRoute()
+        Dim fn As String = IO.Path.Combine(IO.Path.GetTempPath(), "profile-" & Guid.NewGuid.ToString("N") & ".GPF")
+        Dim restored As String() = Nothing
+        answer(Of frmDetails)(Sub(d)
+                                  ctl(Of TextBox)(d, "txtTitle1").Text = "Snow, deep"
+                                  ctl(Of TextBox)(d, "txtDesc1").Text = "Powder"
+                                  ctl(Of TextBox)(d, "txtTitle2").Text = "Lifts"
+                                  answerFile(fn)
+                                  click(d, "mnuFileSave_Click")
+                                  For Each box In {"txtTitle1", "txtDesc1", "txtTitle2"}
+                                      ctl(Of TextBox)(d, box).Text = ""
+                                  Next
+                                  answerFile(fn)
+                                  click(d, "mnuFileRestore_Click")
+                                  restored = {"txtTitle1", "txtDesc1", "txtTitle2"}.Select(Function(box) ctl(Of TextBox)(d, box).Text).ToArray()
+                              End Sub)
+        click(an, "mnuSettingsDetails_Click")
+        IO.File.Delete(fn)
+        ' A comma stays in its text, and no text gains a space.
+        Assert.Equal({"Snow, deep", "Powder", "Lifts"}, restored)
+    End Sub
+
+    <Fact>
     Public Sub AltitudeGraphShowsTheRecordUnderThePointer()
         Dim an = makeRoute()
         click(an, "mnuViewRouteSelRecord_Click")
@@ -406,7 +430,14 @@ Public Class AnalyseTests
     Public Sub DeleteSegmentTakesOutTheLift()
         Dim an = makeRoute()
         Dim before As Double = km(an)
+        Dim emptyDeletable As Boolean = True
         answer(Of frmDeleteSegment)(Sub(frm)
+                                        ' The start slider dragged onto the end one: nothing to delete.
+                                        ctl(Of CheckBox)(frm, "cbUpdate").Checked = True
+                                        ctl(Of TrackBar)(frm, "tbEnd").Value = 150
+                                        ctl(Of TrackBar)(frm, "tbStart").Value = 150
+                                        click(frm, "tbStart_Scroll")
+                                        emptyDeletable = ctl(Of Button)(frm, "cmdDelete").Enabled
                                         ctl(Of TrackBar)(frm, "tbStart").Value = 100
                                         ctl(Of TrackBar)(frm, "tbEnd").Value = 199
                                         ctl(Of Button)(frm, "cmdDelete").Enabled = True
@@ -414,6 +445,7 @@ Public Class AnalyseTests
                                         ctl(Of Button)(frm, "cmsClose").PerformClick()
                                     End Sub)
         click(an, "mnuSettingsDelSeg_Click")
+        Assert.False(emptyDeletable)
         Assert.Equal(200, an.records)
         ' The track keeps its one spare slot past the last record, and no stale record.
         Assert.Equal(201, an.binData.Length)
@@ -429,12 +461,20 @@ Public Class AnalyseTests
         Dim an = makeRoute()
         Dim dist As Double = an.wholeDistance
         Dim kept As New List(Of pubs.binDataType)
+        Dim tail As Integer = 0
         answer(Of frmDeleteInactiveData)(Sub(frm)
                                              ' 25.0 km/h: the lift at 20 km/h goes, the runs at 40 stay.
                                              ctl(Of TrackBar)(frm, "tbSensitivity").Value = 250
+                                             ctl(Of TrackBar)(frm, "tbConSeg").Value = 1
                                              ctl(Of Button)(frm, "cmdDelete").PerformClick()
                                              kept.AddRange(an.binData.Take(an.records))
                                              ' Undo brings back the route as it was.
+                                             ctl(Of Button)(frm, "cmdUndo").PerformClick()
+                                             ' Over 15 consecutive records, a slow record goes only
+                                             ' when the 14 after it are slow too: the lift's last 14 stay.
+                                             ctl(Of TrackBar)(frm, "tbConSeg").Value = 15
+                                             ctl(Of Button)(frm, "cmdDelete").PerformClick()
+                                             tail = an.records
                                              ctl(Of Button)(frm, "cmdUndo").PerformClick()
                                              ctl(Of Button)(frm, "cmdCancel").PerformClick()
                                          End Sub)
@@ -442,9 +482,41 @@ Public Class AnalyseTests
         Assert.Equal(200, kept.Count)
         Assert.True(kept.All(Function(r) r.velocity = 40))
         Assert.Equal(start.AddSeconds(400), kept(100).dates)
+        Assert.Equal(214, tail)
         Assert.Equal(300, an.records)
         Assert.Equal(300, an.localRecords)
         Assert.Equal(dist, an.wholeDistance, 9)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteOrphansAndUndoCoverEveryRoute()
+        ' Two routes, each ending in a fragment of 5 records after a gap of over a minute.
+        Dim reds = makeRoute(), blues = makeRoute(150, 4)
+        For Each r In {reds, blues}
+            For i As Integer = r.records - 5 To r.records - 1
+                r.binData(i).dates = r.binData(i).dates.AddSeconds(100)
+            Next
+        Next
+        Dim an As New frmAnalyse(Nothing)
+        opened.Add(an)
+        an.addRoute(reds)
+        an.addRoute(blues)
+        Dim after As New List(Of Integer)
+        answer(Of frmDeleteInactiveData)(Sub(frm)
+                                             ctl(Of TrackBar)(frm, "tbOrphans").Value = 10
+                                             click(frm, "tbOrphans_Scroll")
+                                             ctl(Of Button)(frm, "cmdDeleteOrphans").PerformClick()
+                                             after.AddRange({reds.records, reds.localRecords, blues.records, blues.localRecords})
+                                             ctl(Of Button)(frm, "cmdUndo").PerformClick()
+                                             ctl(Of Button)(frm, "cmdCancel").PerformClick()
+                                         End Sub)
+        click(an, "mnuSettingsInactiveData_Click")
+        ' Each route loses its fragment, and its shown records follow.
+        Assert.Equal({295, 295, 145, 145}, after)
+        ' Undo brings back both routes.
+        Assert.Equal(300, reds.records)
+        Assert.Equal(150, blues.records)
+        Assert.Equal(150, blues.localRecords)
     End Sub
 
     <Fact>

@@ -271,6 +271,9 @@ Public Class GeoTests
         Dim read As Func(Of String) = Function() exiftool("-S -n -GPSLatitude -GPSLongitude -GPSAltitude -ImageDescription -XMP-valrera:all """ & pics(1) & """")
         Try
             callPrivate(frm, "cmdGeocode_Click")
+            ' The picture list's menu, opened after the pointer crossed the column header, has no row.
+            frm.GetType().GetField("rovingRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CShort(-1))
+            callPrivate(frm, "cmsDGVPicture_Opened")
             ' The title from the picture list's menu; the GeoTagger must take clicks again after.
             frm.GetType().GetField("rovingRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, CShort(1))
             withDialogs(Sub() callPrivate(frm, "cmsDGVsetImageTitle_Click"),
@@ -279,6 +282,13 @@ Public Class GeoTests
                                                           DirectCast(field(d, "_cmdOK"), Button).PerformClick()
                                                       End Sub))
             Assert.True(frm.Enabled)
+            ' The icon list draws each icon in its own place: the third lower down, above it nothing.
+            Using bm As New Bitmap(40, 80), g As Graphics = Graphics.FromImage(bm)
+                callPrivate(frm, "cbbIcons_DrawItem", Nothing, New DrawItemEventArgs(g, SystemFonts.DefaultFont, New Rectangle(0, 40, 40, 40), 2, DrawItemState.None))
+                Dim inks = Function(y0 As Integer) Enumerable.Range(y0, 40).Any(Function(y) Enumerable.Range(0, 40).Any(Function(x) bm.GetPixel(x, y).A <> 0))
+                Assert.False(inks(0))
+                Assert.True(inks(40))
+            End Using
             ' The pin icon: choose it in the list, click the row's icon cell.
             DirectCast(field(frm, "_cbbIcons"), ComboBox).SelectedIndex = 17
             callPrivate(frm, "dgvPictures_Click", CShort(3), CShort(1))
@@ -334,6 +344,21 @@ Public Class GeoTests
             File.Delete(temp)
             withDialogs(Sub() callPrivate(frm, "tsGEpictureExport_Click"), dialogOf(Of frmGEshow)(Sub(d) DirectCast(field(d, "_cmdOK"), Button).PerformClick()))
             Assert.True(File.Exists(temp))
+            ' With the viewer's open command registered (its quoted path, then "%1"), the viewer
+            ' itself is started with the file.
+            Dim viewer As String = Path.Combine(dir, "Google Earth", "viewer.sh"), got As String = Path.Combine(dir, "opened.txt")
+            Directory.CreateDirectory(Path.GetDirectoryName(viewer))
+            File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & got & "'" & vbLf)
+            Process.Start("chmod", "+x """ & viewer & """").WaitForExit()
+            Const command As String = "HKEY_CLASSES_ROOT\Google Earth.kmlfile\shell\open\command"
+            Microsoft.Win32.Registry.SetValue(command, "", """" & viewer & """ ""%1""")
+            Try
+                callPrivate(frm, "tsGEpictureExport_Click")
+                Assert.True(waitFor(Function() File.Exists(got), 30))
+            Finally
+                Microsoft.Win32.Registry.ClassesRoot.DeleteSubKeyTree("Google Earth.kmlfile")
+            End Try
+            Assert.EndsWith("GEroute.kmz", File.ReadAllText(got).Trim())
         Finally
             closeForms()
         End Try
@@ -545,6 +570,27 @@ Public Class GeoTests
                                                        DirectCast(field(d, "_cmdOK"), Button).PerformClick()
                                                    End Sub))
             Assert.Equal(10, CInt(field(frm, "record")))
+            Assert.True(frm.Enabled)
+            ' A seek takes the record at the new position: 2 s on from record 10.
+            player.Ctlcontrols.pause()
+            DirectCast(field(frm, "_tmrRoute"), Timer).Enabled = False
+            player.Ctlcontrols.currentPosition = 2
+            Assert.Equal(12, CInt(field(frm, "record")))
+            ' Past the route's end: its last record, whose gauges are set at once.
+            player.Ctlcontrols.currentPosition = 100
+            Assert.Equal(60, CInt(field(frm, "record")))
+            Assert.Equal(80 / 1.609344, CSng(field(field(frm, "speedo"), "speedNow")), 3)
+            ' Synced to the film position 3 s in at record 1: no record lies that far before it,
+            ' so the route starts at its first record.
+            player.Ctlcontrols.currentPosition = 3
+            withDialogs(Sub() callPrivate(frm, "mnuSyncroniseSync_Click"),
+                        dialogOf(Of frmHedCamSync)(Sub(d)
+                                                       DirectCast(field(d, "_tbRecord"), TrackBar).Value = 1
+                                                       callPrivate(d, "tbRecord_Scroll")
+                                                       DirectCast(field(d, "_cbSTFP"), CheckBox).Checked = True
+                                                       DirectCast(field(d, "_cmdOK"), Button).PerformClick()
+                                                   End Sub))
+            Assert.Equal(0, CInt(field(frm, "record")))
             Assert.True(frm.Enabled)
         Finally
             closeForms()

@@ -163,17 +163,28 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub NmeaImportSkipsBadSentences()
-        Dim an As frmAnalyse = import("mnuImportNMEA", writeFile("mixed.nma", String.Join(vbCrLf, {
-            "$GPGGA,100000.000,4807.0380,N,01131.0000,E,1,08,0.9,545.4,M,46.9,M,,*47",
-            "$GPGSA,A,3,04,05,,09,12,,,24,,,,,2.5,1.3,2.1*39",
-            "$GPRMC,100000.000,A,4807.0380,N,01131.0000,E,10.0,084.4,150326,,,A*6A",
-            "",
-            "$GPRM",
-            "$GPRMC,100001.000,V,4807.0400,N,01131.0100,E,10.0,084.4,150326,,,A*6A",
-            "$GPRMC,100001.500,A,4807.04",
-            "$GPRMC,100002.000,A,4807.0420,N,01131.0200,W,10.0,084.4,150326,,,A*6A",
-            "$GPRMC,100003.000,A,4807.0440,S,01131.0300,E,10.0,084.4,150326,,,A*6A",
-            "$GPRMC,100004.000,A,4807.0460,N,01131.0400,E,20.0,084.4,150326,,,A*6A"})))
+        ' Errors show as messages here, as they do to a user.
+        sf.consoleDebug = False
+        Dim an As frmAnalyse = Nothing
+        Try
+            an = import("mnuImportNMEA", writeFile("mixed.nma", String.Join(vbCrLf, {
+                "$GPGGA,100000.000,4807.0380,N,01131.0000,E,1,08,0.9,545.4,M,46.9,M,,*47",
+                "$GPGSA,A,3,04,05,,09,12,,,24,,,,,2.5,1.3,2.1*39",
+                "$GPRMC,100000.000,A,4807.0380,N,01131.0000,E,10.0,084.4,150326,,,A*6A",
+                "",
+                "$GPGGA,100001.000,4807.0400,N,01131.0100,E,1,08,0.9,545.4,M",
+                "$GPGGA,100001.000,4807.04",
+                "$GPRM",
+                "$GPRMC,100001.000,V,4807.0400,N,01131.0100,E,10.0,084.4,150326,,,A*6A",
+                "$GPRMC,100001.500,A,4807.04",
+                "$GPRMC,100002.000,A,4807.0420,N,01131.0200,W,10.0,084.4,150326,,,A*6A",
+                "$GPRMC,100003.000,A,4807.0440,S,01131.0300,E,10.0,084.4,150326,,,A*6A",
+                "$GPRMC,100004.000,A,4807.0460,N,01131.0400,E,20.0,084.4,150326,,,A*6A"})))
+        Finally
+            sf.consoleDebug = True
+        End Try
+        ' Truncated GGA sentences give no altitude and no error.
+        Assert.Empty(messages)
         Assert.NotNull(an)
         Assert.EndsWith("mixed.nma", an.lblfileName.Text)
         Assert.Equal(4, an.records)
@@ -300,33 +311,45 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub BinImportReadsLoggerDump()
-        ' One block: its header (record count 5, format &H3F) fills 0x200 bytes, then the records;
-        ' a record that lost a byte on the line is skipped and counted. The dump ends with a blank line.
-        Dim header As String = "0500" & "3F000000" & New String("F"c, &H400 - 12)
+        ' One block: its header (record count 6, one more than the dump holds, format &H3F) fills
+        ' 0x200 bytes, then the records; a record that lost a byte on the line is skipped and
+        ' counted, its resync waiting for the next line. The dump ends with a blank line.
+        Dim header As String = "0600" & "3F000000" & New String("F"c, &H400 - 12)
         Dim recs As String = binRecord(0, 46.1, 7.1, 1500, 10) & binRecord(1, 46.1001, 7.1001, 1499, 11) &
             binRecord(2, 46.1002, 7.1002, 1498, 12).Remove(20, 2) & binRecord(3, 46.1003, 7.1003, 1497, 13) &
             binRecord(4, 46.1004, 7.1004, 1496, 14)
         Dim fn As String = writeFile("dump.hex", String.Join(vbCrLf, {
             "> $PMTK182,8,00000000," & header & recs.Substring(0, 100) & "*00",
-            "> $PMTK182,8,00000400," & recs.Substring(100) & New String("F"c, 64) & "*00",
+            "> $PMTK182,8,00000400," & recs.Substring(100, 120) & "*00",
+            "> $PMTK182,8,00000800," & recs.Substring(220) & New String("F"c, 64) & "*00",
             "> $PMTK001,182,7,3*20",
             "", ""}))
         field(Of ToolStripMenuItem)(main, "_mnuImportBin").PerformClick()
         Dim frm As frmImportBinFile = Application.OpenForms.OfType(Of frmImportBinFile).Single()
-        answering({fn}, Sub() click(frm, "cmdImport_Click"), Function(f)
-                                                               ' The note of the skipped record.
-                                                               If f.GetType.Name <> "MessageBoxForm" Then Return False
-                                                               messages.Add(CStr(f.GetType.GetField("msgbox_text", flags).GetValue(f)))
-                                                               f.Close()
-                                                               Return True
-                                                           End Function)
+        ' The logger's times are GMT; GMT +1 Hrs moves them an hour on.
+        field(Of ComboBox)(frm, "_cbTimeZone").SelectedIndex = 13
+        Dim lengths As New List(Of Integer)
+        For Each run In {1, 2}
+            answering({fn}, Sub() click(frm, "cmdImport_Click"), Function(f)
+                                                                   ' The note of the skipped record.
+                                                                   If f.GetType.Name <> "MessageBoxForm" Then Return False
+                                                                   messages.Add(CStr(f.GetType.GetField("msgbox_text", flags).GetValue(f)))
+                                                                   f.Close()
+                                                                   Return True
+                                                               End Function)
+            lengths.Add(newAnalysers().Single().binData.Length)
+        Next
         frm.Close()
         frm.Dispose()
         Dim an As frmAnalyse = newAnalysers().Single()
         Assert.Equal(4, an.records)
-        Assert.Contains(" 1 records were ignored", Assert.Single(messages))
+        Assert.Equal(2, messages.Count)
+        Assert.Contains(" 1 records were ignored", messages(0))
+        ' The second import sizes the track as the first did: the record still expected from the
+        ' first one's block is not carried over.
+        Assert.Equal(lengths(0), lengths(1))
         With an.binData(2)
-            Assert.Equal(New Date(2026, 3, 15, 10, 0, 3), .dates)
+            Assert.Equal(New Date(2026, 3, 15, 11, 0, 3), .dates)
             Assert.Equal(46.1003, .latitude, 6)
             Assert.Equal(7.1003, .longditude, 6)
             Assert.Equal(1497.0F, .altitude)
@@ -399,8 +422,16 @@ Public Class ImportExportTests
     Public Sub MemoryMapAndWaypointGpxExports()
         Dim an As frmAnalyse = trip()
         Dim mm As String = Path.Combine(dir, "mm.gpx"), wp As String = Path.Combine(dir, "wp.gpx")
+        ' A named POI on a track with no marked points; POIs shown.
+        an.binData(0).poi = "Hut"
+        an.initialiseBinData(an)
+        an.cmsPOI.Checked = True
+        ' The writers put back the culture they found.
+        Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
         answering({mm}, Sub() click(an, "mnuFileExportMM_Click"))
         answering({wp}, Sub() click(an, "mnuFileExportGPSdumpGPX_Click"))
+        Assert.Equal(CultureInfo.InvariantCulture, Threading.Thread.CurrentThread.CurrentCulture)
+        Assert.Contains("Hut", XDocument.Load(mm).Descendants().Where(Function(e) e.Name.LocalName = "wpt").Select(Function(e) e.Elements().First().Value))
         For Each fn In {mm, wp}
             Dim pts = XDocument.Load(fn).Descendants().Where(Function(e) e.Name.LocalName = "trkpt" OrElse e.Name.LocalName = "wpt").ToList()
             Assert.True(pts.Count >= 10, fn)

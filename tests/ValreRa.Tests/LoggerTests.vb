@@ -333,8 +333,10 @@ Public Class LoggerTests
 
     <Fact>
     Public Sub ClosingTheLoggerEndsTheParserWaitingOnAForm()
+        Dim port As comms = Nothing
         Try
             startLogger()
+            port = sf.m_CommPort
             ' frmMain's Load makes frmPosition's handle, so each position sentence is an Invoke on this thread.
             sf.position = New frmPosition()
             Dim h As IntPtr = sf.position.Handle
@@ -343,6 +345,8 @@ Public Class LoggerTests
         Finally
             stopLogger()
         End Try
+        ' A write after the close sends nothing and reports no failure.
+        Assert.True(port.write("$PMTK000*32" & vbCrLf))
     End Sub
 
     <Fact>
