@@ -509,14 +509,15 @@ Public Class GeoTests
 
 #Region "HedCam"
     ''' <summary>
-    ''' Opens HedCam as Tools > HedCam does, with a route of one record a second and a 4 s test video.
+    ''' Opens HedCam as Tools > HedCam does, with a route of one record a second and a test video of
+    ''' the given length (4 s unless a test needs it to play on longer).
     ''' The program runs ffmpeg.exe from its own folder, which for the tests is the runner's: the
     ''' wrapper is put there for the test.
     ''' </summary>
-    Private Function openHedCam() As frmHedCam
+    Private Function openHedCam(Optional ByVal seconds As Integer = 4) As frmHedCam
         Dim route As String = makeRoute(1)
         Dim video As String = Path.Combine(dir, "x.mp4")
-        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=duration=4:size=320x240:rate=25 """ & video & """") With {.UseShellExecute = False}).WaitForExit()
+        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=duration=" & seconds & ":size=320x240:rate=25 """ & video & """") With {.UseShellExecute = False}).WaitForExit()
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmHedCam).Assembly.Location), "ffmpeg.exe"), wrapper, True)
         Dim frm As New frmHedCam()
         frm.Show()
@@ -547,7 +548,8 @@ Public Class GeoTests
 
     <Fact>
     Public Sub HedCamPlaysWithTheRouteFollowingAndSyncs()
-        Dim frm As frmHedCam = openHedCam()
+        ' A video that plays on past a slow start: at its end the player stops at 0.
+        Dim frm As frmHedCam = openHedCam(30)
         Try
             Dim player As AxWMPLib.AxWindowsMediaPlayer = field(frm, "_AWMPlayer")
             ' Opening the video plays it; the route record follows the play clock.
